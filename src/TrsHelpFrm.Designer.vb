@@ -1,0 +1,586 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class TrsHelpFrm
+    Inherits System.Windows.Forms.Form
+
+    'Form은 Dispose를 재정의하여 구성 요소 목록을 정리합니다.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Windows Form 디자이너에 필요합니다.
+    Private components As System.ComponentModel.IContainer
+
+    '참고: 다음 프로시저는 Windows Form 디자이너에 필요합니다.
+    '수정하려면 Windows Form 디자이너를 사용하십시오.  
+    '코드 편집기를 사용하여 수정하지 마십시오.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.DataGrid1 = New System.Windows.Forms.DataGrid
+        Me.SetSeekTxt = New System.Windows.Forms.TextBox
+        Me.ChtEnterCmd = New System.Windows.Forms.Button
+        Me.ChtExitCmd = New System.Windows.Forms.Button
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.ChtOdr2Opt = New System.Windows.Forms.RadioButton
+        Me.ChtOdr1Opt = New System.Windows.Forms.RadioButton
+        Me.ChtListCmd = New System.Windows.Forms.Button
+        Me.TrsIOFme = New System.Windows.Forms.Panel
+        Me.ChtOdr5Opt = New System.Windows.Forms.RadioButton
+        Me.ChtOdr4Opt = New System.Windows.Forms.RadioButton
+        Me.ChtOdr3Opt = New System.Windows.Forms.RadioButton
+        Me.InitColsCmd = New System.Windows.Forms.Button
+        Me.SetSeekCmd = New System.Windows.Forms.Button
+        Me.GoNameCmd = New System.Windows.Forms.Button
+        Me.GoNameFme = New System.Windows.Forms.Panel
+        Me.GoTo00Cmd = New System.Windows.Forms.Button
+        Me.GoTo파Cmd = New System.Windows.Forms.Button
+        Me.GoTo카Cmd = New System.Windows.Forms.Button
+        Me.GoTo짜Cmd = New System.Windows.Forms.Button
+        Me.GoTo아Cmd = New System.Windows.Forms.Button
+        Me.GoTo사Cmd = New System.Windows.Forms.Button
+        Me.GoTo바Cmd = New System.Windows.Forms.Button
+        Me.GoTo라Cmd = New System.Windows.Forms.Button
+        Me.GoTo다Cmd = New System.Windows.Forms.Button
+        Me.GoTo까Cmd = New System.Windows.Forms.Button
+        Me.GoTo하Cmd = New System.Windows.Forms.Button
+        Me.GoTo타Cmd = New System.Windows.Forms.Button
+        Me.GoTo차Cmd = New System.Windows.Forms.Button
+        Me.GoTo자Cmd = New System.Windows.Forms.Button
+        Me.GoTo싸Cmd = New System.Windows.Forms.Button
+        Me.GoTo빠Cmd = New System.Windows.Forms.Button
+        Me.GoTo마Cmd = New System.Windows.Forms.Button
+        Me.GoTo따Cmd = New System.Windows.Forms.Button
+        Me.GoTo나Cmd = New System.Windows.Forms.Button
+        Me.GoTo가Cmd = New System.Windows.Forms.Button
+        Me.GotoDownCmd = New System.Windows.Forms.Button
+        Me.GotoUpCmd = New System.Windows.Forms.Button
+        Me.GotoEndCmd = New System.Windows.Forms.Button
+        Me.GotoPgDnCmd = New System.Windows.Forms.Button
+        Me.GotoPgUpCmd = New System.Windows.Forms.Button
+        Me.GotoHomeCmd = New System.Windows.Forms.Button
+        Me.ChtSeltCmd = New System.Windows.Forms.Button
+        Me.Panel1.SuspendLayout()
+        Me.TrsIOFme.SuspendLayout()
+        Me.GoNameFme.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'DataGrid1
+        '
+        Me.DataGrid1.BackgroundColor = System.Drawing.Color.White
+        Me.DataGrid1.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.DataGrid1.Location = New System.Drawing.Point(5, 29)
+        Me.DataGrid1.Name = "DataGrid1"
+        Me.DataGrid1.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.DataGrid1.Size = New System.Drawing.Size(228, 187)
+        Me.DataGrid1.TabIndex = 0
+        '
+        'SetSeekTxt
+        '
+        Me.SetSeekTxt.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.SetSeekTxt.Location = New System.Drawing.Point(72, 5)
+        Me.SetSeekTxt.Name = "SetSeekTxt"
+        Me.SetSeekTxt.Size = New System.Drawing.Size(59, 21)
+        Me.SetSeekTxt.TabIndex = 22
+        '
+        'ChtEnterCmd
+        '
+        Me.ChtEnterCmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.ChtEnterCmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.ChtEnterCmd.Location = New System.Drawing.Point(154, 218)
+        Me.ChtEnterCmd.Name = "ChtEnterCmd"
+        Me.ChtEnterCmd.Size = New System.Drawing.Size(38, 22)
+        Me.ChtEnterCmd.TabIndex = 21
+        Me.ChtEnterCmd.Text = "확인"
+        '
+        'ChtExitCmd
+        '
+        Me.ChtExitCmd.BackColor = System.Drawing.Color.Silver
+        Me.ChtExitCmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.ChtExitCmd.Location = New System.Drawing.Point(195, 218)
+        Me.ChtExitCmd.Name = "ChtExitCmd"
+        Me.ChtExitCmd.Size = New System.Drawing.Size(38, 22)
+        Me.ChtExitCmd.TabIndex = 20
+        Me.ChtExitCmd.Text = "취소"
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Panel1.Controls.Add(Me.ChtOdr2Opt)
+        Me.Panel1.Controls.Add(Me.ChtOdr1Opt)
+        Me.Panel1.Location = New System.Drawing.Point(133, 5)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(100, 21)
+        '
+        'ChtOdr2Opt
+        '
+        Me.ChtOdr2Opt.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.ChtOdr2Opt.Location = New System.Drawing.Point(51, 3)
+        Me.ChtOdr2Opt.Name = "ChtOdr2Opt"
+        Me.ChtOdr2Opt.Size = New System.Drawing.Size(48, 16)
+        Me.ChtOdr2Opt.TabIndex = 10
+        Me.ChtOdr2Opt.TabStop = False
+        Me.ChtOdr2Opt.Text = "이름"
+        '
+        'ChtOdr1Opt
+        '
+        Me.ChtOdr1Opt.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.ChtOdr1Opt.Location = New System.Drawing.Point(5, 3)
+        Me.ChtOdr1Opt.Name = "ChtOdr1Opt"
+        Me.ChtOdr1Opt.Size = New System.Drawing.Size(48, 16)
+        Me.ChtOdr1Opt.TabIndex = 8
+        Me.ChtOdr1Opt.TabStop = False
+        Me.ChtOdr1Opt.Text = "번호"
+        '
+        'ChtListCmd
+        '
+        Me.ChtListCmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.ChtListCmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.ChtListCmd.Location = New System.Drawing.Point(5, 5)
+        Me.ChtListCmd.Name = "ChtListCmd"
+        Me.ChtListCmd.Size = New System.Drawing.Size(36, 21)
+        Me.ChtListCmd.TabIndex = 19
+        Me.ChtListCmd.Text = "조회"
+        '
+        'TrsIOFme
+        '
+        Me.TrsIOFme.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.TrsIOFme.Controls.Add(Me.ChtOdr5Opt)
+        Me.TrsIOFme.Controls.Add(Me.ChtOdr4Opt)
+        Me.TrsIOFme.Controls.Add(Me.ChtOdr3Opt)
+        Me.TrsIOFme.Location = New System.Drawing.Point(10, 190)
+        Me.TrsIOFme.Name = "TrsIOFme"
+        Me.TrsIOFme.Size = New System.Drawing.Size(146, 21)
+        Me.TrsIOFme.Visible = False
+        '
+        'ChtOdr5Opt
+        '
+        Me.ChtOdr5Opt.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.ChtOdr5Opt.Location = New System.Drawing.Point(98, 3)
+        Me.ChtOdr5Opt.Name = "ChtOdr5Opt"
+        Me.ChtOdr5Opt.Size = New System.Drawing.Size(47, 16)
+        Me.ChtOdr5Opt.TabIndex = 11
+        Me.ChtOdr5Opt.TabStop = False
+        Me.ChtOdr5Opt.Text = "매출"
+        '
+        'ChtOdr4Opt
+        '
+        Me.ChtOdr4Opt.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.ChtOdr4Opt.Location = New System.Drawing.Point(51, 3)
+        Me.ChtOdr4Opt.Name = "ChtOdr4Opt"
+        Me.ChtOdr4Opt.Size = New System.Drawing.Size(47, 16)
+        Me.ChtOdr4Opt.TabIndex = 10
+        Me.ChtOdr4Opt.TabStop = False
+        Me.ChtOdr4Opt.Text = "매입"
+        '
+        'ChtOdr3Opt
+        '
+        Me.ChtOdr3Opt.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.ChtOdr3Opt.Location = New System.Drawing.Point(5, 3)
+        Me.ChtOdr3Opt.Name = "ChtOdr3Opt"
+        Me.ChtOdr3Opt.Size = New System.Drawing.Size(47, 16)
+        Me.ChtOdr3Opt.TabIndex = 8
+        Me.ChtOdr3Opt.TabStop = False
+        Me.ChtOdr3Opt.Text = "전체"
+        '
+        'InitColsCmd
+        '
+        Me.InitColsCmd.BackColor = System.Drawing.Color.Gray
+        Me.InitColsCmd.Location = New System.Drawing.Point(7, 31)
+        Me.InitColsCmd.Name = "InitColsCmd"
+        Me.InitColsCmd.Size = New System.Drawing.Size(18, 15)
+        Me.InitColsCmd.TabIndex = 108
+        Me.InitColsCmd.Text = "~"
+        '
+        'SetSeekCmd
+        '
+        Me.SetSeekCmd.BackColor = System.Drawing.Color.Silver
+        Me.SetSeekCmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.SetSeekCmd.Location = New System.Drawing.Point(42, 5)
+        Me.SetSeekCmd.Name = "SetSeekCmd"
+        Me.SetSeekCmd.Size = New System.Drawing.Size(28, 21)
+        Me.SetSeekCmd.TabIndex = 111
+        Me.SetSeekCmd.Text = "Key"
+        '
+        'GoNameCmd
+        '
+        Me.GoNameCmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoNameCmd.Location = New System.Drawing.Point(110, 7)
+        Me.GoNameCmd.Name = "GoNameCmd"
+        Me.GoNameCmd.Size = New System.Drawing.Size(19, 17)
+        Me.GoNameCmd.TabIndex = 118
+        Me.GoNameCmd.Text = "㉠"
+        '
+        'GoNameFme
+        '
+        Me.GoNameFme.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoNameFme.Controls.Add(Me.GoTo00Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo파Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo카Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo짜Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo아Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo사Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo바Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo라Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo다Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo까Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo하Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo타Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo차Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo자Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo싸Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo빠Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo마Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo따Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo나Cmd)
+        Me.GoNameFme.Controls.Add(Me.GoTo가Cmd)
+        Me.GoNameFme.Location = New System.Drawing.Point(174, 34)
+        Me.GoNameFme.Name = "GoNameFme"
+        Me.GoNameFme.Size = New System.Drawing.Size(42, 176)
+        Me.GoNameFme.Visible = False
+        '
+        'GoTo00Cmd
+        '
+        Me.GoTo00Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.GoTo00Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo00Cmd.Location = New System.Drawing.Point(3, 3)
+        Me.GoTo00Cmd.Name = "GoTo00Cmd"
+        Me.GoTo00Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo00Cmd.TabIndex = 138
+        Me.GoTo00Cmd.Text = "?"
+        '
+        'GoTo파Cmd
+        '
+        Me.GoTo파Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo파Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo파Cmd.Location = New System.Drawing.Point(3, 157)
+        Me.GoTo파Cmd.Name = "GoTo파Cmd"
+        Me.GoTo파Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo파Cmd.TabIndex = 137
+        Me.GoTo파Cmd.Text = "ㅍ"
+        '
+        'GoTo카Cmd
+        '
+        Me.GoTo카Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo카Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo카Cmd.Location = New System.Drawing.Point(3, 140)
+        Me.GoTo카Cmd.Name = "GoTo카Cmd"
+        Me.GoTo카Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo카Cmd.TabIndex = 136
+        Me.GoTo카Cmd.Text = "ㅋ"
+        '
+        'GoTo짜Cmd
+        '
+        Me.GoTo짜Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.GoTo짜Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo짜Cmd.Location = New System.Drawing.Point(3, 123)
+        Me.GoTo짜Cmd.Name = "GoTo짜Cmd"
+        Me.GoTo짜Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo짜Cmd.TabIndex = 135
+        Me.GoTo짜Cmd.Text = "ㅉ"
+        '
+        'GoTo아Cmd
+        '
+        Me.GoTo아Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo아Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo아Cmd.Location = New System.Drawing.Point(3, 106)
+        Me.GoTo아Cmd.Name = "GoTo아Cmd"
+        Me.GoTo아Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo아Cmd.TabIndex = 134
+        Me.GoTo아Cmd.Text = "ㅇ"
+        '
+        'GoTo사Cmd
+        '
+        Me.GoTo사Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo사Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo사Cmd.Location = New System.Drawing.Point(3, 89)
+        Me.GoTo사Cmd.Name = "GoTo사Cmd"
+        Me.GoTo사Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo사Cmd.TabIndex = 133
+        Me.GoTo사Cmd.Text = "ㅅ"
+        '
+        'GoTo바Cmd
+        '
+        Me.GoTo바Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo바Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo바Cmd.Location = New System.Drawing.Point(3, 72)
+        Me.GoTo바Cmd.Name = "GoTo바Cmd"
+        Me.GoTo바Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo바Cmd.TabIndex = 132
+        Me.GoTo바Cmd.Text = "ㅂ"
+        '
+        'GoTo라Cmd
+        '
+        Me.GoTo라Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo라Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo라Cmd.Location = New System.Drawing.Point(3, 54)
+        Me.GoTo라Cmd.Name = "GoTo라Cmd"
+        Me.GoTo라Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo라Cmd.TabIndex = 131
+        Me.GoTo라Cmd.Text = "ㄹ"
+        '
+        'GoTo다Cmd
+        '
+        Me.GoTo다Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo다Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo다Cmd.Location = New System.Drawing.Point(3, 37)
+        Me.GoTo다Cmd.Name = "GoTo다Cmd"
+        Me.GoTo다Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo다Cmd.TabIndex = 130
+        Me.GoTo다Cmd.Text = "ㄷ"
+        '
+        'GoTo까Cmd
+        '
+        Me.GoTo까Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.GoTo까Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo까Cmd.Location = New System.Drawing.Point(3, 20)
+        Me.GoTo까Cmd.Name = "GoTo까Cmd"
+        Me.GoTo까Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo까Cmd.TabIndex = 129
+        Me.GoTo까Cmd.Text = "ㄲ"
+        '
+        'GoTo하Cmd
+        '
+        Me.GoTo하Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo하Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo하Cmd.Location = New System.Drawing.Point(22, 157)
+        Me.GoTo하Cmd.Name = "GoTo하Cmd"
+        Me.GoTo하Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo하Cmd.TabIndex = 128
+        Me.GoTo하Cmd.Text = "ㅎ"
+        '
+        'GoTo타Cmd
+        '
+        Me.GoTo타Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo타Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo타Cmd.Location = New System.Drawing.Point(22, 140)
+        Me.GoTo타Cmd.Name = "GoTo타Cmd"
+        Me.GoTo타Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo타Cmd.TabIndex = 127
+        Me.GoTo타Cmd.Text = "ㅌ"
+        '
+        'GoTo차Cmd
+        '
+        Me.GoTo차Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo차Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo차Cmd.Location = New System.Drawing.Point(22, 123)
+        Me.GoTo차Cmd.Name = "GoTo차Cmd"
+        Me.GoTo차Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo차Cmd.TabIndex = 126
+        Me.GoTo차Cmd.Text = "ㅊ"
+        '
+        'GoTo자Cmd
+        '
+        Me.GoTo자Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo자Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo자Cmd.Location = New System.Drawing.Point(22, 106)
+        Me.GoTo자Cmd.Name = "GoTo자Cmd"
+        Me.GoTo자Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo자Cmd.TabIndex = 125
+        Me.GoTo자Cmd.Text = "ㅈ"
+        '
+        'GoTo싸Cmd
+        '
+        Me.GoTo싸Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.GoTo싸Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo싸Cmd.Location = New System.Drawing.Point(22, 89)
+        Me.GoTo싸Cmd.Name = "GoTo싸Cmd"
+        Me.GoTo싸Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo싸Cmd.TabIndex = 124
+        Me.GoTo싸Cmd.Text = "ㅆ"
+        '
+        'GoTo빠Cmd
+        '
+        Me.GoTo빠Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.GoTo빠Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo빠Cmd.Location = New System.Drawing.Point(22, 72)
+        Me.GoTo빠Cmd.Name = "GoTo빠Cmd"
+        Me.GoTo빠Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo빠Cmd.TabIndex = 123
+        Me.GoTo빠Cmd.Text = "ㅃ"
+        '
+        'GoTo마Cmd
+        '
+        Me.GoTo마Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo마Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo마Cmd.Location = New System.Drawing.Point(22, 54)
+        Me.GoTo마Cmd.Name = "GoTo마Cmd"
+        Me.GoTo마Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo마Cmd.TabIndex = 122
+        Me.GoTo마Cmd.Text = "ㅁ"
+        '
+        'GoTo따Cmd
+        '
+        Me.GoTo따Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.GoTo따Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo따Cmd.Location = New System.Drawing.Point(22, 37)
+        Me.GoTo따Cmd.Name = "GoTo따Cmd"
+        Me.GoTo따Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo따Cmd.TabIndex = 121
+        Me.GoTo따Cmd.Text = "ㄸ"
+        '
+        'GoTo나Cmd
+        '
+        Me.GoTo나Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo나Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo나Cmd.Location = New System.Drawing.Point(22, 20)
+        Me.GoTo나Cmd.Name = "GoTo나Cmd"
+        Me.GoTo나Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo나Cmd.TabIndex = 120
+        Me.GoTo나Cmd.Text = "ㄴ"
+        '
+        'GoTo가Cmd
+        '
+        Me.GoTo가Cmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GoTo가Cmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GoTo가Cmd.Location = New System.Drawing.Point(22, 3)
+        Me.GoTo가Cmd.Name = "GoTo가Cmd"
+        Me.GoTo가Cmd.Size = New System.Drawing.Size(17, 16)
+        Me.GoTo가Cmd.TabIndex = 119
+        Me.GoTo가Cmd.Text = "ㄱ"
+        '
+        'GotoDownCmd
+        '
+        Me.GotoDownCmd.Font = New System.Drawing.Font("굴림", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GotoDownCmd.Location = New System.Drawing.Point(65, 218)
+        Me.GotoDownCmd.Name = "GotoDownCmd"
+        Me.GotoDownCmd.Size = New System.Drawing.Size(20, 22)
+        Me.GotoDownCmd.TabIndex = 144
+        Me.GotoDownCmd.Text = "▷"
+        '
+        'GotoUpCmd
+        '
+        Me.GotoUpCmd.Font = New System.Drawing.Font("굴림", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GotoUpCmd.Location = New System.Drawing.Point(45, 218)
+        Me.GotoUpCmd.Name = "GotoUpCmd"
+        Me.GotoUpCmd.Size = New System.Drawing.Size(20, 22)
+        Me.GotoUpCmd.TabIndex = 143
+        Me.GotoUpCmd.Text = "◁"
+        '
+        'GotoEndCmd
+        '
+        Me.GotoEndCmd.Font = New System.Drawing.Font("굴림", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GotoEndCmd.Location = New System.Drawing.Point(105, 218)
+        Me.GotoEndCmd.Name = "GotoEndCmd"
+        Me.GotoEndCmd.Size = New System.Drawing.Size(20, 22)
+        Me.GotoEndCmd.TabIndex = 142
+        Me.GotoEndCmd.Text = "끝"
+        '
+        'GotoPgDnCmd
+        '
+        Me.GotoPgDnCmd.Font = New System.Drawing.Font("굴림", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GotoPgDnCmd.Location = New System.Drawing.Point(85, 218)
+        Me.GotoPgDnCmd.Name = "GotoPgDnCmd"
+        Me.GotoPgDnCmd.Size = New System.Drawing.Size(20, 22)
+        Me.GotoPgDnCmd.TabIndex = 141
+        Me.GotoPgDnCmd.Text = "▶"
+        '
+        'GotoPgUpCmd
+        '
+        Me.GotoPgUpCmd.Font = New System.Drawing.Font("굴림", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GotoPgUpCmd.Location = New System.Drawing.Point(25, 218)
+        Me.GotoPgUpCmd.Name = "GotoPgUpCmd"
+        Me.GotoPgUpCmd.Size = New System.Drawing.Size(20, 22)
+        Me.GotoPgUpCmd.TabIndex = 140
+        Me.GotoPgUpCmd.Text = "◀"
+        '
+        'GotoHomeCmd
+        '
+        Me.GotoHomeCmd.Font = New System.Drawing.Font("굴림", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.GotoHomeCmd.Location = New System.Drawing.Point(5, 218)
+        Me.GotoHomeCmd.Name = "GotoHomeCmd"
+        Me.GotoHomeCmd.Size = New System.Drawing.Size(20, 22)
+        Me.GotoHomeCmd.TabIndex = 139
+        Me.GotoHomeCmd.Text = "첨"
+        '
+        'ChtSeltCmd
+        '
+        Me.ChtSeltCmd.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.ChtSeltCmd.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.ChtSeltCmd.Location = New System.Drawing.Point(128, 221)
+        Me.ChtSeltCmd.Name = "ChtSeltCmd"
+        Me.ChtSeltCmd.Size = New System.Drawing.Size(17, 18)
+        Me.ChtSeltCmd.TabIndex = 148
+        Me.ChtSeltCmd.Text = "T"
+        '
+        'TrsHelpFrm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.AutoScroll = True
+        Me.ClientSize = New System.Drawing.Size(238, 245)
+        Me.Controls.Add(Me.ChtSeltCmd)
+        Me.Controls.Add(Me.GotoDownCmd)
+        Me.Controls.Add(Me.GotoUpCmd)
+        Me.Controls.Add(Me.GotoEndCmd)
+        Me.Controls.Add(Me.GotoPgDnCmd)
+        Me.Controls.Add(Me.GotoPgUpCmd)
+        Me.Controls.Add(Me.GotoHomeCmd)
+        Me.Controls.Add(Me.GoNameFme)
+        Me.Controls.Add(Me.GoNameCmd)
+        Me.Controls.Add(Me.SetSeekCmd)
+        Me.Controls.Add(Me.InitColsCmd)
+        Me.Controls.Add(Me.TrsIOFme)
+        Me.Controls.Add(Me.DataGrid1)
+        Me.Controls.Add(Me.SetSeekTxt)
+        Me.Controls.Add(Me.ChtEnterCmd)
+        Me.Controls.Add(Me.ChtExitCmd)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.ChtListCmd)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "TrsHelpFrm"
+        Me.Text = "거래 코드 조회"
+        Me.Panel1.ResumeLayout(False)
+        Me.TrsIOFme.ResumeLayout(False)
+        Me.GoNameFme.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents DataGrid1 As System.Windows.Forms.DataGrid
+    Friend WithEvents SetSeekTxt As System.Windows.Forms.TextBox
+    Friend WithEvents ChtEnterCmd As System.Windows.Forms.Button
+    Friend WithEvents ChtExitCmd As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ChtOdr2Opt As System.Windows.Forms.RadioButton
+    Friend WithEvents ChtOdr1Opt As System.Windows.Forms.RadioButton
+    Friend WithEvents ChtListCmd As System.Windows.Forms.Button
+    Friend WithEvents TrsIOFme As System.Windows.Forms.Panel
+    Friend WithEvents ChtOdr4Opt As System.Windows.Forms.RadioButton
+    Friend WithEvents ChtOdr3Opt As System.Windows.Forms.RadioButton
+    Friend WithEvents ChtOdr5Opt As System.Windows.Forms.RadioButton
+    Friend WithEvents InitColsCmd As System.Windows.Forms.Button
+    Friend WithEvents SetSeekCmd As System.Windows.Forms.Button
+    Friend WithEvents GoNameCmd As System.Windows.Forms.Button
+    Friend WithEvents GoNameFme As System.Windows.Forms.Panel
+    Friend WithEvents GoTo00Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo파Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo카Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo짜Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo아Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo사Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo바Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo라Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo다Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo까Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo하Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo타Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo차Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo자Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo싸Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo빠Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo마Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo따Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo나Cmd As System.Windows.Forms.Button
+    Friend WithEvents GoTo가Cmd As System.Windows.Forms.Button
+    Friend WithEvents GotoDownCmd As System.Windows.Forms.Button
+    Friend WithEvents GotoUpCmd As System.Windows.Forms.Button
+    Friend WithEvents GotoEndCmd As System.Windows.Forms.Button
+    Friend WithEvents GotoPgDnCmd As System.Windows.Forms.Button
+    Friend WithEvents GotoPgUpCmd As System.Windows.Forms.Button
+    Friend WithEvents GotoHomeCmd As System.Windows.Forms.Button
+    Friend WithEvents ChtSeltCmd As System.Windows.Forms.Button
+End Class
