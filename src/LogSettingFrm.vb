@@ -190,7 +190,7 @@ Public Class LogSettingFrm
         ' Pattern for every field button: the on-screen keyboard opens only if GiRunKeyBoard shows
         ' none is running. Otherwise the flag is forced to 0 so the field keeps its text. The
         ' keyboard result is copied back only when GiKeyBoardFlg is 1.
-        GsKeyBoardStr = Trim(PcServerTxt.Text)
+        GsKeyBoardStr = Strings.Trim(PcServerTxt.Text)
 
         If GiRunKeyBoard = 0 Then
             GiRunKeyBoard = 1
@@ -249,7 +249,7 @@ Public Class LogSettingFrm
     Private Sub PcDbCmd_Click(ByVal sender As System.Object, _
                               ByVal e As System.EventArgs) Handles PcDbCmd.Click
 
-        GsKeyBoardStr = Trim(PcDbTxt.Text)
+        GsKeyBoardStr = Strings.Trim(PcDbTxt.Text)
 
         If GiRunKeyBoard = 0 Then
             GiRunKeyBoard = 1
@@ -306,7 +306,7 @@ Public Class LogSettingFrm
     Private Sub PcIDCmd_Click(ByVal sender As System.Object, _
                               ByVal e As System.EventArgs) Handles PcIDCmd.Click
 
-        GsKeyBoardStr = Trim(PcIDTxt.Text)
+        GsKeyBoardStr = Strings.Trim(PcIDTxt.Text)
 
         If GiRunKeyBoard = 0 Then
             GiRunKeyBoard = 1
@@ -422,7 +422,7 @@ Public Class LogSettingFrm
     Private Sub PcPortCmd_Click(ByVal sender As System.Object, _
                                 ByVal e As System.EventArgs) Handles PcPortCmd.Click
 
-        GsKeyBoardStr = Trim(PcPortTxt.Text)
+        GsKeyBoardStr = Strings.Trim(PcPortTxt.Text)
 
         If GiRunKeyBoard = 0 Then
             GiRunKeyBoard = 1
@@ -479,7 +479,7 @@ Public Class LogSettingFrm
     Private Sub LogDbCmd_Click(ByVal sender As System.Object, _
                                ByVal e As System.EventArgs) Handles LogDbCmd.Click
 
-        GsKeyBoardStr = Trim(LogDbTxt.Text)
+        GsKeyBoardStr = Strings.Trim(LogDbTxt.Text)
 
         If GiRunKeyBoard = 0 Then
             GiRunKeyBoard = 1
@@ -594,7 +594,7 @@ Public Class LogSettingFrm
     Private Sub LogDirCmd_Click(ByVal sender As System.Object, _
                                 ByVal e As System.EventArgs) Handles LogDirCmd.Click
 
-        GsKeyBoardStr = Trim(LogDirTxt.Text)
+        GsKeyBoardStr = Strings.Trim(LogDirTxt.Text)
 
         If GiRunKeyBoard = 0 Then
             GiRunKeyBoard = 1
@@ -652,7 +652,7 @@ Public Class LogSettingFrm
     Private Sub PdaNoCmd_Click(ByVal sender As System.Object, _
                                ByVal e As System.EventArgs) Handles PdaNoCmd.Click
 
-        GsKeyBoardStr = Trim(PdaNoTxt.Text)
+        GsKeyBoardStr = Strings.Trim(PdaNoTxt.Text)
 
         If GiRunKeyBoard = 0 Then
             GiRunKeyBoard = 1
@@ -711,7 +711,7 @@ Public Class LogSettingFrm
     Private Sub PdaDbNoCmd_Click(ByVal sender As System.Object, _
                                  ByVal e As System.EventArgs) Handles PdaDbNoCmd.Click
 
-        GsKeyBoardStr = Trim(PdaDbNoTxt.Text)
+        GsKeyBoardStr = Strings.Trim(PdaDbNoTxt.Text)
 
         If GiRunKeyBoard = 0 Then
             GiRunKeyBoard = 1
@@ -788,7 +788,7 @@ Public Class LogSettingFrm
     Private Sub LogBigoCmd_Click(ByVal sender As System.Object, _
                                  ByVal e As System.EventArgs) Handles LogBigoCmd.Click
 
-        GsKeyBoardStr = Trim(LogBigoTxt.Text)
+        GsKeyBoardStr = Strings.Trim(LogBigoTxt.Text)
 
         If GiRunKeyBoard = 0 Then
             GiRunKeyBoard = 1

@@ -34,12 +34,12 @@ Partial Public Class MchChitFrm
 
         sSmgs = ""
 
-        If GcMctPsnKey = 0 Then
+        If Mip.GcMctPsnKey = 0 Then
             MsgBox("* 매출자를 입력 하세요 !")
             ChtPsnNoTxt.Focus()
             Exit Sub
         End If
-        If GcMctTrsKey = 0 Then
+        If Mip.GcMctTrsKey = 0 Then
             MsgBox("* 매출처를 입력 하세요 !")
             ChtTrsNoTxt.Focus()
             Exit Sub
@@ -362,8 +362,8 @@ Partial Public Class MchChitFrm
         foPsnNo = GoStrToInteger6(ChtPsnNoTxt.Text)
         ' GsCdeName and GiCdeSangcha are read straight after this lookup, because they are only
         ' meaningful for the key it just returned. An unknown number resets foPsnNo to 0.
-        GcMctPsnKey = GcPSnoToPSkey(foPsnNo)
-        If GcMctPsnKey <> 0 Then
+        Mip.GcMctPsnKey = GcPSnoToPSkey(foPsnNo)
+        If Mip.GcMctPsnKey <> 0 Then
             fsPsnName = GsCdeName
             fiPsnSangcha = GiCdeSangcha
         Else
@@ -421,7 +421,7 @@ Partial Public Class MchChitFrm
     Private Sub ftTrsHelpRtn(ByVal sStr As String)
 
         GiTrsHelpSel = 2
-        GcTrsHelpPsn = GcMctPsnKey
+        GcTrsHelpPsn = Mip.GcMctPsnKey
         ' GiTrsHelpPsn is 1 only when ChtPsnTrsChk is checked. The current salesperson key is
         ' passed either way.
         GiTrsHelpPsn = 1
@@ -564,11 +564,11 @@ Partial Public Class MchChitFrm
         ' When the resolved key equals the one already loaded, nothing is redisplayed. Repeated
         ' LostFocus events therefore do not re-query the balance or the slip count, and typed text
         ' is not reformatted.
-        If GcMctTrsKey = lp Then
+        If Mip.GcMctTrsKey = lp Then
             Exit Sub
         End If
-        GcMctTrsKey = lp
-        If GcMctTrsKey <> 0 Then
+        Mip.GcMctTrsKey = lp
+        If Mip.GcMctTrsKey <> 0 Then
             ' These globals belong to the GcTSnoToTSkey call above and must be copied before any
             ' other lookup runs. An unknown customer falls back to fiTrsIO 1.
             fsTrsName = GsCdeName
@@ -606,11 +606,11 @@ Partial Public Class MchChitFrm
             Exit Sub
         End If
 
-        If GcMctTrsKey <> 0 Then
+        If Mip.GcMctTrsKey <> 0 Then
             If ChtMsu0Opt.Checked = True Then
                 ' GcGetMchChit fills GcChtYmiji and GcChtNmiji, which are shown as the carried and
                 ' base balances. ChtMsu0Opt unchecked zeroes them all instead.
-                lc = GcGetMchChit(GcMctTrsKey, GsDate8(fiYear, fiMon, fiDay, 0, 0), GoMctChtNo, 1)
+                lc = GcGetMchChit(Mip.GcMctTrsKey, GsDate8(fiYear, fiMon, fiDay, 0, 0), Mip.GoMctChtNo, 1)
                 ChtCarryTxt.Text = GsCurToString140(GcChtYmiji, 0)
                 fcChtNmiji = GcChtNmiji
                 ftDisplayTrsMisuSub()
@@ -626,7 +626,7 @@ Partial Public Class MchChitFrm
             End If
             ' The current slip number is passed in, and it is 0 for an unsaved slip. A zero count
             ' shows the "w" label instead of a number.
-            lp = GoGetTrsMchChitCount(Val(ChtNoTxt.Text), GcMctTrsKey, GsDate8(fiYear, fiMon, fiDay, 0, 0))
+            lp = GoGetTrsMchChitCount(Val(ChtNoTxt.Text), Mip.GcMctTrsKey, GsDate8(fiYear, fiMon, fiDay, 0, 0))
             If lp = 0 Then
                 TrsWnjgCmd.Text = "w"
             Else
@@ -655,7 +655,7 @@ Partial Public Class MchChitFrm
             ' The current balance is fcChtNmiji plus GcMctHab, less GcMctDc and GcMctJikup. For
             ' example, 100000 + 30000 - 2000 - 50000 gives 78000. The GcMct values must already be
             ' computed when this runs.
-            lm = fcChtNmiji + GcMctHab - GcMctDc - GcMctJikup
+            lm = fcChtNmiji + Mip.GcMctHab - Mip.GcMctDc - Mip.GcMctJikup
             ChtNowTxt.Text = GsCurToString140(lm, 0)
         End If
 
@@ -780,9 +780,9 @@ Partial Public Class MchChitFrm
     Private Sub ftDisplayBnkName()
 
         foBnkNo = GoStrToInteger6(ChtBnkNoTxt.Text)
-        GcMctBankKey = GcESnoToESkey(foBnkNo, 107)
+        Mip.GcMctBankKey = GcESnoToESkey(foBnkNo, 107)
 
-        If GcMctBankKey <> 0 Then
+        If Mip.GcMctBankKey <> 0 Then
             fsBnkName = GsCdeName
         Else
             foBnkNo = 0

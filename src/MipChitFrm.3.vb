@@ -50,7 +50,7 @@ Partial Public Class MipChitFrm
             Call GtMouseWait(0)	   'Mouse Wait
             ' No slip was read for that number, so this switches to new-slip entry with the
             ' default buyer and warehouse.
-            If GoMctChtNo = 0 Then
+            If Mip.GoMctChtNo = 0 Then
                 fiChitInput = 1
                 Call ftChtButtonSets()
                 Call ftChtSetPsnBank()
@@ -349,13 +349,13 @@ Partial Public Class MipChitFrm
 
 		' Checked in this order: buyer, then supplier, then warehouse. The warehouse is required
 		' only when the MipBankSet registry value is 1.
-		If GcMctPsnKey = 0 Then
+		If Mip.GcMctPsnKey = 0 Then
 			MsgBox("* 매입자를 입력 하세요 !")
 			ChtPsnNoTxt.Focus()
-		ElseIf GcMctTrsKey = 0 Then
+		ElseIf Mip.GcMctTrsKey = 0 Then
 			MsgBox("* 매입처를 입력 하세요 !")
             ChtTrsNoTxt.Focus()
-        ElseIf GcMctBankKey = 0 And GiGetRegistry("MipBankSet", 0) = 1 Then
+        ElseIf Mip.GcMctBankKey = 0 And GiGetRegistry("MipBankSet", 0) = 1 Then
             MsgBox("* 창고를 입력 하세요 !")
 			ChtBnkNoTxt.Focus()
 		Else

@@ -39,11 +39,11 @@ Partial Public Class MipChitFrm
     End Sub
 
     Private Sub ftChtDcTxtLostFocus(Optional ByVal iSel As Integer = 0)
-        GcMctDc = GcStrToIntCurrency(ChtDcTxt.Text)         '할인
+        Mip.GcMctDc = GcStrToIntCurrency(ChtDcTxt.Text)         '할인
         ' The amount owed is whatever the total leaves after payment and discount. For example, a
         ' total of 100000, 60000 paid and 5000 discount leaves 35000 owed. There is no floor, so
         ' payment plus discount above the total gives a negative amount owed.
-        GcMctMiji = GcMctHab - GcMctJikup - GcMctDc         '미수
+        Mip.GcMctMiji = Mip.GcMctHab - Mip.GcMctJikup - Mip.GcMctDc         '미수
         ftDisplayGumRtn()
     End Sub
 
@@ -57,9 +57,9 @@ Partial Public Class MipChitFrm
     ''' plus discount plus amount owed.
     ''' </summary>
     Private Sub ftChtSugumTotalRtn()
-        GcMctMiji = 0                               '미수
-        GcMctJikup = GcMctHab                       '직급
-        GcMctDc = 0                                 '할인
+        Mip.GcMctMiji = 0                               '미수
+        Mip.GcMctJikup = Mip.GcMctHab                       '직급
+        Mip.GcMctDc = 0                                 '할인
         ftDisplayGumRtn()
         ChtSugumTxt.Focus()
     End Sub
@@ -72,9 +72,9 @@ Partial Public Class MipChitFrm
     ''' Puts the whole total back as owed, with no payment and no discount.
     ''' </summary>
     Private Sub ftChtSugumClearRtn()
-        GcMctMiji = GcMctHab                        '미수
-        GcMctJikup = 0                              '직급
-        GcMctDc = 0                                 '할인
+        Mip.GcMctMiji = Mip.GcMctHab                        '미수
+        Mip.GcMctJikup = 0                              '직급
+        Mip.GcMctDc = 0                                 '할인
         ftDisplayGumRtn()
         ChtSugumTxt.Focus()
 
@@ -131,7 +131,7 @@ Partial Public Class MipChitFrm
     End Sub
 
     Private Sub ftChtBigoTxtLostFocus(Optional ByVal iSel As Integer = 0)
-        GsMctBigo1 = GsGetStringTrim(ChtBigoTxt.Text, 30)
+        Mip.GsMctBigo1 = GsGetStringTrim(ChtBigoTxt.Text, 30)
     End Sub
 
 
@@ -341,7 +341,7 @@ Partial Public Class MipChitFrm
     ''' </summary>
     Private Sub ftDisplayMipChit()
 
-        If GiMctSss1 = 1 Then
+        If Mip.GiMctSss1 = 1 Then
             ChtNoLockLbl.Visible = False
         Else
             ChtNoLockLbl.Visible = True
@@ -356,7 +356,7 @@ Partial Public Class MipChitFrm
         ChtTrsPsnTxt.Text = fsTrsPsn
         ChtBnkNoTxt.Text = GsCstr(foBnkNo, 1)
         ChtBnkNameTxt.Text = fsBnkName
-        ChtBigoTxt.Text = GsMctBigo1
+        ChtBigoTxt.Text = Mip.GsMctBigo1
         ftDisplayTrsMisu()
 
         ftDisplayDamCheck()
@@ -382,10 +382,10 @@ Partial Public Class MipChitFrm
     ''' formatted values.
     ''' </summary>
     Private Sub ftDisplayGumRtn()
-        ChtHabTxt.Text = GsCurToString140(GcMctHab, 1)
-        ChtOisangTxt.Text = GsCurToString140(GcMctMiji, 1)
-        ChtSugumTxt.Text = GsCurToString140(GcMctJikup, 1)
-        ChtDcTxt.Text = GsCurToString140(GcMctDc, 1)
+        ChtHabTxt.Text = GsCurToString140(Mip.GcMctHab, 1)
+        ChtOisangTxt.Text = GsCurToString140(Mip.GcMctMiji, 1)
+        ChtSugumTxt.Text = GsCurToString140(Mip.GcMctJikup, 1)
+        ChtDcTxt.Text = GsCurToString140(Mip.GcMctDc, 1)
 
     End Sub
 
@@ -490,71 +490,71 @@ Partial Public Class MipChitFrm
         ' and the Gcd/Tps read arrays that are copied below.
         Call GtReadMipChit(fiYear, fiMon, fiDay, CLng(Val(ChtNoTxt.Text)), 0)
 
-        GiMctYear = MctRead.GiMctYear
-        GiMctMon = MctRead.GiMctMon
-        GiMctDay = MctRead.GiMctDay
-        GsMctDate = MctRead.GsMctDate
-        GiMctIO = MctRead.GiMctIO
-        GoMctChtNo = MctRead.GoMctChtNo
+        Mip.GiMctYear = MctRead.GiMctYear
+        Mip.GiMctMon = MctRead.GiMctMon
+        Mip.GiMctDay = MctRead.GiMctDay
+        Mip.GsMctDate = MctRead.GsMctDate
+        Mip.GiMctIO = MctRead.GiMctIO
+        Mip.GoMctChtNo = MctRead.GoMctChtNo
 
-        GiMctGubun = MctRead.GiMctGubun
-        GiMctTax = MctRead.GiMctTax
-        GiMctCarBank = MctRead.GiMctCarBank
+        Mip.GiMctGubun = MctRead.GiMctGubun
+        Mip.GiMctTax = MctRead.GiMctTax
+        Mip.GiMctCarBank = MctRead.GiMctCarBank
 
-        GcMctPsnKey = MctRead.GcMctPsnKey
-        GcMctTrsKey = MctRead.GcMctTrsKey
-        GcMctBankKey = MctRead.GcMctBankKey
+        Mip.GcMctPsnKey = MctRead.GcMctPsnKey
+        Mip.GcMctTrsKey = MctRead.GcMctTrsKey
+        Mip.GcMctBankKey = MctRead.GcMctBankKey
 
-        GcMctHab = MctRead.GcMctHab
-        GcMctGum = MctRead.GcMctGum
-        GcMctBuga = MctRead.GcMctBuga
-        GcMctNtx = MctRead.GcMctNtx
-        GcMctZtax = MctRead.GcMctZtax
-        GcMctDc = MctRead.GcMctDc
-        GcMctJikup = MctRead.GcMctJikup
-        GcMctMiji = MctRead.GcMctMiji
-        GcMctBanpum = MctRead.GcMctBanpum
-        GcMctPason = MctRead.GcMctPason
-        GcMctIik = MctRead.GcMctIik
-        GcMctIrt1 = MctRead.GcMctIrt1
-        GcMctIrt2 = MctRead.GcMctIrt2
-        GcMctChaek = MctRead.GcMctChaek
-        GcMctUnban = MctRead.GcMctUnban
-        GcMctSangha = MctRead.GcMctSangha
-        GcMctBillKey = MctRead.GcMctBillKey
-        GcMctBill = MctRead.GcMctBill
-        GsMctJikupdt = MctRead.GsMctJikupdt
+        Mip.GcMctHab = MctRead.GcMctHab
+        Mip.GcMctGum = MctRead.GcMctGum
+        Mip.GcMctBuga = MctRead.GcMctBuga
+        Mip.GcMctNtx = MctRead.GcMctNtx
+        Mip.GcMctZtax = MctRead.GcMctZtax
+        Mip.GcMctDc = MctRead.GcMctDc
+        Mip.GcMctJikup = MctRead.GcMctJikup
+        Mip.GcMctMiji = MctRead.GcMctMiji
+        Mip.GcMctBanpum = MctRead.GcMctBanpum
+        Mip.GcMctPason = MctRead.GcMctPason
+        Mip.GcMctIik = MctRead.GcMctIik
+        Mip.GcMctIrt1 = MctRead.GcMctIrt1
+        Mip.GcMctIrt2 = MctRead.GcMctIrt2
+        Mip.GcMctChaek = MctRead.GcMctChaek
+        Mip.GcMctUnban = MctRead.GcMctUnban
+        Mip.GcMctSangha = MctRead.GcMctSangha
+        Mip.GcMctBillKey = MctRead.GcMctBillKey
+        Mip.GcMctBill = MctRead.GcMctBill
+        Mip.GsMctJikupdt = MctRead.GsMctJikupdt
 
-        GsMctBigo1 = MctRead.GsMctBigo1
-        GsMctBigo2 = MctRead.GsMctBigo2
-        GsMctWrtDate = MctRead.GsMctWrtDate
-        GsMctWrtTime = MctRead.GsMctWrtTime
+        Mip.GsMctBigo1 = MctRead.GsMctBigo1
+        Mip.GsMctBigo2 = MctRead.GsMctBigo2
+        Mip.GsMctWrtDate = MctRead.GsMctWrtDate
+        Mip.GsMctWrtTime = MctRead.GsMctWrtTime
 
-        GiMctSss1 = MctRead.GiMctSss1
-        GiMctSss2 = MctRead.GiMctSss2
-        GiMctSss3 = MctRead.GiMctSss3
-        GiMctSss4 = MctRead.GiMctSss4
-        GiMctSss5 = MctRead.GiMctSss5
-        GiMctSss6 = MctRead.GiMctSss6
-        GiMctSss7 = MctRead.GiMctSss7
-        GiMctSss8 = MctRead.GiMctSss8
-        GiMctSss9 = MctRead.GiMctSss9
-        GiMctSss10 = MctRead.GiMctSss10
+        Mip.GiMctSss1 = MctRead.GiMctSss1
+        Mip.GiMctSss2 = MctRead.GiMctSss2
+        Mip.GiMctSss3 = MctRead.GiMctSss3
+        Mip.GiMctSss4 = MctRead.GiMctSss4
+        Mip.GiMctSss5 = MctRead.GiMctSss5
+        Mip.GiMctSss6 = MctRead.GiMctSss6
+        Mip.GiMctSss7 = MctRead.GiMctSss7
+        Mip.GiMctSss8 = MctRead.GiMctSss8
+        Mip.GiMctSss9 = MctRead.GiMctSss9
+        Mip.GiMctSss10 = MctRead.GiMctSss10
 
         ' Each name is read from GsCdeName right after its own lookup, before the next lookup is
         ' made.
-        foPsnNo = GcPSkeyToPSno(GcMctPsnKey)
+        foPsnNo = GcPSkeyToPSno(Mip.GcMctPsnKey)
         If foPsnNo <> 0 Then
             fsPsnName = GsCdeName
         End If
-        foTrsNo = GcTSkeyToTSno(GcMctTrsKey)
+        foTrsNo = GcTSkeyToTSno(Mip.GcMctTrsKey)
         If foTrsNo <> 0 Then
             fsTrsName = GsCdeName
             fsTrsPsn = GsCdePsn
             fiTrsIO = GiTrsIO
             foTrsDam = GcCdeDamNo
         End If
-        foBnkNo = GcESkeyToESno(GcMctBankKey, 107)
+        foBnkNo = GcESkeyToESno(Mip.GcMctBankKey, 107)
         If foBnkNo <> 0 Then
             fsBnkName = GsCdeName
         End If

@@ -118,7 +118,7 @@ Partial Public Class MipChitFrm
                  " Where   TpsTrsKey=@TrsKey" & _
                  "    And   TpsGdsKey=@GdsKey "
                 .Parameters.Clear()
-                .Parameters.AddWithValue("@TrsKey", GcMctTrsKey)
+                .Parameters.AddWithValue("@TrsKey", Mip.GcMctTrsKey)
                 .Parameters.AddWithValue("@GdsKey", fcMcgGdsKey)
                 MyReader = GAdoCmd.ExecuteReader()
 
@@ -148,7 +148,7 @@ Partial Public Class MipChitFrm
                  " Where   LmiTrsKey=@TrsKey" & _
                  "    And   LmiKey=@GdsKey "
                 .Parameters.Clear()
-                .Parameters.AddWithValue("@TrsKey", GcMctTrsKey)
+                .Parameters.AddWithValue("@TrsKey", Mip.GcMctTrsKey)
                 .Parameters.AddWithValue("@GdsKey", fcMcgGdsKey)
                 MyReader = GAdoCmd.ExecuteReader()
 
@@ -282,7 +282,7 @@ Partial Public Class MipChitFrm
 
         ' Without both a supplier and a product there is nothing to look up, and the history slots
         ' are left as they are.
-        If GcMctTrsKey = 0 Then Exit Sub
+        If Mip.GcMctTrsKey = 0 Then Exit Sub
         If fcMcgGdsKey = 0 Then Exit Sub '2007-03-08
 
         With GAdoCmd   '2007-04-15
@@ -310,9 +310,9 @@ Partial Public Class MipChitFrm
              "    And   McgGdsKey=@GdsKey2" & _
              "  Order By McgYear Desc, McgMon Desc, McgDay Desc, McgChtNo Desc, McgSeq Desc " '날자-전표번호-순서(키높은순)
             .Parameters.Clear()
-            .Parameters.AddWithValue("@TrsKey1", GcMctTrsKey)
+            .Parameters.AddWithValue("@TrsKey1", Mip.GcMctTrsKey)
             .Parameters.AddWithValue("@GdsKey1", fcMcgGdsKey)
-            .Parameters.AddWithValue("@TrsKey2", GcMctTrsKey)
+            .Parameters.AddWithValue("@TrsKey2", Mip.GcMctTrsKey)
             .Parameters.AddWithValue("@GdsKey2", fcMcgGdsKey)
             MyReader = GAdoCmd.ExecuteReader()
 
