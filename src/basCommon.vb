@@ -226,6 +226,7 @@ Module basCommon
     ' 키보드 전역변수.
     Public GiKeyBoardFlg As Integer
     Public GsKeyBoardStr As String
+    Public GsKeyString As String            ' 키보드 입력키 (조합전).
 
     ' 계산기 전역변수.
     Public GiCalculateFlg As Integer

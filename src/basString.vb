@@ -584,4 +584,69 @@ Module basString
 
     End Function
 
+    '
+    ' 한글 조합 자료 (두벌식, 유니코드 순서) : GtReadHangulData 에서 채운다.
+    '
+    '--------------------------------------------------------------------------------
+    Private GsHanCho As String      ' 초성 19
+    Private GsHanJung As String     ' 중성 21
+    Private GsHanJong As String     ' 종성 27 (받침없음 제외)
+    Private GsHanHap As String      ' 겹모음, 겹받침 : 앞자 + 뒷자 + 합친자
+
+    Public Sub GtReadHangulData()
+        GsHanCho = "ㄱㄲㄴㄷㄸㄹㅁㅂㅃㅅㅆㅇㅈㅉㅊㅋㅌㅍㅎ"
+        GsHanJung = "ㅏㅐㅑㅒㅓㅔㅕㅖㅗㅘㅙㅚㅛㅜㅝㅞㅟㅠㅡㅢㅣ"
+        GsHanJong = "ㄱㄲㄳㄴㄵㄶㄷㄹㄺㄻㄼㄽㄾㄿㅀㅁㅂㅄㅅㅆㅇㅈㅊㅋㅌㅍㅎ"
+        GsHanHap = "ㅗㅏㅘ ㅗㅐㅙ ㅗㅣㅚ ㅜㅓㅝ ㅜㅔㅞ ㅜㅣㅟ ㅡㅣㅢ ㄱㅅㄳ ㄴㅈㄵ ㄴㅎㄶ ㄹㄱㄺ ㄹㅁㄻ ㄹㅂㄼ ㄹㅅㄽ ㄹㅌㄾ ㄹㅍㄿ ㄹㅎㅀ ㅂㅅㅄ "
+    End Sub
+
+    '
+    ' 키보드 입력키(GsKeyString)를 한글로 조합 (자모 이외의 글자는 그대로)
+    '
+    '--------------------------------------------------------------------------------
+    Public Function GsConvertKeyToHan() As String
+        Dim sRet As String = "", sL As String = "", sV As String = "", sT As String = ""
+        Dim sC As String, i As Integer, iP As Integer
+        For i = 1 To Len(GsKeyString)
+            sC = Mid(GsKeyString, i, 1)
+            If InStr(GsHanJung, sC) > 0 Then                            ' 모음
+                iP = InStr(GsHanHap, sV & sC)
+                If sT <> "" Then                                        ' 받침은 다음 글자 초성으로
+                    iP = InStr(GsHanHap, sT & " ")
+                    If iP > 0 Then                                      ' 겹받침은 나눈다
+                        sT = Mid(GsHanHap, iP - 2, 1) : sC = Mid(GsHanHap, iP - 1, 1) & sC
+                    Else
+                        sC = sT & sC : sT = ""
+                    End If
+                    sRet = sRet & GsHanJoin(sL, sV, sT) : sL = Left(sC, 1) : sV = Mid(sC, 2) : sT = ""
+                ElseIf sV <> "" And iP > 0 Then                         ' 겹모음
+                    sV = Mid(GsHanHap, iP + 2, 1)
+                ElseIf sL <> "" And sV = "" Then
+                    sV = sC
+                Else
+                    sRet = sRet & GsHanJoin(sL, sV, sT) : sL = "" : sV = sC
+                End If
+            ElseIf InStr(GsHanCho, sC) > 0 Then                         ' 자음
+                iP = InStr(GsHanHap, sT & sC)
+                If sV <> "" And sL <> "" And sT = "" And InStr(GsHanJong, sC) > 0 Then
+                    sT = sC                                             ' 받침 (ㄸ ㅃ ㅉ 는 초성만)
+                ElseIf sT <> "" And iP > 0 Then                         ' 겹받침
+                    sT = Mid(GsHanHap, iP + 2, 1)
+                Else
+                    sRet = sRet & GsHanJoin(sL, sV, sT) : sL = sC : sV = "" : sT = ""
+                End If
+            Else                                                        ' 숫자, 영문, 기호, 완성된 글자
+                sRet = sRet & GsHanJoin(sL, sV, sT) & sC : sL = "" : sV = "" : sT = ""
+            End If
+        Next
+        GsConvertKeyToHan = sRet & GsHanJoin(sL, sV, sT)
+    End Function
+
+    ' 초성 + 중성 (+ 종성) 을 한 글자로 (받침없음은 0), 짝이 없는 자모는 그대로
+    Private Function GsHanJoin(ByVal sL As String, ByVal sV As String, ByVal sT As String) As String
+        GsHanJoin = sL & sV
+        If sL = "" Or sV = "" Then Exit Function
+        GsHanJoin = ChrW(&HAC00 + ((InStr(GsHanCho, sL) - 1) * 21 + InStr(GsHanJung, sV) - 1) * 28 + InStr(" " & GsHanJong, sT) - 1)
+    End Function
+
 End Module
