@@ -212,4 +212,137 @@ Partial Public Class PdaRecvFrm
         Loop
 
     End Sub
+
+    ''' <summary>
+    ''' Replaces this device's ExtChit rows for one year, month and kind with the server's rows.
+    ''' iSel = 1 selects EctIO = 1; any other value selects EctIO &gt; 1, as gtRecvExtChitSub does.
+    ''' </summary>
+    Private Sub ftRecvExtChitSub(ByVal iYear As Integer, ByVal iMon As Integer, ByVal iSel As Integer)
+        SAdoCmd.CommandText = " Select  EctYear, EctMon, EctIO, EctDay, " _
+                 & "         EctDate, EctChtNo, EctSangHa, " _
+                 & "         EctPsnKey, EctTrsKey, EctBankKey, EctBank2Key, " _
+                 & "         EctBigo1, EctBigo2, EctWrtDate, EctWrtTime, " _
+                 & "         EctSss1, EctSss2, EctSss3, EctSss4, EctSss5, " _
+                 & "         EctSss6, EctSss7, EctSss8, EctSss9, EctSss10 " _
+                 & " from    ExtChit" & IIf(fiWelderixMultiTable = 1, GsYyMm(iYear, iMon), "") & " " _
+                 & " Where   EctYear=" & iYear & " " _
+                 & "   And   EctMon=" & iMon & " " _
+                 & "   And   " & IIf(iSel = 1, "EctIO=1", "EctIO>1") & " " _
+                 & " Order by EctYear, EctMon, EctIO, EctDay, EctChtNo "
+        Dim SRdr As System.Data.SqlClient.SqlDataReader = SAdoCmd.ExecuteReader
+        Dim iCnt As Long
+
+        GAdoCmd.CommandText = " Delete from ExtChit Where EctYear=@EctYear And EctMon=@EctMon And " & IIf(iSel = 1, "EctIO=1", "EctIO>1")
+        GAdoCmd.Parameters.Clear()
+        GAdoCmd.Parameters.AddWithValue("@EctYear", iYear)
+        GAdoCmd.Parameters.AddWithValue("@EctMon", iMon)
+        iCnt = GAdoCmd.ExecuteNonQuery
+        GAdoCmd.Parameters.Clear()
+
+        GAdoCmd.CommandText = " Insert  into ExtChit " _
+                 & "         ( " _
+                 & "          EctYear, EctMon, EctIO, EctDay, " _
+                 & "          EctDate, EctChtNo, EctSangHa, " _
+                 & "          EctPsnKey, EctTrsKey, EctBankKey, EctBank2Key, " _
+                 & "          EctBigo1, EctBigo2, EctWrtDate, EctWrtTime, " _
+                 & "          EctSss1, EctSss2, EctSss3, EctSss4, EctSss5, " _
+                 & "          EctSss6, EctSss7, EctSss8, EctSss9, EctSss10 " _
+                 & "         ) " _
+                 & " Values " _
+                 & " ( " _
+                 & "          @EctYear, @EctMon, @EctIO, @EctDay, " _
+                 & "          @EctDate, @EctChtNo, @EctSangHa, " _
+                 & "          @EctPsnKey, @EctTrsKey, @EctBankKey, @EctBank2Key, " _
+                 & "          @EctBigo1, @EctBigo2, @EctWrtDate, @EctWrtTime, " _
+                 & "          @EctSss1, @EctSss2, @EctSss3, @EctSss4, @EctSss5, " _
+                 & "          @EctSss6, @EctSss7, @EctSss8, @EctSss9, @EctSss10 " _
+                 & "         ) "
+        Do While SRdr.Read
+            ' NULL becomes 0 or "", text is trimmed. EctSangHa is a bit on the server and is stored
+            ' as 0/1; EctSss1 is always stored as 0, as in gtRecvExtChitSub.
+            With GAdoCmd.Parameters
+                .AddWithValue("@EctYear", CInt(GcGetNullValueC(SRdr, "EctYear"))) : .AddWithValue("@EctMon", CInt(GcGetNullValueC(SRdr, "EctMon")))
+                .AddWithValue("@EctIO", CInt(GcGetNullValueC(SRdr, "EctIO"))) : .AddWithValue("@EctDay", CInt(GcGetNullValueC(SRdr, "EctDay")))
+                .AddWithValue("@EctDate", GsGetNullStringC(SRdr, "EctDate")) : .AddWithValue("@EctChtNo", CLng(GcGetNullValueC(SRdr, "EctChtNo")))
+                .AddWithValue("@EctSangHa", CInt(GiGetNullBitC(SRdr, "EctSangHa")))
+                .AddWithValue("@EctPsnKey", GcGetNullValueC(SRdr, "EctPsnKey")) : .AddWithValue("@EctTrsKey", GcGetNullValueC(SRdr, "EctTrsKey"))
+                .AddWithValue("@EctBankKey", GcGetNullValueC(SRdr, "EctBankKey")) : .AddWithValue("@EctBank2Key", GcGetNullValueC(SRdr, "EctBank2Key"))
+                .AddWithValue("@EctBigo1", GsGetNullStringC(SRdr, "EctBigo1")) : .AddWithValue("@EctBigo2", GsGetNullStringC(SRdr, "EctBigo2"))
+                .AddWithValue("@EctWrtDate", GsGetNullStringC(SRdr, "EctWrtDate")) : .AddWithValue("@EctWrtTime", GsGetNullStringC(SRdr, "EctWrtTime"))
+                .AddWithValue("@EctSss1", 0L) : .AddWithValue("@EctSss2", CLng(GcGetNullValueC(SRdr, "EctSss2")))
+                .AddWithValue("@EctSss3", CLng(GcGetNullValueC(SRdr, "EctSss3"))) : .AddWithValue("@EctSss4", CLng(GcGetNullValueC(SRdr, "EctSss4")))
+                .AddWithValue("@EctSss5", CLng(GcGetNullValueC(SRdr, "EctSss5"))) : .AddWithValue("@EctSss6", CLng(GcGetNullValueC(SRdr, "EctSss6")))
+                .AddWithValue("@EctSss7", CLng(GcGetNullValueC(SRdr, "EctSss7"))) : .AddWithValue("@EctSss8", CLng(GcGetNullValueC(SRdr, "EctSss8")))
+                .AddWithValue("@EctSss9", CLng(GcGetNullValueC(SRdr, "EctSss9"))) : .AddWithValue("@EctSss10", CLng(GcGetNullValueC(SRdr, "EctSss10")))
+            End With
+            iCnt = GAdoCmd.ExecuteNonQuery
+            GAdoCmd.Parameters.Clear()
+        Loop
+        SRdr.Close()
+    End Sub
+
+    '   함수설명 : 차량/기타전표 내역(ExtGods)을 Pc =>> Pda 로 저장한다.
+    Private Sub ftRecvExtGods(ByVal iStYear As Integer, ByVal iStMon As Integer, ByVal iEdYear As Integer, ByVal iEdMon As Integer, ByVal iSel As Integer)
+        Do
+            If iSel = 1 Then ChtMsg2Lbl.Text = "차량전표" Else ChtMsg2Lbl.Text = "기타전표"
+            ChtMsg3Lbl.Text = "ExtGods[" & GsRight("0000" & iStYear, 4) & "/" & GsRight("00" & iStMon, 2) & "]"
+            GtDoEvents()
+            ftRecvExtGodsSub(iStYear, iStMon, iSel)
+            If iStYear = iEdYear And iStMon = iEdMon Then Exit Do
+            iStMon = iStMon + 1
+            If iStMon = 13 Then iStYear = iStYear + 1 : iStMon = 1
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Replaces this device's ExtGods lines for one year, month and kind with the server's lines.
+    ''' iSel = 1 selects EcgIO = 1; any other value selects EcgIO &gt; 1, as gtRecvExtGodsSub does.
+    ''' </summary>
+    Private Sub ftRecvExtGodsSub(ByVal iYear As Integer, ByVal iMon As Integer, ByVal iSel As Integer)
+        SAdoCmd.CommandText = " Select  EcgYear, EcgMon, EcgIO, EcgDay, " _
+                 & "         EcgDate, EcgChtNo, EcgSeq, EcgGdsKey, EcgSu, " _
+                 & "         EcgSss1, EcgSss2, EcgSss3, EcgSss4, EcgSss5 " _
+                 & " from    ExtGods" & IIf(fiWelderixMultiTable = 1, GsYyMm(iYear, iMon), "") & " " _
+                 & " Where   EcgYear=" & iYear & " " _
+                 & "   And   EcgMon=" & iMon & " " _
+                 & "   And   " & IIf(iSel = 1, "EcgIO=1", "EcgIO>1") & " " _
+                 & " Order by EcgYear, EcgMon, EcgIO, EcgDay, EcgChtNo, EcgSeq "
+        Dim SRdr As System.Data.SqlClient.SqlDataReader = SAdoCmd.ExecuteReader
+        Dim iCnt As Long
+
+        GAdoCmd.CommandText = " Delete from ExtGods Where EcgYear=@EcgYear And EcgMon=@EcgMon And " & IIf(iSel = 1, "EcgIO=1", "EcgIO>1")
+        GAdoCmd.Parameters.Clear()
+        GAdoCmd.Parameters.AddWithValue("@EcgYear", iYear)
+        GAdoCmd.Parameters.AddWithValue("@EcgMon", iMon)
+        iCnt = GAdoCmd.ExecuteNonQuery
+        GAdoCmd.Parameters.Clear()
+
+        GAdoCmd.CommandText = " Insert  into ExtGods " _
+                 & "         ( " _
+                 & "          EcgYear, EcgMon, EcgIO, EcgDay, " _
+                 & "          EcgDate, EcgChtNo, EcgSeq, EcgGdsKey, EcgSu, " _
+                 & "          EcgSss1, EcgSss2, EcgSss3, EcgSss4, EcgSss5 " _
+                 & "         ) " _
+                 & " Values " _
+                 & " ( " _
+                 & "          @EcgYear, @EcgMon, @EcgIO, @EcgDay, " _
+                 & "          @EcgDate, @EcgChtNo, @EcgSeq, @EcgGdsKey, @EcgSu, " _
+                 & "          @EcgSss1, @EcgSss2, @EcgSss3, @EcgSss4, @EcgSss5 " _
+                 & "         ) "
+        Do While SRdr.Read
+            With GAdoCmd.Parameters
+                .AddWithValue("@EcgYear", CInt(GcGetNullValueC(SRdr, "EcgYear"))) : .AddWithValue("@EcgMon", CInt(GcGetNullValueC(SRdr, "EcgMon")))
+                .AddWithValue("@EcgIO", CInt(GcGetNullValueC(SRdr, "EcgIO"))) : .AddWithValue("@EcgDay", CInt(GcGetNullValueC(SRdr, "EcgDay")))
+                .AddWithValue("@EcgDate", GsGetNullStringC(SRdr, "EcgDate")) : .AddWithValue("@EcgChtNo", CLng(GcGetNullValueC(SRdr, "EcgChtNo")))
+                .AddWithValue("@EcgSeq", CInt(GcGetNullValueC(SRdr, "EcgSeq")))
+                .AddWithValue("@EcgGdsKey", GcGetNullValueC(SRdr, "EcgGdsKey")) : .AddWithValue("@EcgSu", GcGetNullValueC(SRdr, "EcgSu"))
+                .AddWithValue("@EcgSss1", CLng(GcGetNullValueC(SRdr, "EcgSss1"))) : .AddWithValue("@EcgSss2", CLng(GcGetNullValueC(SRdr, "EcgSss2")))
+                .AddWithValue("@EcgSss3", CLng(GcGetNullValueC(SRdr, "EcgSss3"))) : .AddWithValue("@EcgSss4", CLng(GcGetNullValueC(SRdr, "EcgSss4")))
+                .AddWithValue("@EcgSss5", CLng(GcGetNullValueC(SRdr, "EcgSss5")))
+            End With
+            iCnt = GAdoCmd.ExecuteNonQuery
+            GAdoCmd.Parameters.Clear()
+        Loop
+        SRdr.Close()
+    End Sub
 End Class

@@ -418,6 +418,19 @@ Partial Public Class PdaRecvFrm
 
     End Sub
 
+    '   함수설명 : 사원미수(PsnMast)를 Pc =>> Pda 로 저장한다.
+    Private Sub ftRecvPsnMast(ByVal iStYear As Integer, ByVal iStMon As Integer, ByVal iEdYear As Integer, ByVal iEdMon As Integer)
+        Do
+            ChtMsg2Lbl.Text = "사원미수"
+            ChtMsg3Lbl.Text = "PsnMast[" & GsRight("0000" & iStYear, 4) & "/" & GsRight("00" & iStMon, 2) & "]"
+            GtDoEvents()
+            ftRecvPsnMastSub(iStYear, iStMon)
+            If iStYear = iEdYear And iStMon = iEdMon Then Exit Do
+            iStMon = iStMon + 1
+            If iStMon = 13 Then iStYear = iStYear + 1 : iStMon = 1
+        Loop
+    End Sub
+
     ''' <summary>
     ''' Copies PtsList month by month from the start month to the end month, both included. For
     ''' example, start month 11 and end month 2 of the following year copy months 11, 12, 1 and 2.

@@ -13,6 +13,94 @@ Partial Public Class PdaRecvFrm
 
 #Region " Windows Form Designer generated code "
 
+    '   함수설명 : 상품재고(GdsMast)를 Pc =>> Pda 로 저장한다.
+    Private Sub ftRecvGdsMast(ByVal iStYear As Integer, ByVal iStMon As Integer, ByVal iEdYear As Integer, ByVal iEdMon As Integer)
+        Do
+            ChtMsg2Lbl.Text = "상품재고"
+            ChtMsg3Lbl.Text = "GdsMast[" & GsRight("0000" & iStYear, 4) & "/" & GsRight("00" & iStMon, 2) & "]"
+            GtDoEvents()
+            ftRecvGdsMastSub(iStYear, iStMon)
+            If iStYear = iEdYear And iStMon = iEdMon Then Exit Do
+            iStMon = iStMon + 1
+            If iStMon = 13 Then iStYear = iStYear + 1 : iStMon = 1
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Replaces one month of local GdsMast with the server rows for that year and month, with the 35
+    ''' columns of gtRecvGdsMastSub. The local-only GmsMiSu2/GmsMcSu2 columns are not written.
+    ''' </summary>
+    Private Sub ftRecvGdsMastSub(ByVal iYear As Integer, ByVal iMon As Integer)
+        SAdoCmd.CommandText = " Select  GmsYear, GmsMon, GmsGdsKey, GmsDay, GmsDate, " & _
+                "         GmsMiSu, GmsMiSuBapu, GmsMiSuPaso, GmsMiDanga, GmsMiGdanga, " & _
+                "         GmsMiHab, GmsMiGum, GmsMiBuga, GmsMiNtx, GmsMiZtax, " & _
+                "         GmsMiBanpum, GmsMiPason, GmsMiIik, GmsMiChaek, GmsMiAvIik, " & _
+                "         GmsMcSu, GmsMcSuBapu, GmsMcSuPaso, GmsMcDanga, GmsMcGdanga, " & _
+                "         GmsMcHab, GmsMcGum, GmsMcBuga, GmsMcNtx, GmsMcZtax, " & _
+                "         GmsMcBanpum, GmsMcPason, GmsMcIik, GmsMcChaek, GmsMcAvIik " & _
+                " from    GdsMast" & IIf(fiWelderixMultiTable = 1, GsYyMm(iYear, iMon), "") & " " & _
+                " Where   GmsYear=" & iYear & " " & _
+                "   And   GmsMon=" & iMon & " " & _
+                " Order by GmsYear, GmsMon, GmsGdsKey, GmsDay "
+        Dim GDtRd As SqlDataReader = SAdoCmd.ExecuteReader()
+        Dim iExecRows As Long
+
+        GAdoCmd.CommandText = " Delete from GdsMast Where GmsYear=@GmsYear And GmsMon=@GmsMon "
+        GAdoCmd.Parameters.Clear()
+        GAdoCmd.Parameters.AddWithValue("@GmsYear", iYear)
+        GAdoCmd.Parameters.AddWithValue("@GmsMon", iMon)
+        iExecRows = GAdoCmd.ExecuteNonQuery()
+        GAdoCmd.Parameters.Clear()
+
+        GAdoCmd.CommandText = " Insert  into GdsMast " & _
+                 "         (  " & _
+                 "          GmsYear, GmsMon, GmsGdsKey, GmsDay, GmsDate, " & _
+                 "          GmsMiSu, GmsMiSuBapu, GmsMiSuPaso, GmsMiDanga, GmsMiGdanga, " & _
+                 "          GmsMiHab, GmsMiGum, GmsMiBuga, GmsMiNtx, GmsMiZtax, " & _
+                 "          GmsMiBanpum, GmsMiPason, GmsMiIik, GmsMiChaek, GmsMiAvIik, " & _
+                 "          GmsMcSu, GmsMcSuBapu, GmsMcSuPaso, GmsMcDanga, GmsMcGdanga, " & _
+                 "          GmsMcHab, GmsMcGum, GmsMcBuga, GmsMcNtx, GmsMcZtax, " & _
+                 "          GmsMcBanpum, GmsMcPason, GmsMcIik, GmsMcChaek, GmsMcAvIik " & _
+                 "         ) " & _
+                 " Values " & _
+                 " ( " & _
+                 "          @GmsYear, @GmsMon, @GmsGdsKey, @GmsDay, @GmsDate, " & _
+                 "          @GmsMiSu, @GmsMiSuBapu, @GmsMiSuPaso, @GmsMiDanga, @GmsMiGdanga, " & _
+                 "          @GmsMiHab, @GmsMiGum, @GmsMiBuga, @GmsMiNtx, @GmsMiZtax, " & _
+                 "          @GmsMiBanpum, @GmsMiPason, @GmsMiIik, @GmsMiChaek, @GmsMiAvIik, " & _
+                 "          @GmsMcSu, @GmsMcSuBapu, @GmsMcSuPaso, @GmsMcDanga, @GmsMcGdanga, " & _
+                 "          @GmsMcHab, @GmsMcGum, @GmsMcBuga, @GmsMcNtx, @GmsMcZtax, " & _
+                 "          @GmsMcBanpum, @GmsMcPason, @GmsMcIik, @GmsMcChaek, @GmsMcAvIik " & _
+                 "         ) "
+        Do While GDtRd.Read
+            ' NULL becomes 0, or "" for GmsDate, which is trimmed.
+            With GAdoCmd.Parameters
+                .AddWithValue("@GmsYear", CInt(GcGetNullValueC(GDtRd, "GmsYear"))) : .AddWithValue("@GmsMon", CInt(GcGetNullValueC(GDtRd, "GmsMon")))
+                .AddWithValue("@GmsGdsKey", GcGetNullValueC(GDtRd, "GmsGdsKey")) : .AddWithValue("@GmsDay", CInt(GcGetNullValueC(GDtRd, "GmsDay")))
+                .AddWithValue("@GmsDate", GsGetNullStringC(GDtRd, "GmsDate"))
+                .AddWithValue("@GmsMiSu", GcGetNullValueC(GDtRd, "GmsMiSu")) : .AddWithValue("@GmsMiSuBapu", GcGetNullValueC(GDtRd, "GmsMiSuBapu"))
+                .AddWithValue("@GmsMiSuPaso", GcGetNullValueC(GDtRd, "GmsMiSuPaso")) : .AddWithValue("@GmsMiDanga", GcGetNullValueC(GDtRd, "GmsMiDanga"))
+                .AddWithValue("@GmsMiGdanga", GcGetNullValueC(GDtRd, "GmsMiGdanga")) : .AddWithValue("@GmsMiHab", GcGetNullValueC(GDtRd, "GmsMiHab"))
+                .AddWithValue("@GmsMiGum", GcGetNullValueC(GDtRd, "GmsMiGum")) : .AddWithValue("@GmsMiBuga", GcGetNullValueC(GDtRd, "GmsMiBuga"))
+                .AddWithValue("@GmsMiNtx", GcGetNullValueC(GDtRd, "GmsMiNtx")) : .AddWithValue("@GmsMiZtax", GcGetNullValueC(GDtRd, "GmsMiZtax"))
+                .AddWithValue("@GmsMiBanpum", GcGetNullValueC(GDtRd, "GmsMiBanpum")) : .AddWithValue("@GmsMiPason", GcGetNullValueC(GDtRd, "GmsMiPason"))
+                .AddWithValue("@GmsMiIik", GcGetNullValueC(GDtRd, "GmsMiIik")) : .AddWithValue("@GmsMiChaek", GcGetNullValueC(GDtRd, "GmsMiChaek"))
+                .AddWithValue("@GmsMiAvIik", GcGetNullValueC(GDtRd, "GmsMiAvIik"))
+                .AddWithValue("@GmsMcSu", GcGetNullValueC(GDtRd, "GmsMcSu")) : .AddWithValue("@GmsMcSuBapu", GcGetNullValueC(GDtRd, "GmsMcSuBapu"))
+                .AddWithValue("@GmsMcSuPaso", GcGetNullValueC(GDtRd, "GmsMcSuPaso")) : .AddWithValue("@GmsMcDanga", GcGetNullValueC(GDtRd, "GmsMcDanga"))
+                .AddWithValue("@GmsMcGdanga", GcGetNullValueC(GDtRd, "GmsMcGdanga")) : .AddWithValue("@GmsMcHab", GcGetNullValueC(GDtRd, "GmsMcHab"))
+                .AddWithValue("@GmsMcGum", GcGetNullValueC(GDtRd, "GmsMcGum")) : .AddWithValue("@GmsMcBuga", GcGetNullValueC(GDtRd, "GmsMcBuga"))
+                .AddWithValue("@GmsMcNtx", GcGetNullValueC(GDtRd, "GmsMcNtx")) : .AddWithValue("@GmsMcZtax", GcGetNullValueC(GDtRd, "GmsMcZtax"))
+                .AddWithValue("@GmsMcBanpum", GcGetNullValueC(GDtRd, "GmsMcBanpum")) : .AddWithValue("@GmsMcPason", GcGetNullValueC(GDtRd, "GmsMcPason"))
+                .AddWithValue("@GmsMcIik", GcGetNullValueC(GDtRd, "GmsMcIik")) : .AddWithValue("@GmsMcChaek", GcGetNullValueC(GDtRd, "GmsMcChaek"))
+                .AddWithValue("@GmsMcAvIik", GcGetNullValueC(GDtRd, "GmsMcAvIik"))
+            End With
+            iExecRows = GAdoCmd.ExecuteNonQuery()
+            GAdoCmd.Parameters.Clear()
+        Loop
+        GDtRd.Close()
+    End Sub
+
     ''' <summary>
     ''' Copies TrsMast one month at a time, from the start month through the end month inclusive.
     ''' For example, Y/11 to (Y+1)/02 calls ftRecvTrsMastSub four times: months 11, 12, 1 and 2.
