@@ -113,8 +113,10 @@ Public Class SqlCeTests
     End Sub
 
     <Fact>
-    Public Sub ReaderStaysValidInTransactionAndDivisionByZeroFails()
+    Public Sub TransactionsKeepReadersAndDivisionByZeroFails()
         OpenNewDb(" Create Table TrsPris (TpsTrsKey numeric(18,0), TpsGdsKey numeric(18,0), TpsMech1 numeric(18,2)) ")
+        ' PdaSendFrm's, left open when the server marks nothing: it must not hold what follows.
+        basCommon.GAdoCon.BeginTransaction()
         Exec(" Insert into TrsPris Values (1, 1, 10) ")
         Exec(" Insert into TrsPris Values (1, 2, 20) ")
         ' basChitWrite's transaction on the shared command, with PdaRecvFrm's reader over the table it writes.
@@ -132,9 +134,12 @@ Public Class SqlCeTests
         Assert.Equal(2, iRows)
         oTran.Rollback()
         oTran.Dispose()
+        Exec(" Update TrsPris Set TpsMech1=11 Where TpsGdsKey=1 ")
+        basCommon.GAdoCon.Close()
+        basCommon.GAdoCon.Open()
         Dim oTable As New DataTable()
-        Call New SqlCeDataAdapter(" Select TpsMech1 From TrsPris Where TpsTrsKey=1 ", basCommon.GAdoCon).Fill(oTable)
-        Assert.Equal(2, oTable.Rows.Count)
+        Call New SqlCeDataAdapter(" Select TpsMech1 From TrsPris Where TpsTrsKey=1 Order By TpsGdsKey ", basCommon.GAdoCon).Fill(oTable)
+        Assert.Equal({11D, 20D}, From r As DataRow In oTable.Rows Select CDec(r(0)))
 
         ' CalculateFrm: the formula as SQL; a zero divisor leaves the result blank.
         Dim f As New CalculateFrm()

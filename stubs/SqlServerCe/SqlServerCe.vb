@@ -50,7 +50,7 @@ Namespace Global.System.Data.SqlServerCe
         End Sub
 
         Public Function BeginTransaction() As SqlCeTransaction
-            Return New SqlCeTransaction(Inner.BeginTransaction())
+            Return New SqlCeTransaction(Me)
         End Function
 
         Public Function CreateCommand() As SqlCeCommand
@@ -76,24 +76,36 @@ Namespace Global.System.Data.SqlServerCe
         End Sub
     End Class
 
+    ' SQL CE keeps transactions side by side, SQLite one per connection: SQLite's begins with the
+    ' first statement of a command given this transaction (PdaSendFrm begins one it may not use),
+    ' and a command still holding it once it is over runs on its own, as GAdoCmd does.
     Public Class SqlCeTransaction
         Implements IDisposable
-        Friend Inner As SqliteTransaction
+        Private ReadOnly fConnection As SqlCeConnection
+        Private fInner As SqliteTransaction
+        Private fbOver As Boolean
 
-        Friend Sub New(ByVal oInner As SqliteTransaction)
-            Inner = oInner
+        Friend Sub New(ByVal oConnection As SqlCeConnection)
+            fConnection = oConnection
+        End Sub
+
+        Friend Sub Enlist()
+            If fInner Is Nothing AndAlso Not fbOver Then fInner = fConnection.Inner.BeginTransaction()
         End Sub
 
         Public Sub Commit()
-            Inner.Commit()
+            If fInner IsNot Nothing Then fInner.Commit()
+            fbOver = True
         End Sub
 
         Public Sub Rollback()
-            Inner.Rollback()
+            If fInner IsNot Nothing Then fInner.Rollback()
+            fbOver = True
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            Inner.Dispose()
+            If fInner IsNot Nothing Then fInner.Dispose()
+            fbOver = True
         End Sub
     End Class
 
@@ -140,6 +152,7 @@ Namespace Global.System.Data.SqlServerCe
         <ThreadStatic> Friend Shared fbDivZero As Boolean
 
         Private Function MakeInner() As SqliteCommand
+            If Transaction IsNot Nothing Then Transaction.Enlist()
             Dim oCmd As SqliteCommand = Connection.Inner.CreateCommand()
             oCmd.CommandText = Translate(CommandText)
             For Each oPar As SqlCeParameter In Parameters
@@ -186,18 +199,15 @@ Namespace Global.System.Data.SqlServerCe
                 While i < sSql.Length AndAlso Char.IsWhiteSpace(sSql(i))
                     i += 1
                 End While
-                If i < sSql.Length AndAlso sSql(i) = "'"c Then
-                    i = sSql.IndexOf("'"c, i + 1) + 1
-                    While i > 0 AndAlso i < sSql.Length AndAlso sSql(i) = "'"c
+                If i < sSql.Length AndAlso sSql(i) = "'"c Then ' to the closing quote; '' goes on
+                    Do
                         i = sSql.IndexOf("'"c, i + 1) + 1
-                    End While
+                    Loop While i > 0 AndAlso i < sSql.Length AndAlso sSql(i) = "'"c
                     If i = 0 Then i = sSql.Length
-                ElseIf i < sSql.Length AndAlso IsWord(sSql(i)) Then
-                    While i < sSql.Length AndAlso IsWord(sSql(i))
-                        i += 1
-                    End While
                 ElseIf i < sSql.Length Then
-                    i += 1
+                    Do
+                        i += 1
+                    Loop While i < sSql.Length AndAlso IsWord(sSql(i - 1)) AndAlso IsWord(sSql(i))
                 End If
                 t.Add(sSql.Substring(b, i - b))
             End While
@@ -429,7 +439,7 @@ Namespace Global.System.Data.SqlServerCe
     Friend Class CeDiv
         Inherits SqliteFunction
         Public Overrides Function Invoke(ByVal args() As Object) As Object
-            If TypeOf SqlCeDataReader.Number(args(0)) Is Decimal AndAlso CDec(args(0)) = 0 Then SqlCeCommand.fbDivZero = True
+            If 0D.Equals(SqlCeDataReader.Number(args(0))) Then SqlCeCommand.fbDivZero = True
             Return args(0)
         End Function
     End Class
