@@ -12,6 +12,7 @@ Namespace Global.System.Data.SqlServerCe
         Public Property ConnectionString As String = ""
         Friend Inner As SqliteConnection
 
+        ' The collation and functions of the translated SQL, bound to every connection opened.
         Shared Sub New()
             SqliteFunction.RegisterFunction(GetType(CeCollation))
             SqliteFunction.RegisterFunction(GetType(CeText))
