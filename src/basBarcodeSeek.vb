@@ -21,6 +21,31 @@ Module basBarcodeSeek
     '*  변경이력:
     '*****************************************************************************************
     Public Sub GtReadGdsCodeBarcodeSort()
+        Dim oAdoRs       As SqlCeDataReader
+
+        GoGdsBarSeekCnt = 0
+
+        GAdoCmd.CommandText = " Select  GbrBarcode, GbrNo from GdsBarcode "
+        oAdoRs = GAdoCmd.ExecuteReader
+
+        Do While oAdoRs.Read
+            GoGdsBarSeekCnt = GoGdsBarSeekCnt + 1
+
+            '----> 배열 확장
+            If GoGdsBarSeekCnt > UBound(GsGdsBarSeekBar) Then
+                ReDim Preserve GsGdsBarSeekBar(GoGdsBarSeekCnt * 2)
+                ReDim Preserve GcGdsBarSeekNo(GoGdsBarSeekCnt * 2)
+            End If
+            '<----
+
+            GsGdsBarSeekBar(GoGdsBarSeekCnt) = GsGetNullString(oAdoRs, "GbrBarcode")
+            GcGdsBarSeekNo(GoGdsBarSeekCnt) = GcGetNullValue(oAdoRs, "GbrNo")
+        Loop
+        oAdoRs.Close()
+
+        '----> sort : 1 부터, 검색의 비교(Option Compare Binary)와 같은 순서
+        Array.Sort(GsGdsBarSeekBar, GcGdsBarSeekNo, 1, CInt(GoGdsBarSeekCnt), StringComparer.Ordinal)
+        '<----
 
     End Sub
 
