@@ -66,16 +66,8 @@ Public Class SchemaTests
         Dim f As New PdaInitFrm
         ShowActivated(f)
         Assert.True(f.ChtEnterCmd.Enabled)
-        ' Answers Yes to "초기 설정을 할까요 ?".
-        Dim oTimer As New Timer With {.Interval = 200}
-        AddHandler oTimer.Tick, Sub()
-                                    For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                        If oForm IsNot f Then oForm.DialogResult = DialogResult.Yes
-                                    Next
-                                End Sub
-        oTimer.Start()
-        f.ChtEnterCmd.PerformClick()
-        oTimer.Stop()
+        Answers.Enqueue(DialogResult.Yes)        ' 초기 설정을 할까요 ?
+        Run(Sub() f.ChtEnterCmd.PerformClick())
         Assert.Equal("설정완료", f.ChtMsg1Lbl.Text)
         f.Close()
         Assert.Equal(150, Rows(" Select ChtSeq From ChtEditPda Where ChtSeq BetWeen 1 And 150 "))
