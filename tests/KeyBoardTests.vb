@@ -4,6 +4,7 @@ Public Class KeyBoardTests
     ' 호출하는 화면처럼 GsKeyBoardStr, GiRunKeyBoard = 1 로 키보드를 열고 키를 누른다.
     Private Function OpenKeyBoard(ByVal sSeed As String) As KeyBoardFrm
         GtReadHangulData()
+        GiFirstOpen = 0             ' 로그온 화면에서처럼 (설정 읽기 전)
         GsKeyBoardStr = sSeed
         GiRunKeyBoard = 1
         Dim f As New KeyBoardFrm
