@@ -63,7 +63,7 @@ Module OfficeServer
                 End Select
                 Send(oNet, o)
             Loop
-        Catch ex As IOException
+        Catch ex As Exception   ' the client went away, or sent what is not understood here
         Finally
             If oCon IsNot Nothing Then oCon.Close()
             oClient.Close()
@@ -140,8 +140,8 @@ Module OfficeServer
         Dim i As Integer = BitConverter.ToInt32(ab, 0)
         Dim n As Integer = BitConverter.ToUInt16(ab, i)
         i += If(n = &HFFFF, 6, 4 + n * 2)
-        For iPar As Integer = 0 To Integer.MaxValue
-            If i >= ab.Length Then Exit For
+        Dim iPar As Integer
+        Do While i < ab.Length
             Dim sName As String = Encoding.Unicode.GetString(ab, i + 1, ab(i) * 2)
             i += ab(i) * 2 + 2
             Dim oValue As New StringBuilder()
@@ -165,7 +165,8 @@ Module OfficeServer
             End If
             If iPar = 0 Then oCmd.CommandText = oValue.ToString()
             If iPar > 1 Then oCmd.Parameters.AddWithValue(sName, oValue.ToString())
-        Next
+            iPar += 1
+        Loop
         Return oCmd
     End Function
 
