@@ -2,10 +2,6 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports 유비무환forPDA
 
-' WinForms under Mono is not thread-safe: forms made by test classes running side by side crash the
-' test host (double free), so the test classes run one after another.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ' The office SQL Server stand-in (stubs/OfficeServer), started on a free port with a new database
 ' file in a temp folder.
 Public Class OfficeServerFixture
