@@ -251,6 +251,11 @@ Public Class OfficeServerTests
             Row("ExtGods", "EcgYear", GiYear, "EcgMon", GiMon, "EcgIO", iIO, "EcgDay", GiDay, "EcgDate", d, "EcgChtNo", 1, "EcgSeq", 1, "EcgGdsKey", 301, "EcgSu", 2)
         Next
 
+        ' 자료 수신 is refused while they are unsent.
+        Dim r As PdaRecvFrm = Connected(Of PdaRecvFrm)(Forms.mdiMain.MnuPdaRecv, Function() GxFrmPdaRecv)
+        Assert.Equal("* 수신불가 (입력전표있음) *", r.ComNameLbl.Text)
+        r.Close()
+
         Dim f As PdaSendFrm = Connected(Of PdaSendFrm)(Forms.mdiMain.MnuPdaSend, Function() GxFrmPdaSend)
         Assert.Equal("한빛상사", f.ComNameLbl.Text)
         Answers.Enqueue(DialogResult.Yes)
@@ -263,7 +268,7 @@ Public Class OfficeServerTests
         Assert.Equal("1:101:0,2:101:0", foOffice.Exec(" Select EctIO, EctPsnKey, EctSss1 From PdaExtChit Where EctPdaNo=42 Order By EctIO "))
         Assert.Equal("1:2,2:2", foOffice.Exec(" Select EcgIO, EcgSu From PdaExtGods Where EcgPdaNo=42 Order By EcgIO "))
         Assert.Equal("11:* 전표번호: 1:0,12:* 전표번호: 1:0,12:* 전표번호: 2:0", foOffice.Exec(" Select ClgIO, ClgText1, ClgSss2 From PdaChtLogs Where ClgPdaNo=42 Order By ClgIO, ClgChtNo "))
-        Assert.Equal("2,2,2,2,2", Local(" Select MctSss1 From MipChit ") & "," & Local(" Select EctSss1 From ExtChit ") & Local(" Select ClgSeq From ChtLogs "))
+        Assert.Equal("2,2,2|2,2|", Local(" Select MctSss1 From MipChit ") & "|" & Local(" Select EctSss1 From ExtChit ") & "|" & Local(" Select ClgSeq From ChtLogs "))
 
         f = Connected(Of PdaSendFrm)(Forms.mdiMain.MnuPdaSend, Function() GxFrmPdaSend)
         Assert.Equal("* 전송불가 (입력전표없음) *", f.ComNameLbl.Text)
@@ -297,9 +302,7 @@ Public Class OfficeServerTests
     Public Sub WrongPasswordChangesNothing()
         Connect("wrong")
         Office("Insert into ComCode (ComNo, ComName) Values (1, '한빛상사')")
-        Row("MipChit", "MctYear", GiYear, "MctMon", GiMon, "MctIO", 1, "MctDay", GiDay, "MctChtNo", 1, "MctSss1", 1)
         Sql(" Update GdsEditPda Set GdsBarcode='8801234567893', GdsKey=301, GdsNo=1, GdsName='사과', GdsSu=1 Where GdsSeq=1 ")
-        Sql(" Delete From MipChit ")
 
         Dim r As PdaRecvFrm = Connected(Of PdaRecvFrm)(Forms.mdiMain.MnuPdaRecv, Function() GxFrmPdaRecv)
         Run(Sub() r.ChtEnterCmd.PerformClick())
@@ -324,7 +327,7 @@ Public Class OfficeServerTests
 
         Assert.Equal({"메인 전송을 할까요 ?"}, Messages)
         Assert.Equal("1:예제상사,1", Local(" Select ComNo, ComName From ComCode ") & "," & Local(" Select MctSss1 From MipChit "))
-        Assert.Equal(",", foOffice.Exec(" Select * From PdaChtName ") & "," & foOffice.Exec(" Select * From HanMeip "))
+        Assert.Equal("", foOffice.Exec(" Select * From PdaChtName ") & foOffice.Exec(" Select * From HanMeip "))
     End Sub
 
 End Class
