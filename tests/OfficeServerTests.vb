@@ -86,6 +86,18 @@ Public Class OfficeServerTests
         Run(Sub() f.ChtEnterCmd.PerformClick())
     End Sub
 
+    ' 코드 → 상품 수량 입력: 조회, 구분, 메인 전송 작업 (answered Yes); what the screen then says.
+    Private Function CountSend() As String
+        Run(Sub() Forms.mdiMain.MnuGdsAmnt.PerformClick())
+        Dim f As GdsAmntFrm = CType(GxFrmGdsAmnt, GdsAmntFrm)
+        Run(Sub() f.ChtEnterCmd.PerformClick())
+        f.ChtEditCmd.PerformClick()
+        Answers.Enqueue(DialogResult.Yes)
+        Run(Sub() f.ChtSendCmd.PerformClick())
+        CountSend = f.ChtSendMsgLbl.Text
+        f.Close()
+    End Function
+
     ' A screen's grid after 조회 from the date given to the work date.
     Private Function Shown(ByVal oMenu As MenuItem, ByVal oScreen As Func(Of Form), ByVal dSt As Date, Optional ByVal sOpt As String = Nothing) As DataView
         Run(Sub() oMenu.PerformClick())
@@ -283,14 +295,7 @@ Public Class OfficeServerTests
         Office("Insert into HanMeip (HscNos, HscNo) Values (300, 0)")
         Sql(" Update GdsEditPda Set GdsBarcode='8801234567893', GdsKey=301, GdsNo=1, GdsName='사과', GdsBoxSu=10, GdsBox=1, GdsEa=2, GdsSu=12 Where GdsSeq=1 ")
         Sql(" Update GdsEditPda Set GdsBarcode='8801234567909', GdsKey=302, GdsNo=2, GdsName='배', GdsBoxSu=5, GdsEa=3, GdsSu=3 Where GdsSeq=2 ")
-        Run(Sub() Forms.mdiMain.MnuGdsAmnt.PerformClick())
-        Dim f As GdsAmntFrm = CType(GxFrmGdsAmnt, GdsAmntFrm)
-        Run(Sub() f.ChtEnterCmd.PerformClick())
-        f.ChtEditCmd.PerformClick()
-        Answers.Enqueue(DialogResult.Yes)
-        Run(Sub() f.ChtSendCmd.PerformClick())
-        Assert.Equal("* 저장 완료 [301] *", f.ChtSendMsgLbl.Text)
-        f.Close()
+        Assert.Equal("* 저장 완료 [301] *", CountSend())
         Assert.Equal("0:PDA:1,1:8801234567893:사과:12:1:2:10:301:1,2:8801234567909:배:3:0:3:5:302:2",
                      foOffice.Exec(" Select HscNo, HscGdsKyg, HscGdsBoxsu From HanMeip Where HscNos=301 And HscNo=0 ") & "," &
                      foOffice.Exec(" Select HscNo, HscBarcode, HscGdsName, HscSu, HscBox, HscEa, HscGdsBoxsu, HscGdsKey, HscGdsNo From HanMeip Where HscNos=301 And HscNo>0 Order By HscNo "))
@@ -316,14 +321,7 @@ Public Class OfficeServerTests
         Assert.True(s.MainConnectCmd.Visible AndAlso s.MainConnectCmd.Enabled)
         s.Close()
 
-        Run(Sub() Forms.mdiMain.MnuGdsAmnt.PerformClick())
-        Dim g As GdsAmntFrm = CType(GxFrmGdsAmnt, GdsAmntFrm)
-        Run(Sub() g.ChtEnterCmd.PerformClick())
-        g.ChtEditCmd.PerformClick()
-        Answers.Enqueue(DialogResult.Yes)
-        Run(Sub() g.ChtSendCmd.PerformClick())
-        Assert.Equal("~ 연결오류 ~", g.ChtSendMsgLbl.Text)
-        g.Close()
+        Assert.Equal("~ 연결오류 ~", CountSend())
 
         Assert.Equal({"메인 전송을 할까요 ?"}, Messages)
         Assert.Equal("1:예제상사,1", Local(" Select ComNo, ComName From ComCode ") & "," & Local(" Select MctSss1 From MipChit "))
