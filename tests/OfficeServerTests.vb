@@ -244,6 +244,25 @@ Public Class OfficeServerTests
         Assert.Equal("301:5:" & If(bAll, "", "3") & ",303:9:", Local(" Select GmsGdsKey, GmsMiSu, GmsMiSu2 From GdsMast Order By GmsGdsKey "))
     End Sub
 
+    ' An office with WelderixMultiTable 1 keeps each month in its own table (GdsMast2612 ...): the
+    ' receive reads that one.
+    <Fact>
+    Public Sub RecvReadsTheMonthTableOfAMultiTableOffice()
+        Connect()
+        Dim sTable As String = "GdsMast" & GsYyMm(GiYear, GiMon)
+        Office("Insert into WelderixRegistry (RegKey, RegInt) Values ('WelderixMultiTable', 1)", "Create Table " & sTable & " As Select * From GdsMast",
+               "Insert into " & sTable & " (GmsYear, GmsMon, GmsGdsKey, GmsDay, GmsMiSu) Values (" & GiYear & ", " & GiMon & ", 301, 1, 5)",
+               "Insert into GdsMast (GmsYear, GmsMon, GmsGdsKey, GmsDay, GmsMiSu) Values (" & GiYear & ", " & GiMon & ", 302, 1, 7)")
+        Dim f As PdaRecvFrm = Connected(Of PdaRecvFrm)(Forms.mdiMain.MnuPdaRecv, Function() GxFrmPdaRecv)
+        Assert.Equal("+", f.ComMultiLbl.Text)
+        For Each c As CheckBox In f.Controls.OfType(Of CheckBox)()
+            c.Checked = c Is f.ChkGdsMast
+        Next
+        Recv(f, True)
+        f.Close()
+        Assert.Equal("301:5", Local(" Select GmsGdsKey, GmsMiSu From GdsMast "))
+    End Sub
+
     ' J44: the slips entered on the handheld reach the office's Pda tables under a new PdaChtName
     ' batch; the handheld marks them sent, so 자료 전송 has nothing left to send.
     <Fact>
