@@ -348,19 +348,21 @@ Partial Public Class MipIlboFrm
         fcPrtTSugum = 0
         fcPrtTOisang = 0
 
-        ' Grid columns used: 0-2 are year, month and day; 5 is purchase; 6 is discount; 7 is
-        ' payment; 9 is running balance. fcPrtNow is assigned on every row, so after the loop it
-        ' holds the last row's balance. The totals and the closing balance both print that value.
+        ' Grid columns used: 0-2 are year, month and day; 4 is purchase; 5 is discount; 6 is
+        ' payment; 7 is credit purchase; 8 is running balance. fcPrtNow is assigned on every row,
+        ' so after the loop it holds the last row's balance. The totals and the closing balance
+        ' both print that value.
         For x = 0 To foMaxRow - 1
 
             fiPrtYear = Val(DataGrid1.Item(x, 0).ToString)
             fiPrtMon = Val(DataGrid1.Item(x, 1).ToString)
             fiPrtDay = Val(DataGrid1.Item(x, 2).ToString)
 
-            fcPrtMech = GcStrToCurrency(DataGrid1.Item(x, 5).ToString)
-            fcPrtDc = GcStrToCurrency(DataGrid1.Item(x, 6).ToString)
-            fcPrtSugum = GcStrToCurrency(DataGrid1.Item(x, 7).ToString)
-            fcPrtNow = GcStrToCurrency(DataGrid1.Item(x, 9).ToString)
+            fcPrtMech = GcStrToCurrency(DataGrid1.Item(x, 4).ToString)
+            fcPrtDc = GcStrToCurrency(DataGrid1.Item(x, 5).ToString)
+            fcPrtSugum = GcStrToCurrency(DataGrid1.Item(x, 6).ToString)
+            fcPrtOisang = GcStrToCurrency(DataGrid1.Item(x, 7).ToString)
+            fcPrtNow = GcStrToCurrency(DataGrid1.Item(x, 8).ToString)
 
             ' Rows with day 0, or with every amount zero, are neither printed nor added to the
             ' totals.
