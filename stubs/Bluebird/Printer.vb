@@ -44,7 +44,7 @@ Namespace Global.Bluebird.BIP.Printer
         End Sub
 
         Public Sub PrintText(ByVal sText As String, Optional ByVal iSize As Integer = 0)
-            IO.File.AppendAllText(OutputFile, sText, Text.Encoding.UTF8)
+            IO.File.AppendAllText(OutputFile, sText, New Text.UTF8Encoding(False))
         End Sub
 
         ' Symbology 65 UPC-A, 67 EAN-13, 68 EAN-8, as the program calls it.
