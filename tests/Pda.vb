@@ -16,6 +16,7 @@ Friend Module Pda
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse fSeen.Contains(f) OrElse Not f.Visible Then Continue For
             fSeen.Add(f)
+            AddHandler f.FormClosed, Sub() fSeen.Remove(f)     ' a dialog shown again before the next tick is answered again
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 Dim r As DialogResult = DialogResult.OK

@@ -29,8 +29,6 @@ Public Class StockJobsTests
                                                  CType(f, KeyBoardFrm).KeyRetCmd.PerformClick()
                                              End Sub))
         Run(Sub() b.PerformClick())
-        ' The keyboard is one form shown again; the fixture forgets it as closed only on its next tick.
-        Threading.Thread.Sleep(50) : Application.DoEvents()
     End Sub
 
     ' 일별 of the grid row whose first column holds s.
