@@ -44,8 +44,6 @@ Public Class LedgerJobsTests
     ' The keyboard is one form shown again: the fixture's timer must tick once between two dialogs
     ' (it forgets a dialog only once it sees it closed), or the second one is never answered.
     Private Sub Pick(ByVal f As Form, ByVal sCmd As String, ByVal sNo As String)
-        Dim t As Date = Now.AddMilliseconds(60)
-        Do While Now < t : Application.DoEvents() : Loop
         If Not f.Controls.Find("ChtSetsFme", True)(0).Visible Then CType(f.Controls.Find("ChtEditCmd", True)(0), Button).PerformClick()
         Key(sNo) : Run(Sub() CType(f.Controls.Find(sCmd, True)(0), Button).PerformClick())
     End Sub
