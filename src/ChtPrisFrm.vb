@@ -369,7 +369,7 @@ Public Class ChtPrisFrm
 	End Sub
 	Private Sub ftTrsHelpRtn()
 		GiTrsHelpSel = 0
-		GcTrsHelpPsn = 0
+		GiTrsHelpPsn = 0
 		GcTrsHelpPsn = 0
 		GsTrsHelpStr = ""
 		If GiRunTrsHelp = 0 Then
