@@ -36,6 +36,8 @@ Public Class GdsHelpFrm
             If Trim(Me.SetSeekTxt.Text) <> "" Then
                 Call ftDisplayGdsCode()
             Else
+                ' Mono's DataGrid fails when the focus leaves it with nothing bound.
+                Me.DataGrid1.DataSource = New DataView(New DataTable("WelderixDataTable")) With {.AllowNew = False}
                 Me.SetSeekTxt.Focus()
             End If
         End If

@@ -56,6 +56,8 @@ Public Class TrsHelpFrm
             If Trim(SetSeekTxt.Text) <> "" Then
                 Call ftDisplayTrsCode()
             Else
+                ' Mono's DataGrid fails when the focus leaves it with nothing bound.
+                DataGrid1.DataSource = New DataView(New DataTable("WelderixDataTable")) With {.AllowNew = False}
                 SetSeekTxt.Focus()
             End If
 

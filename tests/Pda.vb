@@ -24,7 +24,10 @@ Friend Module Pda
                 f.DialogResult = r
             ElseIf Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is Action(Of Form) Then
                 Dim a As Action(Of Form) = CType(Answers.Dequeue(), Action(Of Form))
-                f.BeginInvoke(a, f)
+                f.BeginInvoke(New Action(Sub()
+                                             Activate(f)        ' as the window manager does when a dialog comes up
+                                             a(f)
+                                         End Sub))
             Else
                 f.Close()
             End If
