@@ -181,13 +181,13 @@ Partial Public Class MchChitFrm
         Call GtMouseWait(1)
         Call GtDoEvents()
 
-
+        ' Shown before the grid is filled: Mono's DataGrid takes CurrentCell only once its handle exists.
+        GdsEditFme.Visible = True
         Call ftDisplayGdsEditRtn()
 
         Call GtMouseWait(0)
         Me.Enabled = True
 
-        GdsEditFme.Visible = True
         DataGrid1.Focus()
 
     End Sub

@@ -666,10 +666,11 @@ Partial Public Class MipChitFrm
         ' This lets the wait cursor and the disabled state show before the grid load blocks the
         ' form.
         basCommon.GtDoEvents()
+        ' Shown before the grid is filled: Mono's DataGrid takes CurrentCell only once its handle exists.
+        GdsEditFme.Visible = True
         Call ftDisplayGdsEditRtn()
         basCommon.GtMouseWait(0)
         Me.Enabled = True
-        GdsEditFme.Visible = True
         DataGrid1.Focus()
     End Sub
 
