@@ -372,10 +372,11 @@ NextGdsLine:
         Me.Enabled = False
         GtMouseWait(1)
         GtDoEvents()
+        ' Shown before the grid is filled: Mono's DataGrid takes CurrentCell only once its handle exists.
+        GdsEditFme.Visible = True
         ftDisplayGdsEditRtn()
         GtMouseWait(0)
         Me.Enabled = True
-        GdsEditFme.Visible = True
         DataGrid1.Focus()
 
     End Sub

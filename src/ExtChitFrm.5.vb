@@ -422,11 +422,12 @@ Partial Public Class ExtChitFrm
         ' Lets the wait cursor and the disabled form show before the slow reload.
         GtDoEvents()
 
+        ' Shown before the grid is filled: Mono's DataGrid takes CurrentCell only once its handle exists.
+        GdsEditFme.Visible = 1
         ftDisplayGdsEditRtn()
 
         GtMouseWait(0)
         Me.Enabled = True
-        GdsEditFme.Visible = 1
         DataGrid1.Focus()
 
     End Sub
