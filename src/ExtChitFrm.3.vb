@@ -165,7 +165,7 @@ Partial Public Class ExtChitFrm
         End If
         ' Direction 2 requires a second warehouse, and every other direction forbids one. The
         ' customer is not checked, so it may be empty.
-        If Eip.GiEctIO = 2 Then
+        If fiExtChitIO = 2 Then
             If Eip.GcEctBank2Key = 0 Then
                 MsgBox("* 창고2를 입력 하세요 !")
                 ChtBnkNo2Txt.Focus()
