@@ -60,13 +60,13 @@ Partial Public Class MchChitFrm
     End Sub
     Private Sub ftComputeBugaRtn()
         fiGsBgBanol = 1
-        ' Tax is charged only when fiGcdTax is 0. It is one tenth of Gum, with 0.5 added before it
-        ' is reduced to 0 decimals.
+        ' Tax is charged only when fiGcdTax is 0. It is one tenth of the supply amount being edited,
+        ' with 0.5 added before it is reduced to 0 decimals.
         If fiGcdTax = 0 Then
             If fiGsBgBanol = 0 Then
-                fcMcgBuga = GcDiv(fcMcgGum, 10, 0)
+                fcMcgBuga = GcDiv(fcMcgEdtGum, 10, 0)
             Else
-                fcMcgBuga = GcAdd(GcDiv(fcMcgGum, 10, 2), 0.5, 0)
+                fcMcgBuga = GcAdd(GcDiv(fcMcgEdtGum, 10, 2), 0.5, 0)
             End If
         Else
             fcMcgBuga = 0

@@ -86,9 +86,9 @@ Partial Public Class MipChitFrm
         '과세일 경우
         If fiGcdTax = 0 Then
             If fiGsBgBanol = 0 Then '부가세미포함
-                fcMcgBuga = GcDiv(fcMcgGum, 10, 0)
+                fcMcgBuga = GcDiv(fcMcgEdtGum, 10, 0)
             Else                  '부가세포함
-                fcMcgBuga = GcAdd(GcDiv(fcMcgGum, 10, 2), 0.5, 0)
+                fcMcgBuga = GcAdd(GcDiv(fcMcgEdtGum, 10, 2), 0.5, 0)
             End If
         Else
             fcMcgBuga = 0
