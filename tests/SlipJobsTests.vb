@@ -188,6 +188,23 @@ Public Class SlipJobsTests
         Assert.Equal({0D, 0D}, {Num("Select Count(*) From ExtChit"), Num("Select BmsBiSu From BnkMast Where BmsBankKey=402")})
     End Sub
 
+    ' 공급가 typed on a taxable line: the tax is a tenth of it and the line total is supply plus tax.
+    <Fact>
+    Public Sub SupplyAmountAddsTenPercentTax()
+        Seed()
+        Run(Sub() Forms.mdiMain.MnuMipChit.PerformClick())
+        Dim f As MipChitFrm = CType(GxFrmMipChit, MipChitFrm)
+        Press(f, "ChtInputCmd")
+        Keyed(f, "ChtTrsNoCmd", "1")
+        Press(f, "ChtGdsEditCmd")
+        Press(f, "ChtEdtInputCmd")
+        Keyed(f, "ChtGdsNo0Cmd", "8801234567893")
+        Keyed(f, "ChtGdsSuCmd", "10")
+        Press(f, "ChtGdsTaxCmd")
+        Keyed(f, "ChtGdsGumCmd", "10000")
+        Assert.Equal({"1,000", "11,000", "1,100"}, {f.ChtGdsBugaTxt.Text, f.ChtGdsHabTxt.Text, f.ChtGdsDangaTxt.Text})
+    End Sub
+
     ' 저장 without a partner, and (MipBankSet=1 received) a purchase without a warehouse, is refused with its message.
     <Fact>
     Public Sub SaveWithoutPartnerOrWarehouseIsRefused()
