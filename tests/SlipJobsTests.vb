@@ -14,8 +14,6 @@ Public Class SlipJobsTests
     ' default-instance dialog (KeyBoardFrm) opens again; without it the second one is never answered.
     Private Sub Press(ByVal f As Form, ByVal sButton As String)
         Run(Sub() CType(f.Controls.Find(sButton, True)(0), Button).PerformClick())
-        Threading.Thread.Sleep(50)
-        Application.DoEvents()
     End Sub
 
     ' Presses a button that opens a keyboard (KeyBoardFrm or KeyBoardNumFrm) and types the text into it.
