@@ -12,27 +12,16 @@ Public Class AdminJobsTests
     End Function
 
     ' A keyboard cleared, the digits typed, 확인.
-    Private Shared Function Typed(ByVal sDigits As String) As Action(Of Form)
+    Private Shared Function Digits(ByVal sDigits As String) As Action(Of Form)
         Return Press({"KeyClsCmd"}.Concat(sDigits.Select(Function(c) "Key" & c & "Cmd")).Concat({"KeyRetCmd"}).ToArray())
     End Function
-
-    ' Runs code that opens a modal form, then lets the fixture's timer see it closed, so that the same
-    ' form shown again is answered too.
-    Private Shared Sub RunModal(ByVal a As Action)
-        Run(a)
-        Settle()
-    End Sub
-
-    Private Shared Sub Settle()
-        Threading.Thread.Sleep(50) : Application.DoEvents()
-    End Sub
 
     ' LogOnFrm shown on its own (as before the first log-on), given a pair: True when it let the user in.
     Private Shared Function LogsOn(ByVal sID As String, ByVal sPass As String) As Boolean
         Dim f As LogOnFrm = Forms.LogOnFrm
         Run(Sub() f.Show())
         f.LogIdTxt.Text = sID : f.LogPassTxt.Text = sPass
-        RunModal(Sub() f.LogEnterCmd.PerformClick())
+        Run(Sub() f.LogEnterCmd.PerformClick())
         LogsOn = GsLogID <> ""
         If Not f.IsDisposed Then f.Close()
     End Function
@@ -63,7 +52,7 @@ Public Class AdminJobsTests
         Row("PsnCode", "PcdKey", 102, "PcdNo", 2, "PcdName", "이대리")
         AddEncodedUser("5678")
         Assert.True(LogsOn("lee", "5678"))
-        Settle() : Start("lee", "5678")
+        Start("lee", "5678")
         Assert.Equal("lee", Forms.mdiMain.MainIDLbl.Text)
         Assert.Equal("이대리", Forms.mdiMain.MainUserLbl.Text)
     End Sub
@@ -107,17 +96,16 @@ Public Class AdminJobsTests
             Answers.Enqueue(New Action(Of Form)(Sub(f)
                                                      Dim s As LogSettingFrm = CType(f, LogSettingFrm)
                                                      s.PdaDbNoCmd.PerformClick()
-                                                     Settle()
                                                      s.PdaNoCmd.PerformClick()
                                                      s.LogDbTxt.Text = "P" & sNo & ".SDF" : s.LogDirTxt.Text = sDir : s.LogBigoTxt.Text = sBigo
                                                      s.LogEnterCmd.PerformClick()
                                                      s.DbCreateCmd.PerformClick()
                                                      s.LogExitCmd.PerformClick()
                                                  End Sub))
-            Answers.Enqueue(Typed("1"))
-            Answers.Enqueue(Typed(sNo))
+            Answers.Enqueue(Digits("1"))
+            Answers.Enqueue(Digits(sNo))
             l.WelderixSetCmd.PerformClick()
-            RunModal(Sub() l.LogEnterCmd.PerformClick())
+            Run(Sub() l.LogEnterCmd.PerformClick())
             Assert.Equal({"* 종료후 다시 실행하세요 !"}, Messages)
             Assert.Equal(Pda.Dir, GsDB_Dir)
 
@@ -126,12 +114,12 @@ Public Class AdminJobsTests
             Assert.Equal({sDb, sBigo, sNo}, {GsDB_Dir & GsDB_Name, GsDB_Bigo, CStr(GiDB_PdaNo)})
             Answers.Enqueue(Press("DbCreateCmd", "DbCreateCmd", "LogExitCmd"))
             l.WelderixSetCmd.PerformClick()
-            RunModal(Sub() l.LogEnterCmd.PerformClick())
+            Run(Sub() l.LogEnterCmd.PerformClick())
             Assert.Equal({"* DB 생성완료 (" & sDb & ") !", "* 해당파일이 존재합니다 (" & sDb & ") !"}, Messages.Skip(1))
             l.Close()
 
             ' The next start opens on profile 1 and logs on to its database.
-            Settle() : Start("Admin", "Admin")
+            Start("Admin", "Admin")
             Assert.Equal({sNo, "1:" & sBigo, sDir}, {Forms.mdiMain.MainPdaNoLbl.Text, Forms.mdiMain.MainPdaBigoLbl.Text, Forms.mdiMain.MainPathLbl.Text})
         Finally
             l = Forms.LogOnFrm
@@ -146,19 +134,19 @@ Public Class AdminJobsTests
         NewHandheld()
         GsKeyBoardStr = "12" : GiRunKeyBoard = 1
         Answers.Enqueue(Press("Key3Cmd", "Key000Cmd", "KeyRetCmd"))
-        RunModal(Sub() Forms.KeyBoardNumFrm.ShowDialog())
+        Run(Sub() Forms.KeyBoardNumFrm.ShowDialog())
         Assert.Equal(1, GiKeyBoardFlg)
         Assert.Equal("123,000", GsKeyBoardStr)
 
         GiRunKeyBoard = 1
         Answers.Enqueue(Press("Key1Cmd", "KeyCalCmd", "KeyRetCmd"))
         Answers.Enqueue(Press("Key7Cmd", "KeyDivCmd", "Key2Cmd", "KeyEqualCmd", "CalEnterCmd"))
-        RunModal(Sub() Forms.KeyBoardNumFrm.ShowDialog())
+        Run(Sub() Forms.KeyBoardNumFrm.ShowDialog())
         Assert.Equal("3.50", GsKeyBoardStr)
 
         GiRunKeyBoard = 1
         Answers.Enqueue(Press("Key9Cmd", "KeyEscCmd"))
-        RunModal(Sub() Forms.KeyBoardNumFrm.ShowDialog())
+        Run(Sub() Forms.KeyBoardNumFrm.ShowDialog())
         Assert.Equal(0, GiKeyBoardFlg)
         Assert.Equal("3.50", GsKeyBoardStr)
 
@@ -166,7 +154,7 @@ Public Class AdminJobsTests
         GsKeyBoardStr = "" : GiRunKeyBoard = 1
         Answers.Enqueue(Press("KeyCalCmd", "KeyBsCmd", "KeyRetCmd"))
         Answers.Enqueue(Press("Key1Cmd", "Key2Cmd", "KeyPlusCmd", "Key3Cmd", "KeyEqualCmd", "CalEnterCmd"))
-        RunModal(Sub() Forms.KeyBoardFrm.ShowDialog())
+        Run(Sub() Forms.KeyBoardFrm.ShowDialog())
         Assert.Equal("1", GsKeyBoardStr)
     End Sub
 
@@ -184,12 +172,12 @@ Public Class AdminJobsTests
     Private Shared Sub ChangePassword(ByVal sOld As String, ByVal sNew As String)
         Run(Sub() Forms.mdiMain.MnuChgPass.PerformClick())
         Dim f As ChgPassFrm = CType(GxFrmChgPass, ChgPassFrm)
-        Answers.Enqueue(Typed(sOld))
-        RunModal(Sub() f.ChtPassCmd.PerformClick())
-        Answers.Enqueue(Typed(sNew))
-        RunModal(Sub() f.ChtNewPassCmd.PerformClick())
+        Answers.Enqueue(Digits(sOld))
+        Run(Sub() f.ChtPassCmd.PerformClick())
+        Answers.Enqueue(Digits(sNew))
+        Run(Sub() f.ChtNewPassCmd.PerformClick())
         Answers.Enqueue(DialogResult.Yes)
-        RunModal(Sub() f.ChtEnterCmd.PerformClick())
+        Run(Sub() f.ChtEnterCmd.PerformClick())
         f.Close()
     End Sub
 
@@ -232,7 +220,7 @@ Public Class AdminJobsTests
                                                  c.CalAutoChk.Checked = False
                                                  c.CalExitCmd.PerformClick()
                                              End Sub))
-        RunModal(Sub() Forms.mdiMain.MnuCalculate.PerformClick())
+        Run(Sub() Forms.mdiMain.MnuCalculate.PerformClick())
         Assert.Equal({"3.50", "2,200", " 2,000" & vbCrLf & " +10%"}, sResults)
 
         Dim bAuto As New List(Of Boolean)
@@ -241,10 +229,10 @@ Public Class AdminJobsTests
                                              c.CalExitCmd.PerformClick()
                                          End Sub)
         Answers.Enqueue(oLook)
-        RunModal(Sub() Forms.mdiMain.MnuCalculate.PerformClick())
-        Settle() : Start("Admin", "Admin")
+        Run(Sub() Forms.mdiMain.MnuCalculate.PerformClick())
+            Start("Admin", "Admin")
         Answers.Enqueue(oLook)
-        RunModal(Sub() Forms.mdiMain.MnuCalculate.PerformClick())
+        Run(Sub() Forms.mdiMain.MnuCalculate.PerformClick())
         Assert.Equal({False, True}, bAuto)
     End Sub
 End Class

@@ -32,20 +32,12 @@ Public Class LedgerJobsTests
         Messages.Clear()
     End Sub
 
-    ' Answers the next keyboard with the text, as if typed and returned.
-    Private Sub Key(ByVal s As String)
-        Answers.Enqueue(New Action(Of Form)(Sub(f)
-                                                 CType(f.Controls.Find("KeyEditTxt", True)(0), TextBox).Text = s
-                                                 CType(f.Controls.Find("KeyRetCmd", True)(0), Button).PerformClick()
-                                             End Sub))
-    End Sub
-
     ' Opens the screen's condition panel and picks a number through the keyboard of the given button.
     ' The keyboard is one form shown again: the fixture's timer must tick once between two dialogs
     ' (it forgets a dialog only once it sees it closed), or the second one is never answered.
     Private Sub Pick(ByVal f As Form, ByVal sCmd As String, ByVal sNo As String)
         If Not f.Controls.Find("ChtSetsFme", True)(0).Visible Then CType(f.Controls.Find("ChtEditCmd", True)(0), Button).PerformClick()
-        Key(sNo) : Run(Sub() CType(f.Controls.Find(sCmd, True)(0), Button).PerformClick())
+        Answers.Enqueue(Typed(sNo)) : Run(Sub() CType(f.Controls.Find(sCmd, True)(0), Button).PerformClick())
     End Sub
 
     Private Function Col(ByVal f As Form, ByVal sCol As String) As String()

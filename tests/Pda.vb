@@ -131,6 +131,25 @@ Friend Module Pda
     ' Every pdaNNNNN that the program asks GiMenuAuthority about.
     Public ReadOnly MenuIDs() As String = Split("pda01001 pda01002 pda01003 pda01011 pda01012 pda01013 pda01014 pda01021 pda01022 pda01031 pda02001 pda02002 pda02003 pda02004 pda02011 pda02012 pda02013 pda02014 pda02021 pda02022 pda02023 pda02024 pda03001 pda03002 pda03011 pda03012 pda03021 pda03022 pda03031 pda03041 pda03042 pda04001 pda04002 pda04003 pda04004 pda04011 pda04012 pda04013 pda04014 pda04021 pda04022 pda09001 pda09002 pda10021 pda10022 pda10031 pda10041 pda10042 pda10043 pda11011 pda11081 pda11082")
 
+    ' The answer for a keyboard (KeyBoardFrm, KeyBoardNumFrm): the text in its field, then 확인.
+    Public Function Typed(ByVal sText As String) As Action(Of Form)
+        Return Sub(k)
+                   CType(k.Controls.Find("KeyEditTxt", True)(0), TextBox).Text = sText
+                   CType(k.Controls.Find("KeyRetCmd", True)(0), Button).PerformClick()
+               End Sub
+    End Function
+
+    ' Presses a screen's button by name; what it opens is answered.
+    Public Sub Click(ByVal f As Form, ByVal sName As String)
+        Run(Sub() CType(f.Controls.Find(sName, True)(0), Button).PerformClick())
+    End Sub
+
+    ' Presses a button that opens a keyboard and types the text into it.
+    Public Sub Key(ByVal f As Form, ByVal sButton As String, ByVal sText As String)
+        Answers.Enqueue(Typed(sText))
+        Click(f, sButton)
+    End Sub
+
     ' The rows a screen's grid shows.
     Public Function Grid(ByVal f As Form, Optional ByVal sName As String = "DataGrid1") As DataView
         Dim o As Object = CType(f.Controls.Find(sName, True)(0), DataGrid).DataSource

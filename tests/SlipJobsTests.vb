@@ -10,52 +10,37 @@ Public Class SlipJobsTests
         Sql("Update GdsBarcode Set GbrNo=GbrNo+10010000")
     End Sub
 
-    ' Presses a button of the screen. The pause lets the fixture's timer see a closed dialog before the same
-    ' default-instance dialog (KeyBoardFrm) opens again; without it the second one is never answered.
-    Private Sub Press(ByVal f As Form, ByVal sButton As String)
-        Run(Sub() CType(f.Controls.Find(sButton, True)(0), Button).PerformClick())
-    End Sub
-
-    ' Presses a button that opens a keyboard (KeyBoardFrm or KeyBoardNumFrm) and types the text into it.
-    Private Sub Keyed(ByVal f As Form, ByVal sButton As String, ByVal sText As String)
-        Answers.Enqueue(New Action(Of Form)(Sub(k)
-                                                 CType(k.Controls.Find("KeyEditTxt", True)(0), TextBox).Text = sText
-                                                 CType(k.Controls.Find("KeyRetCmd", True)(0), Button).PerformClick()
-                                             End Sub))
-        Press(f, sButton)
-    End Sub
-
     ' 상품, 입력, then per line: the barcode on 상품, the quantity on 수량, 확인; then 취소 and 닫기.
     Private Sub Lines(ByVal f As Form, ByVal ParamArray sBarSu() As String)
-        Press(f, "ChtGdsEditCmd")
-        Press(f, "ChtEdtInputCmd")
+        Click(f, "ChtGdsEditCmd")
+        Click(f, "ChtEdtInputCmd")
         For i As Integer = 0 To sBarSu.Length - 1 Step 2
-            Keyed(f, "ChtGdsNo0Cmd", sBarSu(i))
-            Keyed(f, "ChtGdsSuCmd", sBarSu(i + 1))
-            Press(f, "ChtGdsEnterCmd")
+            Key(f, "ChtGdsNo0Cmd", sBarSu(i))
+            Key(f, "ChtGdsSuCmd", sBarSu(i + 1))
+            Click(f, "ChtGdsEnterCmd")
         Next
-        Press(f, "ChtGdsExitCmd")
-        Press(f, "ChtEdtExitCmd")
+        Click(f, "ChtGdsExitCmd")
+        Click(f, "ChtEdtExitCmd")
     End Sub
 
     ' 번 호 with the slip number: loads slip 1 again.
     Private Sub Reopen(ByVal f As Form)
-        Keyed(f, "ChtNoCmd", "1")
+        Key(f, "ChtNoCmd", "1")
     End Sub
 
     ' The first line's quantity changed on the goods panel, then 저장.
     Private Sub ChangeFirstQuantity(ByVal f As Form, ByVal sSu As String)
-        Press(f, "ChtGdsEditCmd")
-        Press(f, "ChtEdtInputCmd")
-        Keyed(f, "ChtGdsSuCmd", sSu)
-        Press(f, "ChtGdsEnterCmd")
-        Press(f, "ChtEdtExitCmd")
-        Press(f, "ChtWriteCmd")
+        Click(f, "ChtGdsEditCmd")
+        Click(f, "ChtEdtInputCmd")
+        Key(f, "ChtGdsSuCmd", sSu)
+        Click(f, "ChtGdsEnterCmd")
+        Click(f, "ChtEdtExitCmd")
+        Click(f, "ChtWriteCmd")
     End Sub
 
     Private Sub Delete(ByVal f As Form)
         Answers.Enqueue(DialogResult.Yes)
-        Press(f, "ChtDeltCmd")
+        Click(f, "ChtDeltCmd")
     End Sub
 
     ' One number from the handheld database (0 when there is no row).
@@ -73,17 +58,17 @@ Public Class SlipJobsTests
         Row("TrsMast", "TmsYear", GiYear, "TmsMon", GiMon, "TmsTrsKey", 201, "TmsDay", 0, "TmsMiMiji", 50000)
         Run(Sub() Forms.mdiMain.MnuMipChit.PerformClick())
         Dim f As MipChitFrm = CType(GxFrmMipChit, MipChitFrm)
-        Press(f, "ChtSetsCmd") : f.ChtMsu0Opt.Checked = True : Press(f, "ChtCloseCmd")     ' 설정: 잔액 보기
-        Press(f, "ChtInputCmd")
-        Keyed(f, "ChtTrsNoCmd", "1")
+        Click(f, "ChtSetsCmd") : f.ChtMsu0Opt.Checked = True : Click(f, "ChtCloseCmd")     ' 설정: 잔액 보기
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtTrsNoCmd", "1")
         Lines(f, "8801234567893", "3", "8801234567909", "2")
         Assert.Equal({"김사원", "가나상회", "7,000", "50,000", "57,000"}, {f.ChtPsnNameTxt.Text, f.ChtTrsNameTxt.Text, f.ChtHabTxt.Text, f.ChtCarryTxt.Text, f.ChtNowTxt.Text})
-        Press(f, "ChtWriteCmd")
+        Click(f, "ChtWriteCmd")
         Assert.Equal(7000D, Num("Select MctHab From MipChit Where MctIO=1 And MctChtNo=1 And MctTrsKey=201 And MctPsnKey=101"))
         Assert.Equal(5D, Num("Select Sum(McgSu) From MipGods Where McgIO=1 And McgChtNo=1"))
         Assert.Equal({7000D, 7000D, 3D}, {Num("Select TmsMeip From TrsMast Where TmsTrsKey=201 And TmsDay>0"), Num("Select PmsMeip From PsnMast Where PmsPsnKey=101"), Num("Select GmsMiSu From GdsMast Where GmsGdsKey=301")})
 
-        Press(f, "ChtCancelCmd")
+        Click(f, "ChtCancelCmd")
         Reopen(f)
         Assert.Equal({"가나상회", "7,000", "50,000", "57,000"}, {f.ChtTrsNameTxt.Text, f.ChtHabTxt.Text, f.ChtCarryTxt.Text, f.ChtNowTxt.Text})
         Assert.Contains("배", f.ChtGdsTextTxt.Text)
@@ -100,14 +85,14 @@ Public Class SlipJobsTests
         Seed()
         Run(Sub() Forms.mdiMain.MnuMchChit.PerformClick())
         Dim f As MchChitFrm = CType(GxFrmMchChit, MchChitFrm)
-        Press(f, "ChtInputCmd")
-        Keyed(f, "ChtTrsNoCmd", "2")
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtTrsNoCmd", "2")
         Lines(f, "8801234567893", "3", "8801234567909", "2")
-        Press(f, "ChtWriteCmd")
+        Click(f, "ChtWriteCmd")
         Assert.Equal(7000D, Num("Select MctHab From MipChit Where MctIO=2 And MctChtNo=1 And MctTrsKey=202 And MctPsnKey=101 And MctSss10=0"))
         Assert.Equal({7000D, 7000D, 2D}, {Num("Select TmsMech From TrsMast Where TmsTrsKey=202"), Num("Select PmsMech From PsnMast Where PmsPsnKey=101"), Num("Select GmsMcSu From GdsMast Where GmsGdsKey=302")})
 
-        Press(f, "ChtCancelCmd")
+        Click(f, "ChtCancelCmd")
         Reopen(f)
         Assert.Equal({"다라마트", "7,000"}, {f.ChtTrsNameTxt.Text, f.ChtHabTxt.Text})
         ChangeFirstQuantity(f, "5")
@@ -124,13 +109,13 @@ Public Class SlipJobsTests
         Seed()
         Run(Sub() Forms.mdiMain.MnuMchChit.PerformClick())
         Dim f As MchChitFrm = CType(GxFrmMchChit, MchChitFrm)
-        Press(f, "ChtInputCmd")
-        Keyed(f, "ChtTrsNoCmd", "2")
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtTrsNoCmd", "2")
         f.ChtJumunChk.Checked = True
         Lines(f, "8801234567893", "3")
-        Press(f, "ChtWriteCmd")
+        Click(f, "ChtWriteCmd")
         Assert.Equal({1D, 1D, 0D}, {Num("Select MctSss10 From MipChit Where MctIO=2"), Num("Select Count(*) From MipGods Where McgIO=3"), Num("Select Count(*) From TrsMast")})
-        Press(f, "ChtCancelCmd")
+        Click(f, "ChtCancelCmd")
         Reopen(f)
         Assert.True(f.ChtJumunChk.Checked)
         Assert.Contains("사과", f.ChtGdsTextTxt.Text)
@@ -142,19 +127,19 @@ Public Class SlipJobsTests
         Seed()
         Run(Sub() Forms.mdiMain.MnuCarChit.PerformClick())
         Dim f As CarChitFrm = CType(GxFrmCarChit, CarChitFrm)
-        Press(f, "ChtInputCmd")
-        Keyed(f, "ChtPsnNoCmd", "2")
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtPsnNoCmd", "2")
         Lines(f, "8801234567893", "3", "8801234567909", "2")
-        Press(f, "ChtWriteCmd")
+        Click(f, "ChtWriteCmd")
         Assert.Equal({102D, 401D, 0D}, {Num("Select EctPsnKey From ExtChit Where EctIO=1 And EctChtNo=1"), Num("Select EctBankKey From ExtChit"), Num("Select EctSangHa From ExtChit")})
         Assert.Equal({3D, 3D}, {Num("Select CmsSaSu From CarMast Where CmsPsnKey=102 And CmsGdsKey=301"), Num("Select BmsSaSu From BnkMast Where BmsBankKey=401 And BmsGdsKey=301")})
 
-        Press(f, "ChtCancelCmd")
+        Click(f, "ChtCancelCmd")
         Reopen(f)
         Assert.Equal({"이대리", "본창고"}, {f.ChtPsnNameTxt.Text, f.ChtBnkNameTxt.Text})
         Assert.False(f.ChtJumunChk.Checked)
         f.ChtJumunChk.Checked = True
-        Press(f, "ChtWriteCmd")
+        Click(f, "ChtWriteCmd")
         Assert.Equal({0D, 3D}, {Num("Select CmsSaSu From CarMast Where CmsGdsKey=301"), Num("Select CmsHaSu From CarMast Where CmsGdsKey=301")})
 
         Reopen(f)
@@ -168,18 +153,18 @@ Public Class SlipJobsTests
         Seed()
         Run(Sub() Forms.mdiMain.MnuExtChit.PerformClick())
         Dim f As ExtChitFrm = CType(GxFrmExtChit, ExtChitFrm)
-        Press(f, "ChtSetsCmd") : f.ChtSetIO2Opt.Checked = True : Press(f, "ChtCloseCmd")   ' 설정: 이관
-        Press(f, "ChtInputCmd")
-        Keyed(f, "ChtBnkNoCmd", "1")
+        Click(f, "ChtSetsCmd") : f.ChtSetIO2Opt.Checked = True : Click(f, "ChtCloseCmd")   ' 설정: 이관
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtBnkNoCmd", "1")
         Lines(f, "8801234567893", "3")
-        Press(f, "ChtWriteCmd")
+        Click(f, "ChtWriteCmd")
         Assert.Equal("* 창고2를 입력 하세요 !", Messages.Last())
         Assert.Equal(0D, Num("Select Count(*) From ExtChit"))
-        Keyed(f, "ChtBnkNo2Cmd", "2")
-        Press(f, "ChtWriteCmd")
+        Key(f, "ChtBnkNo2Cmd", "2")
+        Click(f, "ChtWriteCmd")
         Assert.Equal({402D, 3D, 3D}, {Num("Select EctBank2Key From ExtChit Where EctIO=2 And EctChtNo=1"), Num("Select BmsBoSu From BnkMast Where BmsBankKey=401"), Num("Select BmsBiSu From BnkMast Where BmsBankKey=402")})
 
-        Press(f, "ChtCancelCmd")
+        Click(f, "ChtCancelCmd")
         Reopen(f)
         Assert.Equal({"본창고", "제2창고"}, {f.ChtBnkNameTxt.Text, f.ChtBnkName2Txt.Text})
         Delete(f)
@@ -192,14 +177,14 @@ Public Class SlipJobsTests
         Seed()
         Run(Sub() Forms.mdiMain.MnuMipChit.PerformClick())
         Dim f As MipChitFrm = CType(GxFrmMipChit, MipChitFrm)
-        Press(f, "ChtInputCmd")
-        Keyed(f, "ChtTrsNoCmd", "1")
-        Press(f, "ChtGdsEditCmd")
-        Press(f, "ChtEdtInputCmd")
-        Keyed(f, "ChtGdsNo0Cmd", "8801234567893")
-        Keyed(f, "ChtGdsSuCmd", "10")
-        Press(f, "ChtGdsTaxCmd")
-        Keyed(f, "ChtGdsGumCmd", "10000")
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtTrsNoCmd", "1")
+        Click(f, "ChtGdsEditCmd")
+        Click(f, "ChtEdtInputCmd")
+        Key(f, "ChtGdsNo0Cmd", "8801234567893")
+        Key(f, "ChtGdsSuCmd", "10")
+        Click(f, "ChtGdsTaxCmd")
+        Key(f, "ChtGdsGumCmd", "10000")
         Assert.Equal({"1,000", "11,000", "1,100"}, {f.ChtGdsBugaTxt.Text, f.ChtGdsHabTxt.Text, f.ChtGdsDangaTxt.Text})
     End Sub
 
@@ -210,17 +195,17 @@ Public Class SlipJobsTests
         Row("WelderixRegistry", "RegKey", "MipBankSet", "RegInt", 1)
         Run(Sub() Forms.mdiMain.MnuMipChit.PerformClick())
         Dim f As MipChitFrm = CType(GxFrmMipChit, MipChitFrm)
-        Press(f, "ChtInputCmd")
-        Press(f, "ChtWriteCmd")
+        Click(f, "ChtInputCmd")
+        Click(f, "ChtWriteCmd")
         Assert.Equal("* 매입처를 입력 하세요 !", Messages.Last())
-        Keyed(f, "ChtTrsNoCmd", "1")
-        Keyed(f, "ChtBnkNoCmd", "")
-        Press(f, "ChtWriteCmd")
+        Key(f, "ChtTrsNoCmd", "1")
+        Key(f, "ChtBnkNoCmd", "")
+        Click(f, "ChtWriteCmd")
         Assert.Equal("* 창고를 입력 하세요 !", Messages.Last())
         Run(Sub() Forms.mdiMain.MnuMchChit.PerformClick())
         Dim m As MchChitFrm = CType(GxFrmMchChit, MchChitFrm)
-        Press(m, "ChtInputCmd")
-        Press(m, "ChtWriteCmd")
+        Click(m, "ChtInputCmd")
+        Click(m, "ChtWriteCmd")
         Assert.Equal("* 매출처를 입력 하세요 !", Messages.Last())
         Assert.Equal(0D, Num("Select Count(*) From MipChit"))
     End Sub
@@ -233,12 +218,12 @@ Public Class SlipJobsTests
         Environment.SetEnvironmentVariable("FORPDA_PRINTER_FILE", sPrinter)
         Run(Sub() Forms.mdiMain.MnuMipChit.PerformClick())
         Dim f As MipChitFrm = CType(GxFrmMipChit, MipChitFrm)
-        Press(f, "ChtSetsCmd") : f.ChtPrt1Opt.Checked = True : Press(f, "ChtCloseCmd")     ' 설정: 전표 출력
-        Press(f, "ChtInputCmd")
-        Keyed(f, "ChtTrsNoCmd", "1")
+        Click(f, "ChtSetsCmd") : f.ChtPrt1Opt.Checked = True : Click(f, "ChtCloseCmd")     ' 설정: 전표 출력
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtTrsNoCmd", "1")
         Lines(f, "8801234567893", "3", "8801234567909", "2")
         Answers.Enqueue(DialogResult.Yes)                                                  ' * 인쇄를 할까요 ?
-        Press(f, "ChtWriteCmd")
+        Click(f, "ChtWriteCmd")
         Dim sPrinted As String = IO.File.ReadAllText(sPrinter)
         For Each s As String In {"거래명세표", "상    호: 가나상회", "상    호: 예제상사", "사과", "        3    1,000      3,000", "합  계         7,000", "매입금액:                          7,000"}
             Assert.Contains(s, sPrinted)
@@ -246,14 +231,14 @@ Public Class SlipJobsTests
         Assert.Equal("* 출력완료 !", Messages.Last())
 
         IO.File.Delete(sPrinter)
-        Press(f, "ChtCancelCmd")
+        Click(f, "ChtCancelCmd")
         Reopen(f)
         Answers.Enqueue(New Action(Of Form)(Sub(p)
                                                  CType(p.Controls.Find("ChtTitle1Cmd", True)(0), Button).PerformClick()   ' 바코드
                                                  CType(p.Controls.Find("ChtEnterCmd", True)(0), Button).PerformClick()
                                              End Sub))
         Answers.Enqueue(DialogResult.Yes)
-        Press(f, "ChtPrintCmd")
+        Click(f, "ChtPrintCmd")
         sPrinted = IO.File.ReadAllText(sPrinter)
         Assert.Contains("매입검수용", sPrinted)
         Assert.Contains("[EAN-13] 880123456790", sPrinted)

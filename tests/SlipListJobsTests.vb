@@ -56,10 +56,6 @@ Public Class SlipListJobsTests
         Return CType(f.Controls.Find(sName, True)(0), T)
     End Function
 
-    Private Sub Click(ByVal f As Form, ByVal sName As String)
-        Run(Sub() Ctl(Of Button)(f, sName).PerformClick())
-    End Sub
-
     ' Opens a screen from the menu and queries March 2024; sOpt checks a radio or box of the 구분 panel first.
     Private Function Open(ByVal sMenu As String, Optional ByVal sOpt As String = "") As Form
         Run(Sub() CType(Forms.mdiMain.GetType().GetProperty(sMenu, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Forms.mdiMain), MenuItem).PerformClick())
@@ -70,15 +66,6 @@ Public Class SlipListJobsTests
         Ctl(Of DateTimePicker)(f, "DateTimePicker2").Value = #3/31/2024#
         Return f
     End Function
-
-    ' A number typed through the on-screen keyboard (사원/매입/매출 buttons of the 구분 panel).
-    Private Sub Key(ByVal f As Form, ByVal sButton As String, ByVal sText As String)
-        Answers.Enqueue(New Action(Of Form)(Sub(k)
-                                                 Ctl(Of TextBox)(k, "KeyEditTxt").Text = sText
-                                                 Ctl(Of Button)(k, "KeyRetCmd").PerformClick()
-                                             End Sub))
-        Click(f, sButton)
-    End Sub
 
     Private Function Rows(ByVal f As Form) As String()
         Return Grid(f).Cast(Of DataRowView).Select(Function(r) String.Join("|", r.Row.ItemArray.Take(10))).ToArray()

@@ -22,12 +22,9 @@ Public Class StockJobsTests
         Run(Sub() CType(f.Controls.Find("ChtEnterCmd", True)(0), Button).PerformClick())
     End Sub
 
-    ' Presses a * button and types the text on the KeyBoardFrm it opens, then 확인.
+    ' Presses a * button and types the text on the keyboard it opens, then 확인.
     Private Sub Type(ByVal s As String, ByVal b As Button)
-        Answers.Enqueue(New Action(Of Form)(Sub(f)
-                                                 CType(f, KeyBoardFrm).KeyEditTxt.Text = s
-                                                 CType(f, KeyBoardFrm).KeyRetCmd.PerformClick()
-                                             End Sub))
+        Answers.Enqueue(Typed(s))
         Run(Sub() b.PerformClick())
     End Sub
 
