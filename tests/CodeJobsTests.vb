@@ -13,19 +13,6 @@ Public Class CodeJobsTests
                End Sub
     End Function
 
-    ' 출력 → 인쇄조건에서 조회현황, 확인 → 인쇄를 할까요 Yes. 프린터 파일의 내용을 돌려준다.
-    Private Shared Function PrintOut(ByVal f As Form) As String
-        Dim sFile As String = Pda.Dir & "print.txt"
-        Environment.SetEnvironmentVariable("FORPDA_PRINTER_FILE", sFile)
-        Answers.Enqueue(New Action(Of Form)(Sub(p)
-                                                 CType(p, PrnConfigFrm).ChtTitle0Cmd.PerformClick()
-                                                 CType(p, PrnConfigFrm).ChtEnterCmd.PerformClick()
-                                             End Sub))
-        Answers.Enqueue(DialogResult.Yes)
-        Run(Sub() CType(f.Controls.Find("ChtPrintCmd", True)(0), Button).PerformClick())
-        Return IO.File.ReadAllText(sFile)
-    End Function
-
     ' 그리드 한 열의 값들 (화면에 보이는 순서)
     Private Shared Function Col(ByVal f As Form, ByVal iCol As Integer) As String()
         Return Grid(f).Cast(Of DataRowView).Select(Function(r) r(iCol).ToString()).ToArray()
@@ -58,7 +45,7 @@ Public Class CodeJobsTests
         Run(Sub() f.ChtViewCmd.PerformClick())
         Assert.Equal("배", CType(GxFrmGdsCode, GdsCodeFrm).GdsNameLbl.Text)
 
-        Dim sPrint As String = PrintOut(f)
+        Dim sPrint As String = Printed(f)
         Assert.Contains("8801234567909         2,000        2,000" & vbCrLf, sPrint)
         Assert.DoesNotContain("사과", sPrint)
         Assert.Equal("* 출력완료 !", Messages.Last())
@@ -78,7 +65,7 @@ Public Class CodeJobsTests
         f.SetGdsNormChk.Checked = False
         Run(Sub() f.ChtEnterCmd.PerformClick())
         Assert.Equal({"사과", "배", "'X'감", "'$'과일류"}, Col(f, 1))
-        Dim sPrint As String = PrintOut(f)
+        Dim sPrint As String = Printed(f)
         Assert.Contains("'X'감", sPrint)
         Assert.DoesNotContain("과일류", sPrint)
     End Sub
@@ -169,7 +156,7 @@ Public Class CodeJobsTests
         Run(Sub() f.ChtEnterCmd.PerformClick())
         Assert.Equal({"배", "사과"}, Col(f, 1))
 
-        Dim sPrint As String = PrintOut(f)
+        Dim sPrint As String = Printed(f)
         Assert.Contains("[거래처]      2:다라마트", sPrint)
         Assert.Contains("8801234567893           950          900" & vbCrLf, sPrint)
         Assert.Equal("* 출력완료 !", Messages.Last())
@@ -193,7 +180,7 @@ Public Class CodeJobsTests
         Run(Sub() f.ChtEnterCmd.PerformClick())
         Assert.Equal({"사과"}, Col(f, 1))
 
-        Dim sPrint As String = PrintOut(f)
+        Dim sPrint As String = Printed(f)
         Assert.Contains("8801234567893           960   2026.12.01" & vbCrLf, sPrint)
         Assert.Equal("* 출력완료 !", Messages.Last())
 

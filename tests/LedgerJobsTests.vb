@@ -44,19 +44,6 @@ Public Class LedgerJobsTests
         Return Grid(f).Cast(Of DataRowView).Select(Function(r) r(sCol).ToString()).ToArray()
     End Function
 
-    ' 출력 → 조회현황 → 인쇄 Yes; returns what the printer got.
-    Private Function PrintList(ByVal f As Form) As String
-        Dim sFile As String = IO.Path.GetTempFileName()
-        Environment.SetEnvironmentVariable("FORPDA_PRINTER_FILE", sFile)
-        Answers.Enqueue(New Action(Of Form)(Sub(p)
-                                                 CType(p, PrnConfigFrm).ChtTitle0Cmd.PerformClick()
-                                                 CType(p, PrnConfigFrm).ChtEnterCmd.PerformClick()
-                                             End Sub))
-        Answers.Enqueue(DialogResult.Yes)
-        Run(Sub() CType(f.Controls.Find("ChtPrintCmd", True)(0), Button).PerformClick())
-        Return IO.File.ReadAllText(sFile)
-    End Function
-
     <Fact>
     Public Sub J26_SupplierBalancesKeepTheOptionAndOpenTheLedger()
         Seed()
@@ -107,7 +94,7 @@ Public Class LedgerJobsTests
         Run(Sub() f.ChtEnterCmd.PerformClick())
         Assert.Equal({"合計", "매입"}, Col(f, "구분"))
         Assert.Equal({"5,000", "11,000"}, Col(f, "현재잔액"))
-        Dim sPrn As String = PrintList(f)
+        Dim sPrn As String = Printed(f)
         Assert.Contains("매입처원장", sPrn)
         Assert.Contains("현잔액        11,000", sPrn)
         Assert.Equal("* 출력완료 !", Messages.Last())
@@ -124,7 +111,7 @@ Public Class LedgerJobsTests
         Run(Sub() f.ChtEnterCmd.PerformClick())
         Assert.Equal({"合計", "매출"}, Col(f, "구분"))
         Assert.Equal({"3,000", "8,000"}, Col(f, "현재잔액"))
-        Dim sPrn As String = PrintList(f)
+        Dim sPrn As String = Printed(f)
         Assert.Contains("매출처원장", sPrn)
         Assert.Contains("현잔액         8,000", sPrn)
         Assert.Equal("* 출력완료 !", Messages.Last())

@@ -150,6 +150,20 @@ Friend Module Pda
         Click(f, sButton)
     End Sub
 
+    ' 출력, the print form iTitle and 확인 on PrnConfigFrm, 인쇄 Yes: what reached the printer.
+    Public Function Printed(ByVal f As Form, Optional ByVal iTitle As Integer = 0) As String
+        Dim sFile As String = Dir & "print.txt"
+        Environment.SetEnvironmentVariable("FORPDA_PRINTER_FILE", sFile)
+        IO.File.Delete(sFile)
+        Answers.Enqueue(New Action(Of Form)(Sub(p)
+                                                 CType(p.Controls.Find("ChtTitle" & iTitle & "Cmd", True)(0), Button).PerformClick()
+                                                 CType(p.Controls.Find("ChtEnterCmd", True)(0), Button).PerformClick()
+                                             End Sub))
+        Answers.Enqueue(DialogResult.Yes)
+        Click(f, "ChtPrintCmd")
+        Return If(IO.File.Exists(sFile), IO.File.ReadAllText(sFile), "")
+    End Function
+
     ' The rows a screen's grid shows.
     Public Function Grid(ByVal f As Form, Optional ByVal sName As String = "DataGrid1") As DataView
         Dim o As Object = CType(f.Controls.Find(sName, True)(0), DataGrid).DataSource
