@@ -27,12 +27,6 @@ Public Class SchemaTests
         basCommon.GAdoCmd.ExecuteNonQuery()
     End Sub
 
-    ' Shows the form and raises Activated, which needs a window manager under Xvfb.
-    Private Shared Sub ShowActivated(ByVal f As Form)
-        f.Show()
-        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
-    End Sub
-
     Private Const BlankGds As String = " Select GdsSeq From GdsEditPda Where GdsSeq BetWeen 1 And 1000 And GdsBarcode='' And GdsKey=0 And GdsSu=0 And GdsName='' "
 
     <Fact>
@@ -56,30 +50,40 @@ Public Class SchemaTests
         Assert.Equal(999, Rows(BlankGds))
     End Sub
 
+    ' 초기 설정 작업 from the menu (J53).
     <Fact>
     Public Sub PdaInitRestoresEditRowsAndRefusesWithUnsentSlip()
-        OpenNewDb()
-        GtCreateTable()
+        SeededHandheld()
         Exec(" Delete from ChtEditPda Where ChtSeq>100 ")
         Exec(" Update GdsEditPda Set GdsBarcode='8801', GdsKey=5, GdsName='A', GdsSu=3 Where GdsSeq=7 ")
 
-        Dim f As New PdaInitFrm
-        ShowActivated(f)
-        Assert.True(f.ChtEnterCmd.Enabled)
-        Answers.Enqueue(DialogResult.Yes)        ' 초기 설정을 할까요 ?
+        Run(Sub() Forms.mdiMain.MnuPdaInit.PerformClick())
+        Dim f As PdaInitFrm = CType(GxFrmPdaInit, PdaInitFrm)
+        Activate(f)
+        Answers.Enqueue(DialogResult.No)            ' 초기 설정을 할까요 ? No: nothing changes
+        Run(Sub() f.ChtEnterCmd.PerformClick())
+        Assert.Equal(100, Rows(" Select ChtSeq From ChtEditPda "))
+        Answers.Enqueue(DialogResult.Yes)
         Run(Sub() f.ChtEnterCmd.PerformClick())
         Assert.Equal("설정완료", f.ChtMsg1Lbl.Text)
-        f.Close()
         Assert.Equal(150, Rows(" Select ChtSeq From ChtEditPda Where ChtSeq BetWeen 1 And 150 "))
         Assert.Equal(1000, Rows(BlankGds))
+        f.ChtExitCmd.PerformClick()
+        Assert.Equal(0, GiRunPdaInit)
 
-        ' An unsent purchase slip: the first activation refuses.
+        ' An unsent purchase slip: the menu opens it again and its first activation refuses.
         Exec(" Insert Into MipChit (MctYear, MctMon, MctIO, MctDay, MctChtNo, MctSss1, MctSss10) Values (2024, 1, 1, 5, 1, 1, 0) ")
-        f = New PdaInitFrm
-        ShowActivated(f)
+        Run(Sub() Forms.mdiMain.MnuPdaInit.PerformClick())
+        f = CType(GxFrmPdaInit, PdaInitFrm)
+        Activate(f)
         Assert.False(f.ChtEnterCmd.Enabled)
         Assert.Equal("매입전표(1),전표로그(0)", f.ChtMsg2Lbl.Text)
         f.Close()
+
+        ' Without the right the menu refuses.
+        Exec(" Delete from Manage Where MngMnuID='pda11011' ")
+        Run(Sub() Forms.mdiMain.MnuPdaInit.PerformClick())
+        Assert.Equal("실행권한없음(초기설정작업)!", Messages.Last())
     End Sub
 
 End Class
