@@ -767,6 +767,7 @@ MovePointLine:          '// 수량/Box/Ea
 
     Private Sub ftDisplayGdsEdit()
 
+        ftDisplayGdsSu(0)
         ftDisplayGdsBox(0)
         ftDisplayGdsEa(0)
 

@@ -73,6 +73,7 @@ Partial Public Class ExtChitFrm
 
     '입력값으로 디스플레이
     Private Sub ftDisplayGdsEdit()
+        ftDisplayGdsSu(0)
         ftDisplayGdsBox(0)
         ftDisplayGdsEa(0)
     End Sub

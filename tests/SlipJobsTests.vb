@@ -38,6 +38,16 @@ Public Class SlipJobsTests
         Click(f, "ChtWriteCmd")
     End Sub
 
+    ' The first line opened on the goods panel: the quantity it shows, confirmed as shown on 수량, then 확인 and 닫기.
+    Private Function FirstQuantity(ByVal f As Form) As String
+        Click(f, "ChtGdsEditCmd")
+        Click(f, "ChtEdtInputCmd")
+        FirstQuantity = f.Controls.Find("ChtGdsSuTxt", True)(0).Text
+        Key(f, "ChtGdsSuCmd", FirstQuantity)
+        Click(f, "ChtGdsEnterCmd")
+        Click(f, "ChtEdtExitCmd")
+    End Function
+
     Private Sub Delete(ByVal f As Form)
         Answers.Enqueue(DialogResult.Yes)
         Click(f, "ChtDeltCmd")
@@ -138,6 +148,7 @@ Public Class SlipJobsTests
         Reopen(f)
         Assert.Equal({"이대리", "본창고"}, {f.ChtPsnNameTxt.Text, f.ChtBnkNameTxt.Text})
         Assert.False(f.ChtJumunChk.Checked)
+        Assert.Equal("3", FirstQuantity(f))          ' 사과's own quantity, not the 2 keyed last
         f.ChtJumunChk.Checked = True
         Click(f, "ChtWriteCmd")
         Assert.Equal({0D, 3D}, {Num("Select CmsSaSu From CarMast Where CmsGdsKey=301"), Num("Select CmsHaSu From CarMast Where CmsGdsKey=301")})
@@ -156,17 +167,21 @@ Public Class SlipJobsTests
         Click(f, "ChtSetsCmd") : f.ChtSetIO2Opt.Checked = True : Click(f, "ChtCloseCmd")   ' 설정: 이관
         Click(f, "ChtInputCmd")
         Key(f, "ChtBnkNoCmd", "1")
-        Lines(f, "8801234567893", "3")
+        Lines(f, "8801234567893", "4", "8801234567909", "2")
         Click(f, "ChtWriteCmd")
         Assert.Equal("* 창고2를 입력 하세요 !", Messages.Last())
         Assert.Equal(0D, Num("Select Count(*) From ExtChit"))
         Key(f, "ChtBnkNo2Cmd", "2")
         Click(f, "ChtWriteCmd")
-        Assert.Equal({402D, 3D, 3D}, {Num("Select EctBank2Key From ExtChit Where EctIO=2 And EctChtNo=1"), Num("Select BmsBoSu From BnkMast Where BmsBankKey=401"), Num("Select BmsBiSu From BnkMast Where BmsBankKey=402")})
+        Assert.Equal({402D, 4D, 4D}, {Num("Select EctBank2Key From ExtChit Where EctIO=2 And EctChtNo=1"), Num("Select BmsBoSu From BnkMast Where BmsBankKey=401 And BmsGdsKey=301"), Num("Select BmsBiSu From BnkMast Where BmsBankKey=402 And BmsGdsKey=301")})
 
         Click(f, "ChtCancelCmd")
         Reopen(f)
         Assert.Equal({"본창고", "제2창고"}, {f.ChtBnkNameTxt.Text, f.ChtBnkName2Txt.Text})
+        Assert.Equal("4", FirstQuantity(f))          ' 사과's own quantity, not the 2 keyed last
+        Click(f, "ChtWriteCmd")
+        Assert.Equal(4D, Num("Select BmsBiSu From BnkMast Where BmsBankKey=402 And BmsGdsKey=301"))
+        Reopen(f)
         Delete(f)
         Assert.Equal({0D, 0D}, {Num("Select Count(*) From ExtChit"), Num("Select BmsBiSu From BnkMast Where BmsBankKey=402")})
     End Sub
