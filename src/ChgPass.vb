@@ -288,6 +288,7 @@ Public Class ChgPassFrm
 
         ' Action Query
         trn.Commit()
+        GsLogPass = fsUserNewPass
 
     End Sub
 

@@ -191,8 +191,13 @@ Public Class AdminJobsTests
         Answers.Clear()
         ChangePassword("1234", "4321")
         Assert.Equal({"새로운 비밀번호를 저장할까요 ?"}, Messages)
-        Assert.False(LogsOn("kim", "1234"))
-        Assert.True(LogsOn("kim", "4321"))
+        ChangePassword("1234", "5555")      ' the same session takes the new one as current
+        Assert.Single(Messages)
+        Answers.Clear()
+        ChangePassword("4321", "6666")
+        Assert.Equal(2, Messages.Count)
+        Assert.False(LogsOn("kim", "4321"))
+        Assert.True(LogsOn("kim", "6666"))
     End Sub
 
     <Fact>
