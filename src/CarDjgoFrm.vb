@@ -856,11 +856,11 @@ Public Class CarDjgoFrm
             oT2 = Trim(DataGrid1.Item(iRow, 8).ToString) : DataGrid1.Item(iRow, 8) = GsCurToString122(Val(oT2), 0)
 
             oT3 = Trim(DataGrid1.Item(iRow, 9).ToString)
-            ' Running balance per day: previous balance plus purchases, minus sales, minus
-            ' loading, plus unloading. For example, 100 + 20 - 30 - 5 + 10 = 95. fcCarry holds the
+            ' Running balance per day: previous balance plus purchases, minus sales, plus
+            ' loading, minus unloading. For example, 100 + 20 - 30 + 5 - 10 = 85. fcCarry holds the
             ' opening stock on entry and the closing stock of the range on exit, so it must be
             ' reset before every pass.
-            fcCarry = fcCarry + Val(oT5) - Val(oT6) - Val(oT7) + Val(oT1)
+            fcCarry = fcCarry + Val(oT5) - Val(oT6) + Val(oT7) - Val(oT1)
 
             ' Column 8 comes back empty from the query and ends up showing the balance after this
             ' row's movements.

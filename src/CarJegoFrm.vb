@@ -551,9 +551,9 @@ Public Class CarJegoFrm
             scMcSu = Trim(DataGrid1.Item(oRow, 16).ToString)
             scSaSu = Trim(DataGrid1.Item(oRow, 17).ToString)
             scHaSu = Trim(DataGrid1.Item(oRow, 18).ToString)
-            ' Opening quantity = purchases - sales - loading + unloading before the start date.
-            ' For example, 100 - 30 - 20 + 5 gives 55.
-            oItem1 = Val(scMiSu) - Val(scMcSu) - Val(scSaSu) + Val(scHaSu)
+            ' Opening quantity = purchases - sales + loading - unloading before the start date.
+            ' For example, 100 - 30 + 20 - 5 gives 85.
+            oItem1 = Val(scMiSu) - Val(scMcSu) + Val(scSaSu) - Val(scHaSu)
 
             sGumItem1 = Trim(DataGrid1.Item(oRow, 0).ToString)                                  ' 번호
             sGumItem2 = Trim(DataGrid1.Item(oRow, 1).ToString)                                  ' 이름
@@ -574,10 +574,10 @@ Public Class CarJegoFrm
             sGumItem8 = Trim(DataGrid1.Item(oRow, 7).ToString)                                  ' 하차수량
             DataGrid1.Item(oRow, 7) = GsCurToString122int(Val(sGumItem8), 1)
 
-            ' Current quantity = opening + period purchases - sales - loading + unloading. For
-            ' example, 55 + 10 - 4 - 6 + 2 gives 57, and with a price of 1,000 the current value
-            ' is 57,000.
-            oItem2 = oItem1 + Val(sGumItem5) - Val(sGumItem6) - Val(sGumItem7) + Val(sGumItem8)
+            ' Current quantity = opening + period purchases - sales + loading - unloading. For
+            ' example, 85 + 10 - 4 + 6 - 2 gives 95, and with a price of 1,000 the current value
+            ' is 95,000.
+            oItem2 = oItem1 + Val(sGumItem5) - Val(sGumItem6) + Val(sGumItem7) - Val(sGumItem8)
             sGumItem9 = Trim(DataGrid1.Item(oRow, 8).ToString)                                  ' 현재수량
             DataGrid1.Item(oRow, 8) = GsCurToString122int(oItem2, 1)
 

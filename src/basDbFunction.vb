@@ -1908,7 +1908,8 @@ Module basDbFunction
     ''' <summary>
     ''' Returns the stock of one goods key carried by vehicle CarKey. CarKey is matched against
     ''' CmsPsnKey, and CarKey = 0 takes every CmsPsnKey above 0. The window is the same as
-    ''' GcGetGdsJego. The sums tMiSu + tHaSu and tMcSu + tSaSu go to GcSub in that order.
+    ''' GcGetGdsJego. The sums tMiSu + tSaSu (in, with loading) and tMcSu + tHaSu (out, with
+    ''' unloading) go to GcSub in that order.
     ''' </summary>
     Public Function GcGetCarJego(ByVal GdsKey As Decimal, ByVal CarKey As Decimal, ByVal gsDate As String) As Decimal
         Dim CarReader As SqlCeDataReader
@@ -1944,7 +1945,7 @@ Module basDbFunction
         While CarReader.Read()
             lCount = lCount + 1
             '입력월직전까지 입고량
-            GcGetCarJego = GcSub((GcGetNullValue(CarReader, "tMiSu") + GcGetNullValue(CarReader, "tHaSu")), (GcGetNullValue(CarReader, "tMcSu") + GcGetNullValue(CarReader, "tSaSu")), 2)
+            GcGetCarJego = GcSub((GcGetNullValue(CarReader, "tMiSu") + GcGetNullValue(CarReader, "tSaSu")), (GcGetNullValue(CarReader, "tMcSu") + GcGetNullValue(CarReader, "tHaSu")), 2)
 
         End While
         CarReader.Close()

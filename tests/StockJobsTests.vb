@@ -116,19 +116,20 @@ Public Class StockJobsTests
     Public Sub CarJegoOfOneStaffAndItsDailyLedger()
         Seeded()
         Row("CarMast", "CmsYear", 2024, "CmsMon", 3, "CmsDay", 0, "CmsDate", "20240300", "CmsPsnKey", 101, "CmsGdsKey", 301, "CmsMiSu", 30)
-        Row("CarMast", "CmsYear", 2024, "CmsMon", 3, "CmsDay", 12, "CmsDate", "20240312", "CmsPsnKey", 101, "CmsGdsKey", 301, "CmsMiSu", 5, "CmsMcSu", 2)
+        Row("CarMast", "CmsYear", 2024, "CmsMon", 3, "CmsDay", 5, "CmsDate", "20240305", "CmsPsnKey", 101, "CmsGdsKey", 301, "CmsSaSu", 4, "CmsHaSu", 1)
+        Row("CarMast", "CmsYear", 2024, "CmsMon", 3, "CmsDay", 12, "CmsDate", "20240312", "CmsPsnKey", 101, "CmsGdsKey", 301, "CmsMiSu", 5, "CmsMcSu", 2, "CmsSaSu", 6, "CmsHaSu", 3)
         Row("CarMast", "CmsYear", 2024, "CmsMon", 3, "CmsDay", 12, "CmsDate", "20240312", "CmsPsnKey", 102, "CmsGdsKey", 301, "CmsMcSu", 7)
         Dim f As CarJegoFrm = CType(Open(Forms.mdiMain.MnuCarJego, Function() GxFrmCarJego), CarJegoFrm)
         f.ChtEditCmd.PerformClick()
         Type("1", f.ChtPsnNoCmd)
         Assert.Equal("김사원", f.ChtPsnNameTxt.Text)
-        Query(f, #3/1/2024#, #3/31/2024#)
-        Dim r = Line(f, "1")
-        Assert.Equal({"30", "5", "2", "33", "33,000"}, {r(3), r(4), r(5), r(8), r(14)})
+        Query(f, #3/10/2024#, #3/31/2024#)
+        Dim r = Line(f, "1")      ' 상차 loads the vehicle, 하차 unloads it, as 재고 이월 carries them
+        Assert.Equal({"33", "5", "2", "6", "3", "39", "39,000"}, {r(3), r(4), r(5), r(6), r(7), r(8), r(14)})
         Daily(f, "1")
         Dim d As CarDjgoFrm = CType(GxFrmCarDjgo, CarDjgoFrm)
-        Assert.Equal({"김사원", "사과"}, {d.ChtPsnNameTxt.Text, d.ChtGdsNameTxt.Text})
-        Assert.Equal({"12", "5.00", "2.00", "33.00"}, {CStr(Grid(d)(0)(2)), Grid(d)(0)(4), Grid(d)(0)(5), Grid(d)(0)(8)})
+        Assert.Equal({"김사원", "사과", "33.00"}, {d.ChtPsnNameTxt.Text, d.ChtGdsNameTxt.Text, d.ChtTotGum1Lbl.Text})
+        Assert.Equal({"12", "5.00", "2.00", "39.00"}, {CStr(Grid(d)(0)(2)), Grid(d)(0)(4), Grid(d)(0)(5), Grid(d)(0)(8)})
     End Sub
 
     <Fact>
