@@ -39,6 +39,7 @@ Friend Module Pda
         If fTimer Is Nothing Then fTimer = New Timer With {.Interval = 20} : fTimer.Start()
         a()
         Application.DoEvents()
+        GC.Collect() : GC.WaitForPendingFinalizers()      ' closed screens' fonts are freed now, not by the finalizer thread while the next screen draws (libgdiplus)
     End Sub
 
     ' Saves the settings of profile 0 through LogSettingFrm, as 저장 does.
