@@ -81,15 +81,13 @@ Public Class BnkDjgoFrm
         If fcSetGdsKey = 0 Then Return
 
         Dim stDate As String
-        ' The fixed positions 1-4, 6-2 and 9-2 assume the short date pattern is four-digit year
-        ' first, then two-digit month and day. With any other pattern, the year, month and day
-        ' read here are wrong.
-        stDate = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd, so the fixed positions 1-4, 6-2 and 9-2 hold.
+        stDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(stDate, 1, 4))
         fiStMon = Val(GsMid(stDate, 6, 2))
         fiStDay = Val(GsMid(stDate, 9, 2))
 
-        stDate = DateTimePicker2.Value.ToShortDateString
+        stDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(stDate, 1, 4))
         fiEdMon = Val(GsMid(stDate, 6, 2))
         fiEdDay = Val(GsMid(stDate, 9, 2))
@@ -330,11 +328,12 @@ Public Class BnkDjgoFrm
 
         fsCc = Chr(e.KeyCode)
         ' The first digit or sign key after focus clears the field, so typing replaces the old
-        ' value instead of appending to it. Chr of the key code only matches keys whose codes fall
-        ' on those characters. fiSw is shared by all fields and reset on each GotFocus.
+        ' value instead of appending to it. The key code is tested, so the number pad's keys count
+        ' too. fiSw is shared by all fields and reset on each GotFocus.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or _
-                fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtBnkNoTxt.Text = ""
             End If
             fiSw = 1
@@ -467,8 +466,9 @@ Public Class BnkDjgoFrm
     Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or _
-                fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtGdsNo0Txt.Text = ""
             End If
             fiSw = 1
@@ -523,8 +523,9 @@ Public Class BnkDjgoFrm
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or _
-                fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtGdsNo1Txt.Text = ""
             End If
             fiSw = 1
@@ -579,8 +580,9 @@ Public Class BnkDjgoFrm
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or _
-                fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtGdsNo2Txt.Text = ""
             End If
             fiSw = 1
@@ -707,15 +709,18 @@ Public Class BnkDjgoFrm
             ' still shows.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            If gridapdapter.SelectCommand IsNot Nothing Then gridapdapter.SelectCommand.Dispose()
+            gridapdapter.Dispose()
         End Try
 
         foMaxCol = 26
-        ' With no rows, ftDisplayNotDisp is not called, so the totals panel keeps the text from
-        ' the previous query.
+        ' ftDisplayNotDisp runs even with no rows, so the totals panel does not keep the text
+        ' from the previous query.
         If foMaxRow > 0 Then
             ftInitColsRtn(1)
-            ftDisplayNotDisp()
         End If
+        ftDisplayNotDisp()
 
         DataGrid1.Visible = True
         ftGotoDataGrid(0)
