@@ -353,8 +353,9 @@ L0:
 
                         ' Any separators the Auto format adds are dropped on the next rebuild,
                         ' since only digits, signs, the point and % are kept. The % suffix is put
-                        ' back by hand.
-                        If CalAutoChk.Checked = True Then
+                        ' back by hand. A number with a point is left as typed, since the format
+                        ' drops the decimals.
+                        If CalAutoChk.Checked = True And InStr(vsUnit, ".") = 0 Then
                             vsUnit = GsCurToString140(GcStrToCurrency(vsUnit), 1) & IIf(GsRight(vsUnit, 1) = "%", "%", "")
                         End If
                         If Trim(vsBuf) <> "" Then
