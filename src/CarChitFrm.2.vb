@@ -295,8 +295,9 @@ Partial Public Class CarChitFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." _
-                Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtSetPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -381,8 +382,9 @@ Partial Public Class CarChitFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." _
-                Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtSetBnkNoTxt.Text = ""
             End If
             fiSw = 1
@@ -579,11 +581,10 @@ Partial Public Class CarChitFrm
 
     Private Sub DateTimePicker1_ValueChanged(sender As Object, e As System.EventArgs) Handles DateTimePicker1.ValueChanged
 
-        Dim lsSelectDate As String = DateTimePicker1.Value.ToShortDateString
+        Dim lsSelectDate As String = Format(DateTimePicker1.Value, "yyyy-MM-dd")
 
-        ' Assumes the short date string is year first with two-digit month and day and
-        ' single-character separators, so the year is at 1-4, the month at 6-7 and the day at
-        ' 9-10. Any other device date format gives wrong parts.
+        ' The date is formatted as yyyy-MM-dd, so the year is at 1-4, the month at 6-7 and the
+        ' day at 9-10.
         fiYear = CInt(Val(GsMid(lsSelectDate, 1, 4)))
         fiMon = CInt(Val(GsMid(lsSelectDate, 6, 2)))
         fiDay = CInt(Val(GsMid(lsSelectDate, 9, 2)))
