@@ -61,7 +61,9 @@ Partial Public Class CarChitFrm
         ' The first key after focus that maps to a digit or sign clears the field, so typing
         ' replaces the shown number rather than appending to it. Later keys edit normally.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Windows.Forms.Keys.D0 And e.KeyCode <= Windows.Forms.Keys.D9) Or (e.KeyCode >= Windows.Forms.Keys.NumPad0 And e.KeyCode <= Windows.Forms.Keys.NumPad9) _
+                Or e.KeyCode = Windows.Forms.Keys.OemPeriod Or e.KeyCode = Windows.Forms.Keys.Decimal Or (e.KeyCode = Windows.Forms.Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Windows.Forms.Keys.Add Or e.KeyCode = Windows.Forms.Keys.OemMinus Or e.KeyCode = Windows.Forms.Keys.Subtract Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -214,7 +216,9 @@ Partial Public Class CarChitFrm
     Private Sub ChtBnkNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtBnkNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Windows.Forms.Keys.D0 And e.KeyCode <= Windows.Forms.Keys.D9) Or (e.KeyCode >= Windows.Forms.Keys.NumPad0 And e.KeyCode <= Windows.Forms.Keys.NumPad9) _
+                Or e.KeyCode = Windows.Forms.Keys.OemPeriod Or e.KeyCode = Windows.Forms.Keys.Decimal Or (e.KeyCode = Windows.Forms.Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Windows.Forms.Keys.Add Or e.KeyCode = Windows.Forms.Keys.OemMinus Or e.KeyCode = Windows.Forms.Keys.Subtract Then
                 ChtBnkNoTxt.Text = ""
             End If
             fiSw = 1
@@ -551,12 +555,13 @@ Partial Public Class CarChitFrm
                     sStr = sStr & GsGetDbLeftHanSpace(sGds, 13) & " "
                     sGds = "    "
                     If GcdTax(iI) = 1 Then
-                        If GcdZtax(iI) = 1 Then
+                        If GcdZtax(iI) = 0 Then
                             sGds = "면세"
                         Else
                             sGds = "영세"
                         End If
                     End If
+                    sStr = sStr & sGds
 
                     sStr = sStr & Chr(13) & Chr(10)
                 End If
