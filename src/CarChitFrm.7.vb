@@ -35,7 +35,7 @@ Partial Public Class CarChitFrm
         ' On the first key after focus, a digit, ".", "+" or "-" clears the box so typing replaces
         ' the old quantity. Other keys leave it as is. GotFocus resets fiSw.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtGdsEaTxt.Text = ""
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) Or eventArgs.KeyCode = Keys.Add Or eventArgs.KeyCode = Keys.OemMinus Or eventArgs.KeyCode = Keys.Subtract Then ChtGdsEaTxt.Text = ""
             fiSw = 1
         End If
         If eventArgs.KeyCode = Keys.Escape Then ChtGdsExitCmd.Focus()
