@@ -77,15 +77,14 @@ Public Class CarClstFrm
 
         Dim sDate As String
 
-        ' The fixed offsets 1, 6 and 9 assume a short date pattern with a four-digit year first
-        ' and a two-digit month and day after one-character separators. For example, 2024-03-07
-        ' gives 2024, 3 and 7. Any other regional pattern yields wrong parts.
-        sDate = DateTimePicker1.Value.ToShortDateString()
+        ' The date is formatted as yyyy-MM-dd and cut at fixed offsets 1, 6 and 9. For example,
+        ' 2024-03-07 gives 2024, 3 and 7.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(sDate, 1, 4))
         fiStMon = Val(GsMid(sDate, 6, 2))
         fiStDay = Val(GsMid(sDate, 9, 2))
 
-        sDate = DateTimePicker2.Value.ToShortDateString()
+        sDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sDate, 1, 4))
         fiEdMon = Val(GsMid(sDate, 6, 2))
         fiEdDay = Val(GsMid(sDate, 9, 2))
@@ -564,7 +563,9 @@ Public Class CarClstFrm
         ' empties it so the typed number replaces the old one instead of appending.
         fsCc = Chr(e.KeyCode())
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode() >= Keys.D0 And e.KeyCode() <= Keys.D9) Or (e.KeyCode() >= Keys.NumPad0 And e.KeyCode() <= Keys.NumPad9) _
+                Or e.KeyCode() = Keys.OemPeriod Or e.KeyCode() = Keys.Decimal Or (e.KeyCode() = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode() = Keys.Add Or e.KeyCode() = Keys.OemMinus Or e.KeyCode() = Keys.Subtract Then
                 ChtPsnNoTxt.Text = ""         ' Text-PsnNoTxtClear
             End If
             fiSw = 1
@@ -732,6 +733,9 @@ Public Class CarClstFrm
             ' routines treat as no rows.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            MdSqlAdapter.SelectCommand.Dispose()
+            MdSqlAdapter.Dispose()
         End Try
 
         ' This must equal the number of SELECT columns and the number of entries in sCol.
