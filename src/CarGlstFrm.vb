@@ -131,14 +131,14 @@ Public Class CarGlstFrm
                                   ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         '-------------------------------------------------------------------------------------
         Dim sDate As String
-        ' The Mid positions assume a zero-padded yyyy-MM-dd or yyyy/MM/dd short date. For
-        ' "yyyy-03-05" this yields month 3 and day 5. Any other regional format gives wrong parts.
-        sDate = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd for the Mid positions. For "yyyy-03-05" this
+        ' yields month 3 and day 5.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(sDate, 1, 4))
         fiStMon = Val(GsMid(sDate, 6, 2))
         fiStDay = Val(GsMid(sDate, 9, 2))
 
-        sDate = DateTimePicker2.Value.ToShortDateString
+        sDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sDate, 1, 4))
         fiEdMon = Val(GsMid(sDate, 6, 2))
         fiEdDay = Val(GsMid(sDate, 9, 2))
@@ -299,6 +299,9 @@ Public Class CarGlstFrm
         ' PDA number is zero-padded to two digits, for example 7 gives "07".
         fsPrtDate = GsNowDate8(1)
         fsPrtTime = GsNowTime6(1)
+        fiPrtYear = GiYear
+        fiPrtMon = GiMon
+        fiPrtDay = GiDay
         '----------------------------------------------------------------------------------------
         Call BbPrt.PrintText("    차량상품집계" & vbCrLf, 24)
         '----------------------------------------------------------------------------------------
@@ -654,7 +657,9 @@ Public Class CarGlstFrm
         If fiSw = 0 Then
             ' Only the first key after focus is checked. A digit, point or sign clears the old
             ' number so typing replaces it. Other keys leave the text in place.
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= System.Windows.Forms.Keys.D0 And e.KeyCode <= System.Windows.Forms.Keys.D9) Or (e.KeyCode >= System.Windows.Forms.Keys.NumPad0 And e.KeyCode <= System.Windows.Forms.Keys.NumPad9) _
+                Or e.KeyCode = System.Windows.Forms.Keys.OemPeriod Or e.KeyCode = System.Windows.Forms.Keys.Decimal Or (e.KeyCode = System.Windows.Forms.Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = System.Windows.Forms.Keys.Add Or e.KeyCode = System.Windows.Forms.Keys.OemMinus Or e.KeyCode = System.Windows.Forms.Keys.Subtract Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -840,6 +845,8 @@ Public Class CarGlstFrm
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err().Number, 0) & "] " & Err().Description)
         End Try
+        WelderixDataAdapter.SelectCommand.Dispose()
+        WelderixDataAdapter.Dispose()
 
         foMaxCol = 18
 
