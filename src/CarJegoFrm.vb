@@ -50,14 +50,13 @@ Public Class CarJegoFrm
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         Dim sDate As String
 
-        ' The slicing assumes ToShortDateString gives year first, with a 2-digit month at position
-        ' 6 and a 2-digit day at position 9. Any other regional date format gives wrong values.
-        sDate = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd, so the month is at position 6 and the day at 9.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(sDate, 1, 4))
         fiStMon = Val(GsMid(sDate, 6, 2))
         fiStDay = Val(GsMid(sDate, 9, 2))
 
-        sDate = DateTimePicker2.Value.ToShortDateString
+        sDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sDate, 1, 4))
         fiEdMon = Val(GsMid(sDate, 6, 2))
         fiEdDay = Val(GsMid(sDate, 9, 2))
@@ -158,8 +157,8 @@ Public Class CarJegoFrm
             GcGdsCodeNos = cGdsCodeNo
             mdiMain.GtRunGdsCode(0)
         Else
-            sStDate = DateTimePicker1.Value.ToShortDateString
-            sEdDate = DateTimePicker2.Value.ToShortDateString
+            sStDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+            sEdDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
 
             GcCarDjgoNos = cGdsCodeNo
             GoCarDjgoNos = foSetPsnNo
@@ -340,7 +339,9 @@ Public Class CarJegoFrm
         ' fiSw is reset on GotFocus. The first digit or sign key after focus clears the box, so
         ' typing replaces the old number instead of appending to it.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -504,6 +505,9 @@ Public Class CarJegoFrm
             ' navigation handler.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            adoDataAdapter.SelectCommand.Dispose()
+            adoDataAdapter.Dispose()
         End Try
 
         ' Set even when the fill fails, so the "~" button can still rebuild the column styles.
