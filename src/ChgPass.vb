@@ -101,12 +101,14 @@ Public Class ChgPassFrm
         ChtEnterCmd.Enabled = False
         Me.Enabled = False
         Call GtDoEvents()                                    '화면 다시 그림
-        ' LogOn Table Data Modify
-        Call ftDataWriteRtn()                                '저장 Procedure
-
-        Me.Enabled = True
-        ChtEnterCmd.Enabled = True
-        Call GtMouseWait(0)                                 '마우스 모양 변경
+        Try
+            ' LogOn Table Data Modify
+            Call ftDataWriteRtn()                                '저장 Procedure
+        Finally
+            Me.Enabled = True
+            ChtEnterCmd.Enabled = True
+            Call GtMouseWait(0)                                 '마우스 모양 변경
+        End Try
 
         '---------------------------------------------------------------------------
         ' 암호, 확인암호 Clear
@@ -250,6 +252,7 @@ Public Class ChgPassFrm
         Dim trn As SqlCeTransaction = GAdoCon.BeginTransaction()
         cmd = GAdoCon.CreateCommand()
         cmd.Transaction = trn
+        Try
 
         '---------------------------------------------------------------------------
         ' 1. LogOn Update 및 LogOns Delete 
@@ -288,6 +291,12 @@ Public Class ChgPassFrm
 
         ' Action Query
         trn.Commit()
+        Catch
+            trn.Rollback()
+            Throw
+        Finally
+            cmd.Dispose()
+        End Try
         GsLogPass = fsUserNewPass
 
     End Sub
