@@ -423,11 +423,13 @@ Public Class ChtPrisFrm
 		ChtTrsNoTxt.BackColor = Color.Yellow
 	End Sub
 	Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
-		' Main-row digit keys have key codes equal to the characters "0" to "9", which is why Chr
-		' works for them.
+		' The key code is tested, so digit, point and sign keys count from both the main row and
+		' the number pad.
 		fsCc = Chr(e.KeyCode)
 		If fiSw = 0 Then
-			If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+				Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+				Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
 				ChtTrsNoTxt.Text = ""
 			End If
 			fiSw = 1
@@ -531,7 +533,9 @@ Public Class ChtPrisFrm
 	Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
 		fsCc = Chr(e.KeyCode)
 		If fiSw = 0 Then
-			If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+				Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+				Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
 				ChtGdsNo0Txt.Text = ""
 			End If
 			fiSw = 1
@@ -590,7 +594,9 @@ Public Class ChtPrisFrm
 	Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
 		fsCc = Chr(e.KeyCode)
 		If fiSw = 0 Then
-			If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+				Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+				Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
 				ChtGdsNo1Txt.Text = ""
 			End If
 			fiSw = 1
@@ -649,7 +655,9 @@ Public Class ChtPrisFrm
 	Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
 		fsCc = Chr(e.KeyCode)
 		If fiSw = 0 Then
-			If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+				Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+				Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
 				ChtGdsNo2Txt.Text = ""
 			End If
 			fiSw = 1
@@ -872,6 +880,9 @@ Public Class ChtPrisFrm
 			' nothing. The grid keeps its previous data source.
 			foMaxRow = 0
 			MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+		Finally
+			zAdapter.SelectCommand.Dispose()
+			zAdapter.Dispose()
 		End Try
 		' 13 is the number of columns in every SELECT above. ftDisplayNotDisp reads column 13 - 3
 		' = 10 for the product status and 13 - 2 = 11 for the partner status.
