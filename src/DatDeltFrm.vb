@@ -138,13 +138,13 @@ Public Class DatDeltFrm
         StYearTxt.BackColor = System.Drawing.Color.Yellow
     End Sub
     Private Sub StYearTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles StYearTxt.KeyDown
-        ' Digit keys give "0" to "9" here because Keys.D0 to Keys.D9 share those character codes.
+        ' The first-key test below checks the key code, so main-row and keypad keys both count.
         fsCc = Chr(e.KeyCode)
 
         ' A first key that is a digit, '.', '+' or '-' clears the box, so typing replaces the old
         ' value. Any first key sets fiSw, so later keys add to the text.
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 StYearTxt.Text = ""
             End If
             fiSw = 1
@@ -209,7 +209,7 @@ Public Class DatDeltFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 StMonTxt.Text = ""
             End If
             fiSw = 1
@@ -275,7 +275,7 @@ Public Class DatDeltFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 EdYearTxt.Text = ""
             End If
             fiSw = 1
@@ -341,7 +341,7 @@ Public Class DatDeltFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 EdMonTxt.Text = ""
             End If
             fiSw = 1
@@ -412,10 +412,10 @@ Public Class DatDeltFrm
                 ftDeltGdsLmch()
             End If
 
-            ' Monthly deletion needs all four values to be nonzero. An empty or unparsed box
-            ' leaves its value at zero and skips every month table, but by then the three price
-            ' tables above have already been cleared.
-            If fiStYear <> 0 AndAlso fiStMon <> 0 AndAlso fiEdYear <> 0 AndAlso fiEdMon <> 0 Then
+            ' Monthly deletion needs both years to be nonzero and both months to lie from 1 to 12.
+            ' An empty or unparsed box leaves its value at zero and skips every month table, but by
+            ' then the three price tables above have already been cleared.
+            If fiStYear <> 0 AndAlso fiStMon >= 1 AndAlso fiStMon <= 12 AndAlso fiEdYear <> 0 AndAlso fiEdMon >= 1 AndAlso fiEdMon <= 12 Then
 
 
                 ' A start later than the end falls into this empty branch, so no month is deleted
