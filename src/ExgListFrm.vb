@@ -47,17 +47,15 @@ Public Class ExgListFrm
         Dim oDat As String
 
         oDat = DateTimePicker1.Value.ToShortDateString
-        ' The short date string is cut by fixed positions: year from characters 1 to 4, month from
-        ' 6 to 7 and day from 9 to 10. This holds only for a year-first pattern such as
-        ' yyyy/ELLEDEX/dd. Any other short-date layout yields other numbers, and Val gives 0 for a
-        ' non-numeric piece.
-        fiStYear = CInt(Val(GsMid(oDat, 1, 4)))
-        fiStMon = CInt(Val(GsMid(oDat, 6, 2)))
-        fiStDay = CInt(Val(GsMid(oDat, 9, 2)))
+        ' The year, month and day are taken from the picker values, so the system short-date
+        ' layout does not affect them.
+        fiStYear = DateTimePicker1.Value.Year
+        fiStMon = DateTimePicker1.Value.Month
+        fiStDay = DateTimePicker1.Value.Day
         oDat = DateTimePicker2.Value.ToShortDateString
-        fiEdYear = CInt(Val(GsMid(oDat, 1, 4)))
-        fiEdMon = CInt(Val(GsMid(oDat, 6, 2)))
-        fiEdDay = CInt(Val(GsMid(oDat, 9, 2)))
+        fiEdYear = DateTimePicker2.Value.Year
+        fiEdMon = DateTimePicker2.Value.Month
+        fiEdDay = DateTimePicker2.Value.Day
 
         ChtSetsFme.Visible = False
         ' Enter is disabled while the data loads, so a second tap cannot start the load again. The
@@ -291,10 +289,7 @@ Public Class ExgListFrm
         ' it instead of appending. Chr(e.KeyCode) gives "0" to "9" for the top-row digit keys.
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or _
-                    fsCc = "." Or _
-                    fsCc = "+" Or _
-                    fsCc = "-" Then
+            If ftIsClearKey(e.KeyCode) Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -382,10 +377,7 @@ Public Class ExgListFrm
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or _
-                    fsCc = "." Or _
-                    fsCc = "+" Or _
-                    fsCc = "-" Then
+            If ftIsClearKey(e.KeyCode) Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
@@ -410,6 +402,13 @@ Public Class ExgListFrm
         ChtTrsNoTxt.BackColor = Color.White
         Call ftDisplayTrsName()
     End Sub
+    Private Function ftIsClearKey(ByVal k As Keys) As Boolean
+        Return (k >= Keys.D0 AndAlso k <= Keys.D9) OrElse _
+            (k >= Keys.NumPad0 AndAlso k <= Keys.NumPad9) OrElse _
+            k = Keys.OemPeriod OrElse k = Keys.Decimal OrElse _
+            k = Keys.Add OrElse k = Keys.Oemplus OrElse _
+            k = Keys.Subtract OrElse k = Keys.OemMinus
+    End Function
 
     Private Sub DataGrid1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid1.Click
         ftGridSeltTitle()
