@@ -11,14 +11,16 @@ Partial Public Class ExtChitFrm
     Inherits System.Windows.Forms.Form
 
     Private Sub ChtBnkNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtBnkNoTxt.KeyDown
-        ' For the top-row digit keys the key code equals the character code of '0' to '9', so Chr
-        ' gives the digit.
+        ' The first-key check tests the key code, so digit, point and sign keys count from both the
+        ' top row and the number pad.
         fsCc = Chr(e.KeyCode)
         ' fiSw is 0 only for the first key after the box gains focus. A leading digit, '.', '+' or
         ' '-' empties the box so typing replaces the old number, and any first key sets fiSw to 1
         ' so later keys append.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtBnkNoTxt.Text = ""
             End If
             fiSw = 1
@@ -127,7 +129,9 @@ A_10:
         fsCc = Chr(e.KeyCode)
         ' Same first-key rule as the first bank box; fiSw is reset in this box's GotFocus.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtBnkNo2Txt.Text = ""
             End If
             fiSw = 1
@@ -440,12 +444,13 @@ A_270:
                 sGds = sGds & GsGetDbLeftHanSpace(sGcd, 13) & " "
                 sGcd = "    "
                 If GcdTax(lMok) = 1 Then
-                    If GcdZtax(lMok) = 1 Then
+                    If GcdZtax(lMok) = 0 Then
                         sGcd = "면세"
                     Else
                         sGcd = "영세"
                     End If
                 End If
+                sGds = sGds & sGcd
 
                 sGds = sGds & vbCrLf
             End If
