@@ -77,7 +77,9 @@ Partial Public Class ExtChitFrm
         ' Only the first key after focus is checked. If it starts a number, the old text is
         ' cleared so the typing replaces it. Navigation keys leave the text as it is.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then
+            If (eventArgs.KeyCode >= System.Windows.Forms.Keys.D0 And eventArgs.KeyCode <= System.Windows.Forms.Keys.D9) Or (eventArgs.KeyCode >= System.Windows.Forms.Keys.NumPad0 And eventArgs.KeyCode <= System.Windows.Forms.Keys.NumPad9) _
+                Or eventArgs.KeyCode = System.Windows.Forms.Keys.OemPeriod Or eventArgs.KeyCode = System.Windows.Forms.Keys.Decimal Or (eventArgs.KeyCode = System.Windows.Forms.Keys.Oemplus And eventArgs.Shift) _
+                Or eventArgs.KeyCode = System.Windows.Forms.Keys.Add Or eventArgs.KeyCode = System.Windows.Forms.Keys.OemMinus Or eventArgs.KeyCode = System.Windows.Forms.Keys.Subtract Then
                 ChtGdsBoxTxt.Text = ""
             End If
             fiSw = 1
@@ -127,7 +129,9 @@ Partial Public Class ExtChitFrm
     Private Sub ChtGdsEaTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsEaTxt.KeyDown
         fsCc = Chr(eventArgs.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then
+            If (eventArgs.KeyCode >= System.Windows.Forms.Keys.D0 And eventArgs.KeyCode <= System.Windows.Forms.Keys.D9) Or (eventArgs.KeyCode >= System.Windows.Forms.Keys.NumPad0 And eventArgs.KeyCode <= System.Windows.Forms.Keys.NumPad9) _
+                Or eventArgs.KeyCode = System.Windows.Forms.Keys.OemPeriod Or eventArgs.KeyCode = System.Windows.Forms.Keys.Decimal Or (eventArgs.KeyCode = System.Windows.Forms.Keys.Oemplus And eventArgs.Shift) _
+                Or eventArgs.KeyCode = System.Windows.Forms.Keys.Add Or eventArgs.KeyCode = System.Windows.Forms.Keys.OemMinus Or eventArgs.KeyCode = System.Windows.Forms.Keys.Subtract Then
                 ChtGdsEaTxt.Text = ""
             End If
             fiSw = 1
