@@ -133,15 +133,14 @@ Public Class ExtClstFrm
         Dim sCnvtDate As String
         '
         'DateTimePicker 변환
-        sCnvtDate = DateTimePicker1.Value.ToShortDateString
-        ' The short date string is cut at fixed positions, so the device's short date format must
-        ' be year first, with a four-digit year and two-digit month and day. For example,
-        ' 2006-06-03 gives 2006, 6 and 3. Any other layout yields wrong start and end values.
+        sCnvtDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+        ' The date is formatted as yyyy-MM-dd and cut at fixed positions. For example,
+        ' 2006-06-03 gives 2006, 6 and 3.
         fiStYear = Val(GsMid(sCnvtDate, 1, 4))
         fiStMon = Val(GsMid(sCnvtDate, 6, 2))
         fiStDay = Val(GsMid(sCnvtDate, 9, 2))
         '
-        sCnvtDate = DateTimePicker2.Value.ToShortDateString
+        sCnvtDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sCnvtDate, 1, 4))
         fiEdMon = Val(GsMid(sCnvtDate, 6, 2))
         fiEdDay = Val(GsMid(sCnvtDate, 9, 2))
@@ -172,7 +171,7 @@ Public Class ExtClstFrm
         GtMouseWait(0)
         ChtEnterCmd.Enabled = True
         '
-        fiExtViewIO = fiExtChitIO
+        If foMaxRow > 0 Then fiExtViewIO = fiExtChitIO
         '
     End Sub
     '
@@ -594,7 +593,9 @@ Public Class ExtClstFrm
         fsCc = Chr(e.KeyCode)
         '
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -692,7 +693,9 @@ Public Class ExtClstFrm
         fsCc = Chr(e.KeyCode)
         '
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
@@ -825,6 +828,9 @@ Public Class ExtClstFrm
             ' foMaxRow 0 blocks navigation, the title bar and the list print loop.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            WelderixDataAdapter.SelectCommand.Dispose()
+            WelderixDataAdapter.Dispose()
         End Try
         '
         foMaxCol = 13
