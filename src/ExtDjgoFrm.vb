@@ -111,15 +111,14 @@ Public Class ExtDjgoFrm
         If ChtSetIO8Opt.Checked = True Then fiExtChitIO = 8
         If ChtSetIO9Opt.Checked = True Then fiExtChitIO = 9
 
-        oStr = DateTimePicker1.Value.ToShortDateString
+        oStr = Format(DateTimePicker1.Value, "yyyy-MM-dd")
 
-        ' Positions 1-4, 6-7 and 9-10 assume a year-first short date with two-digit month and day,
-        ' like yyyy-MM-dd. Any other short date layout gives wrong year, month and day.
+        ' Positions 1-4, 6-7 and 9-10 hold year, month and day of the yyyy-MM-dd text.
         fiStYear = Val(GsMid(oStr, 1, 4))
         fiStMon = Val(GsMid(oStr, 6, 2))
         fiStDay = Val(GsMid(oStr, 9, 2))
 
-        oStr = DateTimePicker2.Value.ToShortDateString
+        oStr = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(oStr, 1, 4))
         fiEdMon = Val(GsMid(oStr, 6, 2))
         fiEdDay = Val(GsMid(oStr, 9, 2))
@@ -425,7 +424,9 @@ Public Class ExtDjgoFrm
         ' fiSw is reset on GotFocus. So the first digit, point or sign typed after focusing clears
         ' the field, and the entry replaces the old value instead of appending.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtGdsNo0Txt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then ChtGdsNo0Txt.Text = ""
             fiSw = 1
         End If
         If e.KeyCode = Keys.Escape Then ChtCloseCmd.Focus()
@@ -483,7 +484,9 @@ Public Class ExtDjgoFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtGdsNo1Txt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then ChtGdsNo1Txt.Text = ""
             fiSw = 1
         End If
         If e.KeyCode = Keys.Escape Then ChtCloseCmd.Focus()
@@ -538,7 +541,9 @@ Public Class ExtDjgoFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtGdsNo2Txt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+                Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then ChtGdsNo2Txt.Text = ""
             fiSw = 1
         End If
         If e.KeyCode = Keys.Escape Then ChtCloseCmd.Focus()
@@ -654,6 +659,9 @@ Public Class ExtDjgoFrm
         Catch ex As Exception
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            oAdt.SelectCommand.Dispose()
+            oAdt.Dispose()
         End Try
 
         ' Eight matches the eight columns the query returns and the eight entries in oColStr.
@@ -661,8 +669,8 @@ Public Class ExtDjgoFrm
         If foMaxRow > 0 Then
             ' The columns are styled before the cells are rewritten, and only when there are rows.
             Call ftInitColsRtn(1)
-            Call ftDisplayNotDisp()
         End If
+        Call ftDisplayNotDisp()
 
         DataGrid1.Visible = True
         Call ftGotoDataGrid(0)
