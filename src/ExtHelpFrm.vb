@@ -298,7 +298,11 @@ Public Class ExtHelpFrm
             ' the next good load.
             GoExtHelpRows = 0
             GiExtHelpIsName = 0
+            DataGrid1.DataSource = New DataView(New DataTable("WelderixDataTable")) With {.AllowNew = False}
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            oSqlDataAdapter.SelectCommand.Dispose()
+            oSqlDataAdapter.Dispose()
         End Try
 
         ' This is the number of columns selected above, including the empty 기타 placeholder.
