@@ -282,6 +282,9 @@ Public Class ExtListFrm
         Catch ex As Exception
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err().Number, 0) & "] " & Err().Description)
+        Finally
+            loDataAdapter.SelectCommand.Dispose()
+            loDataAdapter.Dispose()
         End Try
 
         ' Set even after a failed fill, so InitColsCmd can still rebuild the styles.
