@@ -459,6 +459,11 @@ Partial Public Class GdsAmntFrm
             ' On a failed load the count is zeroed, so the handlers treat the grid as empty.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            If adapter.SelectCommand IsNot Nothing Then
+                adapter.SelectCommand.Dispose()
+            End If
+            adapter.Dispose()
         End Try
 
         ' The query returns 13 columns. The column offsets used elsewhere depend on this count.
