@@ -19,7 +19,7 @@ Partial Public Class GdsAmntFrm
         ChtSendMsgLbl.Text = "~ 빈번호찾는중 ~"
         GtDoEvents()
 
-        SAdoCmd.CommandText = " Select  *  from    HanMeip  Where   HscNos>=" & MiHscNos & "    And   HscNos<=500    And   HscNo=0 "
+        SAdoCmd.CommandText = " Select  *  from    HanMeip  Where   HscNos>=" & MiHscNos & "    And   HscNos<=500    And   HscNo=0    Order By HscNos "
         WelderixDR = SAdoCmd.ExecuteReader
 
         MiRecCnt = 0
