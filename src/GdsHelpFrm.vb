@@ -246,6 +246,7 @@ Public Class GdsHelpFrm
 
         Call GtMouseWait(0)
         Me.ChtListCmd.Enabled = True
+        Me.GoNameFme.Visible = False
     End Sub
 
     Private Sub ftDisplayGdsCodeSub()
@@ -369,6 +370,8 @@ Public Class GdsHelpFrm
             giGdsHelpIsName = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
         End Try
+        pAdapter.SelectCommand.Dispose()
+        pAdapter.Dispose()
 
         ' This is set even when no rows came back, so InitColsCmd can restyle afterwards. It
         ' equals the column count of the query.
