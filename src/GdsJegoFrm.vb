@@ -51,18 +51,14 @@ Public Class GdsJegoFrm
     End Sub
 
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
-        Dim xStDate As String, xEdDate As String
-        ' Year, month and day are cut from the short date string at fixed positions 1-4, 6-7 and
-        ' 9-10. This needs a short date format with a four-digit year first and two-digit month
-        ' and day.
-        xStDate = DateTimePicker1.Value.ToShortDateString
-        fiStYear = Val(GsMid(xStDate, 1, 4))
-        fiStMon = Val(GsMid(xStDate, 6, 2))
-        fiStDay = Val(GsMid(xStDate, 9, 2))
-        xEdDate = DateTimePicker2.Value.ToShortDateString
-        fiEdYear = Val(GsMid(xEdDate, 1, 4))
-        fiEdMon = Val(GsMid(xEdDate, 6, 2))
-        fiEdDay = Val(GsMid(xEdDate, 9, 2))
+        ' Year, month and day are taken from the picker values, so the system short-date layout
+        ' does not affect them.
+        fiStYear = DateTimePicker1.Value.Year
+        fiStMon = DateTimePicker1.Value.Month
+        fiStDay = DateTimePicker1.Value.Day
+        fiEdYear = DateTimePicker2.Value.Year
+        fiEdMon = DateTimePicker2.Value.Month
+        fiEdDay = DateTimePicker2.Value.Day
 
         ChtSetsFme.Visible = False
 
@@ -145,7 +141,7 @@ Public Class GdsJegoFrm
     ''' date range.
     ''' </summary>
     Private Sub ftChtEnterRtn(ByVal iSel As Integer)
-        Dim xRow As Decimal, xStDate As String, xEdDate As String
+        Dim xRow As Decimal
 
         If Not DataGrid1.VisibleRowCount = 0 Then
             ' 번호 0 marks the totals row, which opens no detail screen.
@@ -155,12 +151,10 @@ Public Class GdsJegoFrm
                     GcGdsCodeNos = xRow
                     mdiMain.GtRunGdsCode(0)
                 Else
-                    xStDate = DateTimePicker1.Value.ToShortDateString
-                    xEdDate = DateTimePicker2.Value.ToShortDateString
                     GcGdsDjgoNos = xRow
-                    ' Passes dates as yyyyMMdd, cut from the same fixed positions.
-                    GsGdsDjgoStDate = GsMid(xStDate, 1, 4) & GsMid(xStDate, 6, 2) & GsMid(xStDate, 9, 2)
-                    GsGdsDjgoEdDate = GsMid(xEdDate, 1, 4) & GsMid(xEdDate, 6, 2) & GsMid(xEdDate, 9, 2)
+                    ' Passes dates as yyyyMMdd, made from the picker values.
+                    GsGdsDjgoStDate = GsDate8(DateTimePicker1.Value.Year, DateTimePicker1.Value.Month, DateTimePicker1.Value.Day)
+                    GsGdsDjgoEdDate = GsDate8(DateTimePicker2.Value.Year, DateTimePicker2.Value.Month, DateTimePicker2.Value.Day)
                     mdiMain.GtRunGdsDjgo(0)
                 End If
             End If
@@ -386,6 +380,9 @@ Public Class GdsJegoFrm
             ' A row count of 0 disables navigation, formatting and the title bar.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            oMyAdapter.SelectCommand.Dispose()
+            oMyAdapter.Dispose()
         End Try
 
         ' Must equal the number of selected columns and the number of entries in the column list
