@@ -776,6 +776,9 @@ Public Class GdsListFrm
             ' the list as empty, whatever the grid still shows.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            OrdAdapter.SelectCommand.Dispose()
+            OrdAdapter.Dispose()
         End Try
 
         ' This must equal the number of SELECT columns and the cases in ftInitColsRtn. It is set
