@@ -259,6 +259,9 @@ Partial Public Class GdsSeekFrm
             ' A row count of 0 skips the column setup below.
             foMaxRow = 0
             Call MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            tsAdapter.SelectCommand.Dispose()
+            tsAdapter.Dispose()
         End Try
 
         ' 25 matches the number of columns each SELECT block returns.
