@@ -5,7 +5,7 @@ Public Class GdsSeltFrm
     ''' </summary>
     Dim fiSw As Integer
     ''' <summary>
-    ''' Chr of the last key code, used only for the first-key check.
+    ''' Character of the last key, used only for the first-key check.
     ''' </summary>
     Dim fsCc As String
 
@@ -50,6 +50,23 @@ Public Class GdsSeltFrm
     ''' </summary>
     Private Function ftSqlStr(ByVal lsValue As String) As String
         Return Replace(lsValue, "'", "''")
+    End Function
+
+    ''' <summary>
+    ''' Character typed by a key: digits from the main row or keypad, ".", "+" or "-"; otherwise "".
+    ''' </summary>
+    Private Function ftKeyChr(ByVal lkKey As Keys) As String
+        If lkKey >= Keys.D0 And lkKey <= Keys.D9 Then Return Chr(Asc("0") + CInt(lkKey) - CInt(Keys.D0))
+        If lkKey >= Keys.NumPad0 And lkKey <= Keys.NumPad9 Then Return Chr(Asc("0") + CInt(lkKey) - CInt(Keys.NumPad0))
+        Select Case lkKey
+            Case Keys.Decimal, Keys.OemPeriod
+                Return "."
+            Case Keys.Add
+                Return "+"
+            Case Keys.Subtract, Keys.OemMinus
+                Return "-"
+        End Select
+        Return ""
     End Function
 
     ''' <summary>
@@ -201,7 +218,7 @@ Public Class GdsSeltFrm
     End Sub
 
     Private Sub SetStNo0Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetStNo0Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChr(e.KeyCode)
         If fiSw = 0 Then
             ' The first digit, '.', '+' or '-' after focus wipes the old value, so typing replaces
             ' it instead of appending. Any other first key, such as an arrow, uses up the chance.
@@ -264,7 +281,7 @@ Public Class GdsSeltFrm
     End Sub
 
     Private Sub SetStNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetStNo1Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChr(e.KeyCode)
         If fiSw = 0 Then
             If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then SetStNo1Txt.Text = ""
             fiSw = 1
@@ -322,7 +339,7 @@ Public Class GdsSeltFrm
     End Sub
 
     Private Sub SetStNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetStNo2Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChr(e.KeyCode)
         If fiSw = 0 Then
             If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then SetStNo2Txt.Text = ""
             fiSw = 1
@@ -382,7 +399,7 @@ Public Class GdsSeltFrm
     End Sub
 
     Private Sub SetEdNo0Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetEdNo0Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChr(e.KeyCode)
         If fiSw = 0 Then
             If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then SetEdNo0Txt.Text = ""
             fiSw = 1
@@ -438,7 +455,7 @@ Public Class GdsSeltFrm
     End Sub
 
     Private Sub SetEdNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetEdNo1Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChr(e.KeyCode)
         If fiSw = 0 Then
             If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then SetEdNo1Txt.Text = ""
             fiSw = 1
@@ -494,7 +511,7 @@ Public Class GdsSeltFrm
     End Sub
 
     Private Sub SetEdNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetEdNo2Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChr(e.KeyCode)
         If fiSw = 0 Then
             If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then SetEdNo2Txt.Text = ""
             fiSw = 1
@@ -594,7 +611,7 @@ Public Class GdsSeltFrm
     End Sub
 
     Private Sub SetMipNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetMipNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChr(e.KeyCode)
         If fiSw = 0 Then
             If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then SetMipNoTxt.Text = ""
             fiSw = 1
