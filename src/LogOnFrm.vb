@@ -46,9 +46,13 @@ Public Class LogOnFrm
             LogEnterCmd.Enabled = False
             GtDoEvents()
 
-            Dim GAdoReader As System.Data.SqlServerCe.SqlCeDataReader
+            Dim GAdoReader As System.Data.SqlServerCe.SqlCeDataReader = Nothing
             Dim GoCount As Long
             Dim GiDbCol As Integer
+            Dim sLogPwd As String = ""
+            Dim sLgsPwd As String
+
+            Try
 
             '****************************************************************
             '* 첫 실행시 DB 부터 점검
@@ -92,8 +96,6 @@ Public Class LogOnFrm
             GAdoCmd.Parameters.Clear()
             GAdoCmd.Parameters.AddWithValue("@LogID", GsLogID)
             GAdoReader = GAdoCmd.ExecuteReader()
-            Dim sLogPwd As String = ""
-            Dim sLgsPwd As String
             GoCount = 0
             Do While GAdoReader.Read()
                 GoCount = GoCount + 1
@@ -129,6 +131,18 @@ Public Class LogOnFrm
             Loop
             GAdoReader.Close()
             GAdoCmd.Parameters.Clear()
+
+            Catch ex As Exception
+                If GAdoReader IsNot Nothing Then GAdoReader.Close()
+                GAdoCmd.Parameters.Clear()
+                LogEnterCmd.Enabled = True
+                GtMouseWait(0)
+                MsgBox(ex.Message)
+                GsLogID = ""
+                GsLogPass = ""
+                LogIdTxt.Focus()
+                Exit Sub
+            End Try
 
             LogEnterCmd.Enabled = True
             GtMouseWait(0)
@@ -329,6 +343,7 @@ LogDbChgFr:
         '* 기타 설정 값
         '****************************************************************
         GiDB_PdaNo = CInt(Val(GsStringDecoding(GsGetStringTrim(CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\WelderixKorea", "WelderixPdaNo" & GsCstr(GiDBA_Selt, 1), "")), 0))))      ' PDA 번호
+        GiFirstOpen = 0
         Me.Text = "로그온 ( " & GsDB_Bigo & " )"        ' PDA 설정 비고
 
     End Sub
