@@ -143,13 +143,12 @@ Public Class MipGlstFrm
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         Dim sNowDate As String
 
-        ' Fixed positions assume the short date text is zero-padded year, month, day, as in
-        ' yyyy-ELLEDEX-dd. A different device date format gives wrong parts here.
-        sNowDate = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd, so the fixed positions always hold.
+        sNowDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(sNowDate, 1, 4))
         fiStMon = Val(GsMid(sNowDate, 6, 2))
         fiStDay = Val(GsMid(sNowDate, 9, 2))
-        sNowDate = DateTimePicker2.Value.ToShortDateString
+        sNowDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sNowDate, 1, 4))
         fiEdMon = Val(GsMid(sNowDate, 6, 2))
         fiEdDay = Val(GsMid(sNowDate, 9, 2))
@@ -389,6 +388,9 @@ Public Class MipGlstFrm
         GsClgText = GsClgText & "매 입 처: " & fsPrtTrsName & vbCrLf
         GsClgText = GsClgText & "조회기간: " & GsDateFormat8(fiPrtStYear, fiPrtStMon, fiPrtStDay, 1) & " ~ " & GsDateFormat8(fiPrtEdYear, fiPrtEdMon, fiPrtEdDay, 1) & vbCrLf
         GsClgText = GsClgText & "매입금액: " & GsCurToString140(fcPrtMcgTHab, 0) & vbCrLf
+        fiPrtYear = GiYear
+        fiPrtMon = GiMon
+        fiPrtDay = GiDay
         Call GtChtLogsInsert(5, fiPrtYear, fiPrtMon, fiPrtDay, 90, 0, 9000, Replace(GsClgText, vbCrLf, "<BR>"))
 
     End Sub
@@ -615,7 +617,9 @@ Public Class MipGlstFrm
         If fiSw = 0 Then
             ' The first digit typed after focus replaces the old text instead of appending. fiSw
             ' then blocks further clearing until focus returns.
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -706,7 +710,9 @@ Public Class MipGlstFrm
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
@@ -951,6 +957,8 @@ Public Class MipGlstFrm
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
         End Try
+        WelderixDataAdapter.SelectCommand.Dispose()
+        WelderixDataAdapter.Dispose()
 
         ' Must equal the number of columns in the query and in the style list of ftInitColsRtn, 33
         ' each.
