@@ -736,8 +736,8 @@ Next_K:
                                             lfOldYSu1, _
                                             lfOldYSu2)
                         Else
-                            ' The IO passed with both messages is liOldIO, taken from the rebuilt
-                            ' row, even when the opening row's IO differs.
+                            ' Each message passes the IO of the row whose keys it reports, so the
+                            ' opening row's message carries liHsIO.
                             ftErrMsgExtMast(fiEdYear, _
                                             fiEdMon, _
                                             liOldIO, _
@@ -749,7 +749,7 @@ Next_K:
                                             lfOldYSu2)
                             ftErrMsgExtMast(fiEdYear, _
                                             fiEdMon, _
-                                            liOldIO, _
+                                            liHsIO, _
                                             liPsnKey, _
                                             liGdsKey, _
                                             lfTBal1, _
