@@ -628,7 +628,7 @@ Partial Public Class MchChitFrm
 
     Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChar(e.KeyCode)
         ' Only the first key is tested. fiSw is set to 1 whatever the key was.
         If fiSw = 0 Then
             If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
