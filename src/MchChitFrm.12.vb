@@ -103,7 +103,7 @@ Partial Public Class MchChitFrm
     Private Sub ftComputeGhabRtn()
         fcMcgHab = GcAdd(fcMcgEdtGum, fcMcgBuga, 0)
 
-        fcMcgGDanga = GcDiv(fcMcgHab, fcMcgSu, 2)
+        fcMcgDanga = GcDiv(fcMcgHab, fcMcgSu, 2)
         ftDisplayGdsDanga()
         ftDisplayGdsHab()
     End Sub
@@ -235,7 +235,7 @@ End Sub
     End Sub
 
     Private Sub ChtGdsBoxTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsBoxTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChar(e.KeyCode)
         ' fiSw is reset on every GotFocus, so the first digit or sign typed replaces the whole
         ' box. Any first key ends this mode, and later digits are appended.
         If fiSw = 0 Then
@@ -317,7 +317,7 @@ End Sub
     End Sub
 
     Private Sub ChtGdsEaTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsEaTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChar(e.KeyCode)
         If fiSw = 0 Then
             If (((fsCc >= "0") And (fsCc <= "9")) Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-")) Then
                 ChtGdsEaTxt.Text = ""
@@ -405,7 +405,7 @@ End Sub
     End Sub
 
     Private Sub ChtGdsDangaTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsDangaTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChar(e.KeyCode)
         If fiSw = 0 Then
             If (((fsCc >= "0") And (fsCc <= "9")) Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-")) Then
                 ChtGdsDangaTxt.Text = ""
@@ -484,7 +484,7 @@ End Sub
     End Sub
 
     Private Sub ChtGdsHabTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsHabTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChar(e.KeyCode)
         If fiSw = 0 Then
             If (((fsCc >= "0") And (fsCc <= "9")) Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-")) Then
                 ChtGdsHabTxt.Text = ""
@@ -558,7 +558,7 @@ End Sub
     End Sub
 
     Private Sub ChtGdsGDangaTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsGDangaTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChar(e.KeyCode)
         If fiSw = 0 Then
             If (((fsCc >= "0") And (fsCc <= "9")) Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-")) Then
                 ChtGdsGDangaTxt.Text = ""
@@ -637,7 +637,7 @@ End Sub
     End Sub
 
     Private Sub ChtGdsGumTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsGumTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChar(e.KeyCode)
         If fiSw = 0 Then
             If (((fsCc >= "0") And (fsCc <= "9")) Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-")) Then
                 ChtGdsGumTxt.Text = ""
