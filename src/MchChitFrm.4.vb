@@ -305,7 +305,7 @@ Partial Public Class MchChitFrm
         ' fiSw is cleared on GotFocus. If the first key after that is a digit, '.', '+' or '-',
         ' the old text is cleared, so typing replaces the value rather than adding to it. Both
         ' settings boxes share fiSw.
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChar(e.KeyCode)
 
         If fiSw = 0 Then
 
@@ -408,7 +408,7 @@ Partial Public Class MchChitFrm
     Private Sub ChtSetBnkNoTxt_KeyDown(ByVal sender As Object, _
                                ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtSetBnkNoTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChar(e.KeyCode)
 
         If fiSw = 0 Then
             If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then
@@ -467,6 +467,24 @@ Partial Public Class MchChitFrm
         GoSetMchChitBank = foSetBnkNo
 
     End Sub
+
+    ' The character a key types for the first-key tests: a digit from either row, ".", "+" or
+    ' "-"; "" for any other key (Delete and Insert have the codes of "." and "-").
+    Private Function ftKeyChar(ByVal hkKey As Keys) As String
+        Select Case hkKey
+            Case Keys.D0 To Keys.D9
+                Return Chr(CInt(hkKey))
+            Case Keys.NumPad0 To Keys.NumPad9
+                Return Chr(CInt(hkKey) - CInt(Keys.NumPad0) + 48)
+            Case Keys.OemMinus, Keys.Subtract
+                Return "-"
+            Case Keys.OemPeriod, Keys.Decimal
+                Return "."
+            Case Keys.Oemplus, Keys.Add
+                Return "+"
+        End Select
+        Return ""
+    End Function
 
     ''' <summary>
     ''' Only this option's event is handled. ChtSetAuto1Opt is checked last, so when it is selected
