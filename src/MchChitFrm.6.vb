@@ -18,7 +18,9 @@ Partial Public Class MchChitFrm
         ' typed value replaces the shown amount. fiSw becomes 1 after any first key, so if the
         ' first key is an arrow, later keys append instead of clearing.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+                Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Add Or e.KeyCode = Keys.Oemplus _
+                Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtSugumTxt.Text = ""
             End If
             fiSw = 1
@@ -89,7 +91,7 @@ Partial Public Class MchChitFrm
 
     Private Sub ChtDcTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtDcTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
+        fsCc = ftKeyChar(e.KeyCode)
 
         If fiSw = 0 Then
             If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
@@ -508,7 +510,7 @@ Partial Public Class MchChitFrm
                     '면과세
                     sTax = "    "
                     If GcdTax(iRow) = 1 Then
-                        If GcdZtax(iRow) = 1 Then
+                        If GcdZtax(iRow) = 0 Then
                             sTax = "면세"
                         Else
                             sTax = "영세"
