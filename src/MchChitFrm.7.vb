@@ -387,7 +387,12 @@ Partial Public Class MchChitFrm
         Dim oDT As New DataTable("WelderixDataTable")
         Dim oDS As New BindingSource
 
-        oDA.Fill(oDT)
+        Try
+            oDA.Fill(oDT)
+        Finally
+            oDA.SelectCommand.Dispose()
+            oDA.Dispose()
+        End Try
         oDS.DataSource = oDT
 
         DataGrid1.DataSource = oDS
