@@ -117,6 +117,7 @@ Partial Public Class MchChitFrm
                 " Where   TpsTrsKey=@TrsKey" & _
                 "    And   TpsGdsKey=@GdsKey" & _
                 " "
+        fcTpsMeip1 = 0 : fcTpsMeip2 = 0 : fcTpsMech1 = 0 : fcTpsMech2 = 0
         ' When several special-price rows match, the last one read wins.
         GAdoCmd.Parameters.Add(New SqlCeParameter("@TrsKey", Mip.GcMctTrsKey))
         GAdoCmd.Parameters.Add(New SqlCeParameter("@GdsKey", fcMcgGdsKey))
@@ -133,6 +134,7 @@ Partial Public Class MchChitFrm
         GAdoCmd.Parameters.Clear()
 
         '이전단가   LmcKey LmcTrsKey
+        fcLstDanga = 0
         GAdoCmd.CommandText = " Select  LmcDanga " & _
                " from    GdsLmch " & _
                " Where   LmcTrsKey=@TrsKey" & _
@@ -273,6 +275,12 @@ LblExit:
         Dim DBdate As String
         Dim cBuga, cSu As Decimal
         Dim DbCount As Long = 0
+        ChtTpsDate1Lbl.Text = "" : ChtTpsSu1Cmd.Text = "" : ChtTpsDanga1Cmd.Text = ""
+        ChtTpsDate2Lbl.Text = "" : ChtTpsSu2Cmd.Text = "" : ChtTpsDanga2Cmd.Text = ""
+        ChtTpsDate3Lbl.Text = "" : ChtTpsSu3Cmd.Text = "" : ChtTpsDanga3Cmd.Text = ""
+        ChtTpsDate4Lbl.Text = "" : ChtTpsSu4Cmd.Text = "" : ChtTpsDanga4Cmd.Text = ""
+        ChtTpsDate5Lbl.Text = "" : ChtTpsSu5Cmd.Text = "" : ChtTpsDanga5Cmd.Text = ""
+        ChtTpsDate6Lbl.Text = "" : ChtTpsSu6Cmd.Text = "" : ChtTpsDanga6Cmd.Text = ""
         Do While MyRd.Read
             DbCount = DbCount + 1
             ' The year keeps only its last two digits. For example, 2024, 3, 5 becomes "24.03.05".
