@@ -90,15 +90,13 @@ Public Class MchClstFrm
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         Dim p1 As String
 
-        ' The short date text is cut at positions 1-4, 6-7 and 9-10. This assumes a year-first
-        ' format with a four-digit year, single separators and two-digit month and day. Any other
-        ' regional format yields wrong or zero date parts.
-        p1 = DateTimePicker1.Value.ToShortDateString()
+        ' The date is formatted as yyyy-MM-dd and cut at positions 1-4, 6-7 and 9-10.
+        p1 = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(p1, 1, 4))
         fiStMon = Val(GsMid(p1, 6, 2))
         fiStDay = Val(GsMid(p1, 9, 2))
 
-        p1 = DateTimePicker2.Value.ToShortDateString()
+        p1 = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(p1, 1, 4))
         fiEdMon = Val(GsMid(p1, 6, 2))
         fiEdDay = Val(GsMid(p1, 9, 2))
@@ -601,7 +599,7 @@ Public Class MchClstFrm
         ' focus again.
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then ChtPsnNoTxt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtPsnNoTxt.Text = ""
             fiSw = 1
         End If
         If e.KeyCode = Keys.Escape Then
@@ -701,7 +699,7 @@ Public Class MchClstFrm
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then ChtTrsNoTxt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtTrsNoTxt.Text = ""
             fiSw = 1
         End If
 
@@ -900,6 +898,9 @@ Public Class MchClstFrm
         Catch ex As System.Exception
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description())
+        Finally
+            oDap.SelectCommand.Dispose()
+            oDap.Dispose()
         End Try
         ' This must equal the number of columns in both Selects and the number of entries listed
         ' in ftInitColsRtn, because that loop reads exactly this many entries.
