@@ -135,15 +135,14 @@ Public Class MchGlstFrm
         Dim vDate As String
 
         '조회-시작일자
-        vDate = DateTimePicker1.Value.ToShortDateString
-        ' The fixed positions assume the short date text is year first with zero padding, like
-        ' "yyyy-ELLEDEX-dd". Any other device date format gives wrong parts.
+        vDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+        ' The date is formatted as yyyy-MM-dd, so the fixed positions hold.
         fiStYear = Val(GsMid(vDate, 1, 4))
         fiStMon = Val(GsMid(vDate, 6, 2))
         fiStDay = Val(GsMid(vDate, 9, 2))
 
         '조회-종료일자
-        vDate = DateTimePicker2.Value.ToShortDateString
+        vDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(vDate, 1, 4))
         fiEdMon = Val(GsMid(vDate, 6, 2))
         fiEdDay = Val(GsMid(vDate, 9, 2))
@@ -325,6 +324,9 @@ Public Class MchGlstFrm
         '         2. 1234567890 1234567890
         '---------------------------------------------------------------
         fsPrtPda = GsRight("00" & GiDB_PdaNo, 2)
+        fiPrtYear = GiYear
+        fiPrtMon = GiMon
+        fiPrtDay = GiDay
         fsPrtDate = GsNowDate8(1)
         fsPrtTime = GsNowTime6(1)
         If (fiSetJumun = 0) Then
@@ -683,10 +685,7 @@ Public Class MchGlstFrm
         ' The first digit, point, plus or minus typed after focus clears the old text, so typing
         ' replaces the value. Later keys edit normally.
         If (fiSw = 0) Then
-            If (fsCc >= "0" And fsCc <= "9" Or _
-                fsCc = "." Or _
-                fsCc = "+" Or _
-                fsCc = "-") Then
+            If ((e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract)) Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -782,10 +781,7 @@ Public Class MchGlstFrm
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If (fiSw = 0) Then
-            If (fsCc >= "0" And fsCc <= "9" Or _
-                fsCc = "." Or _
-                fsCc = "+" Or _
-                fsCc = "-") Then
+            If ((e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract)) Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
@@ -1001,6 +997,9 @@ Public Class MchGlstFrm
         Catch ex As Exception
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            WelderixDataAdapter.SelectCommand.Dispose()
+            WelderixDataAdapter.Dispose()
         End Try
 
         ' 33 is the number of columns in the query and in the column list of ftInitColsRtn. All
