@@ -34,11 +34,11 @@ Public Class MchMisuFrm
 
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         Dim sDate As String
-        sDate = DateTimePicker1.Value.ToShortDateString
-        ' The dates are parsed by fixed positions (year 1-4, month 6-7, day 9-10). The device
-        ' short date format must be a 4-digit year first with zero-padded month and day.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+        ' The dates are formatted as yyyy-MM-dd and parsed by fixed positions (year 1-4, month
+        ' 6-7, day 9-10).
         fiStYear = Val(GsMid(sDate, 1, 4)) : fiStMon = Val(GsMid(sDate, 6, 2)) : fiStDay = Val(GsMid(sDate, 9, 2))
-        sDate = DateTimePicker2.Value.ToShortDateString
+        sDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sDate, 1, 4)) : fiEdMon = Val(GsMid(sDate, 6, 2)) : fiEdDay = Val(GsMid(sDate, 9, 2))
         ChtSetsFme.Visible = False
         ChtEnterCmd.Enabled = False
@@ -124,11 +124,11 @@ Public Class MchMisuFrm
             mdiMain.GtRunTrsCode(0)
         Else
             Dim sDate1, sDate2 As String
-            sDate1 = DateTimePicker1.Value.ToShortDateString
-            sDate2 = DateTimePicker2.Value.ToShortDateString
+            sDate1 = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+            sDate2 = Format(DateTimePicker2.Value, "yyyy-MM-dd")
             GoMchWnjgNos = nTcd
-            ' The ledger range is passed as 8-digit yyyymmdd, cut from the short date with the
-            ' same fixed positions as in ChtEnterCmd_Click.
+            ' The ledger range is passed as 8-digit yyyymmdd, cut with the same fixed positions
+            ' as in ChtEnterCmd_Click.
             GsMchWnjgStDate = GsMid(sDate1, 1, 4) & GsMid(sDate1, 6, 2) & GsMid(sDate1, 9, 2)
             GsMchWnjgEdDate = GsMid(sDate2, 1, 4) & GsMid(sDate2, 6, 2) & GsMid(sDate2, 9, 2)
             mdiMain.GtRunMchWnjg(0)
@@ -262,7 +262,7 @@ Public Class MchMisuFrm
         If fiSw = 0 Then
             ' Only the first key after focus is checked. fiSw then stays 1 until the next
             ' GotFocus.
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtPsnNoTxt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtPsnNoTxt.Text = ""
             fiSw = 1
         End If
         If e.KeyCode = Keys.Escape Then
@@ -406,13 +406,13 @@ Public Class MchMisuFrm
                  "          '' As 기타 " & _
                  " from    ComCode "
 
-        ' The amount columns are nVarChar, so the amount orderings compare text. The blank totals
+        ' The amount columns are nVarChar, so the amount orderings cast them to Float. The blank totals
         ' row has 번호 0 and empty strings, so the ORDER BY decides where it appears.
         If ChtOdr1Opt.Checked = True Then nSeltSQL = nSeltSQL & " Order By 번호 "
         If ChtOdr2Opt.Checked = True Then nSeltSQL = nSeltSQL & " Order By 거래처명 "
-        If ChtOdr3Opt.Checked = True Then nSeltSQL = nSeltSQL & " Order By 매출금액 Desc "
-        If ChtOdr4Opt.Checked = True Then nSeltSQL = nSeltSQL & " Order By 수금금액 Desc "
-        If ChtOdr5Opt.Checked = True Then nSeltSQL = nSeltSQL & " Order By 현재잔액 Desc "
+        If ChtOdr3Opt.Checked = True Then nSeltSQL = "Select * From (" & nSeltSQL & ") As U Order By Case When 매출금액='' Then 1 Else 0 End, Case When 매출금액='' Then 0 Else Cast(매출금액 As Float) End Desc "
+        If ChtOdr4Opt.Checked = True Then nSeltSQL = "Select * From (" & nSeltSQL & ") As U Order By Case When 수금금액='' Then 1 Else 0 End, Case When 수금금액='' Then 0 Else Cast(수금금액 As Float) End Desc "
+        If ChtOdr5Opt.Checked = True Then nSeltSQL = "Select * From (" & nSeltSQL & ") As U Order By Case When 현재잔액='' Then 1 Else 0 End, Case When 현재잔액='' Then 0 Else Cast(현재잔액 As Float) End Desc "
 
         ' The grid is hidden while filling and restyling, and shown again at the end even if the
         ' fill fails.
@@ -435,6 +435,9 @@ Public Class MchMisuFrm
             ' query succeeds.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            oDataAdapter.SelectCommand.Dispose()
+            oDataAdapter.Dispose()
         End Try
         ' This must equal the number of SELECT columns and the number of entries in sColData.
         foMaxCol = 28
@@ -542,19 +545,19 @@ Public Class MchMisuFrm
             sColumn20 = Trim(DataGrid1(nRow, 19).ToString)
             DataGrid1(nRow, 19) = GsCurToString140(Val(DataGrid1(nRow, 19).ToString), 0)
             sColumn21 = Trim(DataGrid1(nRow, 20).ToString)
-            ' Columns 20 and 21 both get GcWiik1 of 예상이익 (raw column 19) and 실제매입 (raw column 18).
+            ' Columns 20 and 21 get GcWiik1 and GcWiik2 of 예상이익 (raw column 19) and 실제매입 (raw column 18).
             DataGrid1(nRow, 20) = GsCurToString122(GcWiik1(Val(sColumn20), Val(sColumn19)), 0)
             sColumn22 = Trim(DataGrid1(nRow, 21).ToString)
-            DataGrid1(nRow, 21) = GsCurToString122(GcWiik1(Val(sColumn20), Val(sColumn19)), 0)
+            DataGrid1(nRow, 21) = GsCurToString122(GcWiik2(Val(sColumn20), Val(sColumn19)), 0)
             sColumn23 = Trim(DataGrid1(nRow, 22).ToString)
             DataGrid1(nRow, 22) = GsCurToString140(Val(DataGrid1(nRow, 22).ToString), 0)
             sColumn24 = Trim(DataGrid1(nRow, 23).ToString)
             DataGrid1(nRow, 23) = GsCurToString140(Val(DataGrid1(nRow, 23).ToString), 0)
             sColumn25 = Trim(DataGrid1(nRow, 24).ToString)
-            ' Columns 24 and 25 both get GcPiik1 of 매출이익 (raw column 23) and 실제매출 (raw column 22).
+            ' Columns 24 and 25 get GcPiik1 and GcPiik2 of 매출이익 (raw column 23) and 실제매출 (raw column 22).
             DataGrid1(nRow, 24) = GsCurToString122(GcPiik1(Val(sColumn24), Val(sColumn23)), 0)
             sColumn26 = Trim(DataGrid1(nRow, 25).ToString)
-            DataGrid1(nRow, 25) = GsCurToString122(GcPiik1(Val(sColumn24), Val(sColumn23)), 0)
+            DataGrid1(nRow, 25) = GsCurToString122(GcPiik2(Val(sColumn24), Val(sColumn23)), 0)
             sColumn27 = Trim(DataGrid1(nRow, 26).ToString)
             sColumn28 = Trim(DataGrid1(nRow, 27).ToString)
             ' 과세매출 is 공급가 plus 세액, from the raw columns 14 and 15. For example, 1000 + 100 gives
@@ -610,9 +613,9 @@ Public Class MchMisuFrm
         ' The totals row's ratios are recomputed from the summed amounts rather than added up from
         ' per-row ratios.
         DataGrid1(nRow, 20) = GsCurToString122(GcWiik1(Val(cTot21), Val(cTot20)), 0)
-        DataGrid1(nRow, 21) = GsCurToString122(GcWiik1(Val(cTot21), Val(cTot20)), 0)
+        DataGrid1(nRow, 21) = GsCurToString122(GcWiik2(Val(cTot21), Val(cTot20)), 0)
         DataGrid1(nRow, 24) = GsCurToString122(GcPiik1(Val(cTot23), Val(cTot22)), 0)
-        DataGrid1(nRow, 25) = GsCurToString122(GcPiik1(Val(cTot23), Val(cTot22)), 0)
+        DataGrid1(nRow, 25) = GsCurToString122(GcPiik2(Val(cTot23), Val(cTot22)), 0)
 
         ' The panel shows only the first six totals. Title7 and Gum7 stay blank.
         ChtTotGum1Lbl.Text = GsCurToString140(cTotGab1, 0)
