@@ -74,14 +74,12 @@ Public Class MchWnjgFrm
 
         Dim sYmdDate As String
 
-        ' Assumes a short date of the form yyyy?ELLEDEX?dd, with a 4-digit year first and 2-digit
-        ' fields split by one character. Fields are taken at positions 1-4, 6-7 and 9-10. Any
-        ' other regional format gives wrong parts.
-        sYmdDate = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd. Fields are taken at positions 1-4, 6-7 and 9-10.
+        sYmdDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(sYmdDate, 1, 4))
         fiStMon = Val(GsMid(sYmdDate, 6, 2))
         fiStDay = Val(GsMid(sYmdDate, 9, 2))
-        sYmdDate = DateTimePicker2.Value.ToShortDateString
+        sYmdDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sYmdDate, 1, 4))
         fiEdMon = Val(GsMid(sYmdDate, 6, 2))
         fiEdDay = Val(GsMid(sYmdDate, 9, 2))
@@ -672,7 +670,7 @@ End If
 		' Only the first key after focus can clear the box. After that the flag stays 1 until
 		' focus returns.
 		If fiSw = 0 Then
-			If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
 				ChtTrsNoTxt.Text = ""
 			End If
 			fiSw = 1
@@ -887,6 +885,9 @@ End If
 			' the grid as empty.
 			foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+		Finally
+			SqlCon.SelectCommand.Dispose()
+			SqlCon.Dispose()
 		End Try
 
 		' This must equal the number of query columns and title entries.
@@ -975,7 +976,7 @@ End If
             sDbExEayul = Trim(DataGrid1.Item(iRow, 22).ToString)
 			DataGrid1.Item(iRow, 22) = GsCurToString122(GcWiik1(Val(sDbExEiik), Val(sDbExIcha)), 0)
             sDbExEiyul = Trim(DataGrid1.Item(iRow, 23).ToString)
-			DataGrid1.Item(iRow, 23) = GsCurToString122(GcWiik1(Val(sDbExEiik), Val(sDbExIcha)), 0)
+			DataGrid1.Item(iRow, 23) = GsCurToString122(GcWiik2(Val(sDbExEiik), Val(sDbExIcha)), 0)
 			sDbIcha = Trim(DataGrid1.Item(iRow, 24).ToString)
 			DataGrid1.Item(iRow, 24) = GsCurToString140(Val(sDbIcha), 0)
 			sDbEiik = Trim(DataGrid1.Item(iRow, 25).ToString)
@@ -983,7 +984,7 @@ End If
 			sDbEayul = Trim(DataGrid1.Item(iRow, 26).ToString)
 			DataGrid1.Item(iRow, 26) = GsCurToString122(GcPiik1(Val(sDbEiik), Val(sDbIcha)), 0)
 			sDbEiyul = Trim(DataGrid1.Item(iRow, 27).ToString)
-			DataGrid1.Item(iRow, 27) = GsCurToString122(GcPiik1(Val(sDbEiik), Val(sDbIcha)), 0)
+			DataGrid1.Item(iRow, 27) = GsCurToString122(GcPiik2(Val(sDbEiik), Val(sDbIcha)), 0)
 			sDbT = Trim(DataGrid1.Item(iRow, 28).ToString)
 			sDbGita1 = Trim(DataGrid1.Item(iRow, 29).ToString)
 
