@@ -90,15 +90,14 @@ Public Class MicIlboFrm
 
         Dim sDate As String
 
-        ' The slices read the year at position 1 with length 4, and the month and day at positions
-        ' 6 and 9. This holds only if the device's short date pattern puts a four-digit year first
-        ' with two-digit month and day. Any other pattern yields wrong numbers.
-        sDate = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd. The slices read the year at position 1 with length
+        ' 4, and the month and day at positions 6 and 9.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(sDate, 1, 4))
         fiStMon = Val(GsMid(sDate, 6, 2))
         fiStDay = Val(GsMid(sDate, 9, 2))
 
-        sDate = DateTimePicker2.Value.ToShortDateString
+        sDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sDate, 1, 4))
         fiEdMon = Val(GsMid(sDate, 6, 2))
         fiEdDay = Val(GsMid(sDate, 9, 2))
@@ -390,8 +389,7 @@ Public Class MicIlboFrm
         ' fiSw is reset on GotFocus. The first qualifying key after focus empties the box, so
         ' typing replaces the old number instead of appending to it.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") _
-            Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -494,8 +492,7 @@ Public Class MicIlboFrm
 
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") _
-            Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
@@ -819,6 +816,9 @@ Public Class MicIlboFrm
         Catch ex As Exception
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            oDataAdapter.SelectCommand.Dispose()
+            oDataAdapter.Dispose()
         End Try
 
         ' This is the number of selected columns and of sColw entries. Adding a column means
