@@ -193,14 +193,15 @@ Partial Public Class MipChitFrm
     End Sub
 
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
-        ' Top-row digit key codes equal the character codes of '0' to '9'. This lets a digit key
-        ' be matched through Chr.
+        ' Digit, point and sign keys are matched by key code, main row or keypad.
         fsCc = Chr(e.KeyCode)
         ' The first qualifying key after the field gains focus clears it, so typing replaces the
         ' shown value rather than appending to it. Later keys edit normally until the next
         ' GotFocus.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtGdsNo1Txt.Text = ""
             End If
             fiSw = 1
@@ -367,7 +368,7 @@ Partial Public Class MipChitFrm
             ElseIf fcMcgGdsKey <> 0 Then
                 ChtGdsSuTxt.Focus()
             Else
-                ChtGdsSuTxt.Focus()
+                ChtGdsNo0Txt.Focus()
             End If
         Else
             ChtGdsNo2Txt.Focus()
@@ -384,7 +385,9 @@ Partial Public Class MipChitFrm
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtGdsNo2Txt.Text = ""
             End If
             fiSw = 1
@@ -526,7 +529,9 @@ Partial Public Class MipChitFrm
     Private Sub ChtGdsSuTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsSuTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtGdsSuTxt.Text = ""
             End If
             fiSw = 1
