@@ -133,7 +133,7 @@ Partial Public Class MipChitFrm
 		'합계금액
 		fcMcgHab = GcAdd(fcMcgEdtGum, fcMcgBuga, 0)
 		'단가
-		fcMcgGDanga = GcDiv(fcMcgHab, fcMcgSu, 2)
+		fcMcgDanga = GcDiv(fcMcgHab, fcMcgSu, 2)
 
 		Call ftDisplayGdsDanga()
 		Call ftDisplayGdsHab()
@@ -269,7 +269,9 @@ Partial Public Class MipChitFrm
         ' Only the first digit, point or sign after focus clears the field; later keys edit it
         ' normally.
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
+               Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _
+               Or eventArgs.KeyCode = Keys.Subtract Or eventArgs.KeyCode = Keys.OemMinus Then
                 ChtGdsBoxTxt.Text = ""
             End If
             fiSw = 1
@@ -346,7 +348,9 @@ Partial Public Class MipChitFrm
 
         fsCc = Chr(KeyCode)
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
+               Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _
+               Or eventArgs.KeyCode = Keys.Subtract Or eventArgs.KeyCode = Keys.OemMinus Then
                 ChtGdsEaTxt.Text = ""
             End If
             fiSw = 1
@@ -427,7 +431,9 @@ Partial Public Class MipChitFrm
 
         fsCc = Chr(KeyCode)
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
+               Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _
+               Or eventArgs.KeyCode = Keys.Subtract Or eventArgs.KeyCode = Keys.OemMinus Then
                 ChtGdsDangaTxt.Text = ""
             End If
             fiSw = 1
@@ -498,7 +504,9 @@ Partial Public Class MipChitFrm
 
         fsCc = Chr(KeyCode)
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
+               Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _
+               Or eventArgs.KeyCode = Keys.Subtract Or eventArgs.KeyCode = Keys.OemMinus Then
                 ChtGdsHabTxt.Text = ""
             End If
             fiSw = 1
@@ -568,7 +576,9 @@ Partial Public Class MipChitFrm
 
         fsCc = Chr(KeyCode)
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
+               Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _
+               Or eventArgs.KeyCode = Keys.Subtract Or eventArgs.KeyCode = Keys.OemMinus Then
                 ChtGdsGDangaTxt.Text = ""
             End If
             fiSw = 1
@@ -640,7 +650,9 @@ Partial Public Class MipChitFrm
 
         fsCc = Chr(KeyCode)
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
+               Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _
+               Or eventArgs.KeyCode = Keys.Subtract Or eventArgs.KeyCode = Keys.OemMinus Then
                 ChtGdsGumTxt.Text = ""
             End If
             fiSw = 1
