@@ -229,7 +229,9 @@ Partial Public Class MipChitFrm
 		' Only the first key after focus is checked: a digit, '.', '+' or '-' wipes the old value
 		' so typing replaces it. Later keys are added to the text.
 		If fiSw = 0 Then
-			If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+			   Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+			   Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
 				ChtSetPsnNoTxt.Text = ""
 			End If
 			fiSw = 1
@@ -299,7 +301,9 @@ Partial Public Class MipChitFrm
 	Private Sub ChtSetBnkNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtSetBnkNoTxt.KeyDown
 		fsCc = Chr(e.KeyCode)
 		If fiSw = 0 Then
-			If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+			   Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+			   Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
 				ChtSetBnkNoTxt.Text = ""
 			End If
 			fiSw = 1
