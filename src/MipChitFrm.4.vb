@@ -97,10 +97,9 @@ Partial Public Class MipChitFrm
     Private Sub DateTimePicker1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTimePicker1.ValueChanged
         Dim lsDt As String
 
-        ' The short date string is cut at fixed positions (four characters from 1, two from 6, two
-        ' from 9). This only works while the device's short date format is year first, with one
-        ' separator character between parts. Any other format gives wrong or zero parts.
-        lsDt = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd and cut at fixed positions (four characters from 1,
+        ' two from 6, two from 9).
+        lsDt = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiYear = Val(GsMid(lsDt, 1, 4))
         fiMon = Val(GsMid(lsDt, 6, 2))
         fiDay = Val(GsMid(lsDt, 9, 2))
@@ -177,11 +176,13 @@ Partial Public Class MipChitFrm
         ChtPsnNoTxt.BackColor = System.Drawing.Color.Yellow
     End Sub
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
-        ' The key code is turned into a character and tested against the replace set. Only the
-        ' first key after focus is tested.
+        ' The key code is tested against the replace set (digit, point and sign keys, main row or
+        ' keypad). Only the first key after focus is tested.
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -356,7 +357,9 @@ Partial Public Class MipChitFrm
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
@@ -388,10 +391,12 @@ Partial Public Class MipChitFrm
         Dim lsTrsNos As String
 
         If iSel = 0 Then
+            Me.Enabled = False
             GtMouseWait(1)
             GtDoEvents()
             Call ftDisplayTrsName()
             GtMouseWait(0)
+            Me.Enabled = True
         Else
             lsTrsNos = GsTextToSeekString(ChtTrsNoTxt.Text)
             If lsTrsNos <> "" Then
@@ -413,6 +418,10 @@ Partial Public Class MipChitFrm
 
         foTrsNo = GoStrToInteger6(ChtTrsNoTxt.Text)
         lcTSkey = GcTSnoToTSkey(foTrsNo)
+        If lcTSkey = 0 Then
+            foTrsNo = 0
+            ChtTrsNoTxt.Text = GsCstr(foTrsNo, 1)
+        End If
         ' Balances are reloaded only when the resolved customer key changes. Leaving the field
         ' with the same customer returns here without refreshing, so a changed date or balance
         ' option is not picked up through this path.
@@ -548,7 +557,9 @@ Partial Public Class MipChitFrm
     Private Sub ChtBnkNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtBnkNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtBnkNoTxt.Text = ""
             End If
             fiSw = 1
@@ -642,7 +653,9 @@ Partial Public Class MipChitFrm
     Private Sub ChtSugumTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtSugumTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtSugumTxt.Text = ""
             End If
             fiSw = 1
