@@ -6,12 +6,14 @@ Partial Public Class MipChitFrm
     Inherits System.Windows.Forms.Form
 
     Private Sub ChtDcTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtDcTxt.KeyDown
-        ' Chr of the key code gives "0" to "9" for the digit keys. The first key of an entry (fiSw
+        ' Digit, point and sign keys count, main row or keypad. The first key of an entry (fiSw
         ' = 0) clears the box so the new amount replaces the formatted one instead of being
         ' appended to it. fiSw is set to 1 after any first key, so only that one key can clear.
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtDcTxt.Text = ""
             End If
             fiSw = 1
@@ -416,9 +418,9 @@ Partial Public Class MipChitFrm
                     wGdsCod = "    "
                     If GcdTax(iNo) = 1 Then
                         If GcdZtax(iNo) = 1 Then
-                            wGdsCod = "면세"
-                        Else
                             wGdsCod = "영세"
+                        Else
+                            wGdsCod = "면세"
                         End If
 
                     End If
@@ -546,6 +548,8 @@ Partial Public Class MipChitFrm
         foPsnNo = GcPSkeyToPSno(Mip.GcMctPsnKey)
         If foPsnNo <> 0 Then
             fsPsnName = GsCdeName
+        Else
+            fsPsnName = ""
         End If
         foTrsNo = GcTSkeyToTSno(Mip.GcMctTrsKey)
         If foTrsNo <> 0 Then
@@ -553,10 +557,17 @@ Partial Public Class MipChitFrm
             fsTrsPsn = GsCdePsn
             fiTrsIO = GiTrsIO
             foTrsDam = GcCdeDamNo
+        Else
+            fsTrsName = ""
+            fsTrsPsn = ""
+            fiTrsIO = 0
+            foTrsDam = 0
         End If
         foBnkNo = GcESkeyToESno(Mip.GcMctBankKey, 107)
         If foBnkNo <> 0 Then
             fsBnkName = GsCdeName
+        Else
+            fsBnkName = ""
         End If
         ' The second bank is always cleared for a slip read here.
         foBnkNo2 = 0
