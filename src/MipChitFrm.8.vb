@@ -122,6 +122,10 @@ Partial Public Class MipChitFrm
                 .Parameters.AddWithValue("@GdsKey", fcMcgGdsKey)
                 MyReader = GAdoCmd.ExecuteReader()
 
+                fcTpsMeip1 = 0
+                fcTpsMeip2 = 0
+                fcTpsMech1 = 0
+                fcTpsMech2 = 0
                 i64LoopCount = 0
                 ' If several rows match, the values from the last row read win.
                 While MyReader.Read
@@ -152,6 +156,7 @@ Partial Public Class MipChitFrm
                 .Parameters.AddWithValue("@GdsKey", fcMcgGdsKey)
                 MyReader = GAdoCmd.ExecuteReader()
 
+                fcLstDanga = 0
                 i64LoopCount = 0
                 While MyReader.Read
                     i64LoopCount = i64LoopCount + 1
