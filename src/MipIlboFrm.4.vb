@@ -96,7 +96,9 @@ Partial Public Class MipIlboFrm
         ' clears the field so the typed value replaces the old one. Every later key is added to
         ' the text.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -111,7 +113,7 @@ Partial Public Class MipIlboFrm
             ChtTrsNoTxt.Focus()
         End If
         If e.KeyCode = 40 Then    '-- 밑으로 Cursor
-            ChtCloseCmd.Focus()
+            ChtTrsNoTxt.Focus()
         End If
         '--- F1KEY (부서도움)
         If e.KeyCode = 112 Then
@@ -202,7 +204,9 @@ Partial Public Class MipIlboFrm
         ' The first digit or sign typed after focus replaces the old text, the same as in the
         ' department field.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
