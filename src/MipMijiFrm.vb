@@ -58,14 +58,14 @@ Public Class MipMijiFrm
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
 
         '① 날짜처리
-        fiStYear = Val(GsMid(DateTimePicker1.Value.ToShortDateString, 1, 4))
+        fiStYear = Val(GsMid(Format(DateTimePicker1.Value, "yyyy-MM-dd"), 1, 4))
         ' The period is captured before the query runs, because ftDisplayTrsCode reads only these
         ' fields, not the pickers.
-        fiStMon = Val(GsMid(DateTimePicker1.Value.ToShortDateString, 6, 2))
-        fiStDay = Val(GsMid(DateTimePicker1.Value.ToShortDateString, 9, 2))
-        fiEdYear = Val(GsMid(DateTimePicker2.Value.ToShortDateString, 1, 4))
-        fiEdMon = Val(GsMid(DateTimePicker2.Value.ToShortDateString, 6, 2))
-        fiEdDay = Val(GsMid(DateTimePicker2.Value.ToShortDateString, 9, 2))
+        fiStMon = Val(GsMid(Format(DateTimePicker1.Value, "yyyy-MM-dd"), 6, 2))
+        fiStDay = Val(GsMid(Format(DateTimePicker1.Value, "yyyy-MM-dd"), 9, 2))
+        fiEdYear = Val(GsMid(Format(DateTimePicker2.Value, "yyyy-MM-dd"), 1, 4))
+        fiEdMon = Val(GsMid(Format(DateTimePicker2.Value, "yyyy-MM-dd"), 6, 2))
+        fiEdDay = Val(GsMid(Format(DateTimePicker2.Value, "yyyy-MM-dd"), 9, 2))
 
         ''=========================================
 
@@ -185,8 +185,8 @@ Public Class MipMijiFrm
             mdiMain.GtRunTrsCode(0)
         Else
             '거래원장 실행
-            sStYmd = DateTimePicker1.Value.ToShortDateString
-            sEdYmd = DateTimePicker2.Value.ToShortDateString
+            sStYmd = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+            sEdYmd = Format(DateTimePicker2.Value, "yyyy-MM-dd")
             GoMipWnjgNos = CLng(lTrsCode)
             ' Same fixed positions, joined into an 8-digit yyyyMMdd string for the ledger screen.
             GsMipWnjgStDate = GsMid(sStYmd, 1, 4) & GsMid(sStYmd, 6, 2) & GsMid(sStYmd, 9, 2)
@@ -391,10 +391,9 @@ Public Class MipMijiFrm
         If fiSw = 0 Then
             ' fiSw is reset on GotFocus. The first key after focus that maps to a digit, '.', '+'
             ' or '-' clears the box, so typing replaces the old number; later keys append.
-            If (fsCc >= "0" And fsCc <= "9") Or _
-               fsCc = "." Or _
-               fsCc = "+" Or _
-               fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -581,13 +580,13 @@ Public Class MipMijiFrm
             oSQL = oSQL & " Order By 거래처명 "
             End If
             If ChtOdr3Opt.Checked = True Then
-            oSQL = oSQL & " Order By 매입금액 Desc "
+            oSQL = "Select * From (" & oSQL & ") As U Order By Case When 매입금액='' Then 1 Else 0 End, Case When 매입금액='' Then 0 Else Cast(매입금액 As Float) End Desc "
             End If
             If ChtOdr4Opt.Checked = True Then
-            oSQL = oSQL & " Order By 지급금액 Desc "
+            oSQL = "Select * From (" & oSQL & ") As U Order By Case When 지급금액='' Then 1 Else 0 End, Case When 지급금액='' Then 0 Else Cast(지급금액 As Float) End Desc "
             End If
             If ChtOdr5Opt.Checked = True Then
-            oSQL = oSQL & " Order By 현재잔액 Desc "
+            oSQL = "Select * From (" & oSQL & ") As U Order By Case When 현재잔액='' Then 1 Else 0 End, Case When 현재잔액='' Then 0 Else Cast(현재잔액 As Float) End Desc "
             End If
 
 
@@ -611,6 +610,8 @@ Public Class MipMijiFrm
                 foMaxRow = 0
                 MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
             End Try
+            oAdo.SelectCommand.Dispose()
+            oAdo.Dispose()
 
         ' 28 is the column count of the SELECT and of the title list in ftInitColsRtn; change all
         ' three together.
@@ -728,7 +729,7 @@ Public Class MipMijiFrm
             sWr1 = Trim(DataGrid1.Item(lRow, 20).ToString()) '매입율(%)
             DataGrid1.Item(lRow, 20) = GsCurToString122(CDec(GcWiik1(Val(sYs1), Val(sVm2))), 0)
             sWr2 = Trim(DataGrid1.Item(lRow, 21).ToString()) '이익율(%)
-            DataGrid1.Item(lRow, 21) = GsCurToString122(CDec(GcWiik1(Val(sYs1), Val(sVm2))), 0)
+            DataGrid1.Item(lRow, 21) = GsCurToString122(CDec(GcWiik2(Val(sYs1), Val(sVm2))), 0)
             sSm1 = Trim(DataGrid1.Item(lRow, 22).ToString()) '실제매출
             DataGrid1.Item(lRow, 22) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 22).ToString())), 0)
             sSi1 = Trim(DataGrid1.Item(lRow, 23).ToString()) '매출이익금액
@@ -736,7 +737,7 @@ Public Class MipMijiFrm
             sPr1 = Trim(DataGrid1.Item(lRow, 24).ToString()) '매출이익율(%)
             DataGrid1.Item(lRow, 24) = GsCurToString122(GcPiik1(Val(sSi1), Val(sSm1)), 0)
             sPr2 = Trim(DataGrid1.Item(lRow, 25).ToString()) '매출이익율2(%)
-            DataGrid1.Item(lRow, 25) = GsCurToString122(GcPiik1(Val(sSi1), Val(sSm1)), 0)
+            DataGrid1.Item(lRow, 25) = GsCurToString122(GcPiik2(Val(sSi1), Val(sSm1)), 0)
             sEu1 = Trim(DataGrid1.Item(lRow, 26).ToString())
             sEu2 = Trim(DataGrid1.Item(lRow, 27).ToString())
 
@@ -792,11 +793,11 @@ Public Class MipMijiFrm
         DataGrid1.Item(lRow, 23) = GsCurToString140(dEu1, 0)
 
         ' Ratio totals are computed from the summed amounts, not averaged over rows. Columns 20
-        ' and 21 get the same value, as do 24 and 25.
+        ' and 21 get GcWiik1 and GcWiik2, and 24 and 25 get GcPiik1 and GcPiik2.
         DataGrid1.Item(lRow, 20) = GsCurToString122(CDec(GcWiik1(Val(dYi1), Val(dVm2))), 0)
-        DataGrid1.Item(lRow, 21) = GsCurToString122(CDec(GcWiik1(Val(dYi1), Val(dVm2))), 0)
+        DataGrid1.Item(lRow, 21) = GsCurToString122(CDec(GcWiik2(Val(dYi1), Val(dVm2))), 0)
         DataGrid1.Item(lRow, 24) = GsCurToString122(GcPiik1(Val(dEu1), Val(dYs1)), 0)
-        DataGrid1.Item(lRow, 25) = GsCurToString122(GcPiik1(Val(dEu1), Val(dYs1)), 0)
+        DataGrid1.Item(lRow, 25) = GsCurToString122(GcPiik2(Val(dEu1), Val(dYs1)), 0)
 
         ChtTotGum1Lbl.Text = GsCurToString140(dPy1, 0)
         ChtTotGum2Lbl.Text = GsCurToString140(dIp1, 0)
