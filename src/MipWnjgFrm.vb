@@ -122,14 +122,14 @@ Public Class MipWnjgFrm
 
         Dim tDate8 As String
 
-        ' This relies on the device short-date format being yyyy-ELLEDEX-dd or yyyy/ELLEDEX/dd. The
-        ' year is read at positions 1 to 4, the month at 6 to 7 and the day at 9 to 10.
-        tDate8 = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd, so the year is read at positions 1 to 4, the month
+        ' at 6 to 7 and the day at 9 to 10.
+        tDate8 = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(tDate8, 1, 4))
         fiStMon = Val(GsMid(tDate8, 6, 2))
         fiStDay = Val(GsMid(tDate8, 9, 2))
 
-        tDate8 = DateTimePicker2.Value.ToShortDateString
+        tDate8 = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(tDate8, 1, 4))
         fiEdMon = Val(GsMid(tDate8, 6, 2))
         fiEdDay = Val(GsMid(tDate8, 9, 2))
@@ -682,11 +682,13 @@ Public Class MipWnjgFrm
 
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
         ' The first digit, ".", "+" or "-" typed after focus arrives clears the box, so typing
-        ' replaces the old number. Later keys append. Chr(KeyCode) equals the character only for
-        ' main-row digit keys.
+        ' replaces the old number. Later keys append. The keys are matched by key code, main row
+        ' or keypad.
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
+               Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _
+               Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
@@ -865,6 +867,8 @@ Public Class MipWnjgFrm
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
         End Try
+        AdoDaMain.SelectCommand.Dispose()
+        AdoDaMain.Dispose()
         '---------------------------------------------------------------------------------------------------------------------------------------------------
         foMaxCol = 30
 
@@ -944,19 +948,19 @@ Public Class MipWnjgFrm
             lk21 = Trim(DataGrid1.Item(l, 21).ToString())
             DataGrid1.Item(l, 21) = GsCurToString140(Val(lk21), 0)
             lk22 = Trim(DataGrid1.Item(l, 22).ToString())
-            ' Both 매익율i and 이익율i get GcWiik1 of 예상이익 (21) and 실제매입 (20).
+            ' 매익율i and 이익율i get GcWiik1 and GcWiik2 of 예상이익 (21) and 실제매입 (20).
             DataGrid1.Item(l, 22) = GsCurToString122(GcWiik1(Val(lk21), Val(lk20)), 0)
             lk23 = Trim(DataGrid1.Item(l, 23).ToString())
-            DataGrid1.Item(l, 23) = GsCurToString122(GcWiik1(Val(lk21), Val(lk20)), 0)
+            DataGrid1.Item(l, 23) = GsCurToString122(GcWiik2(Val(lk21), Val(lk20)), 0)
             lk24 = Trim(DataGrid1.Item(l, 24).ToString())
             DataGrid1.Item(l, 24) = GsCurToString140(Val(lk24), 0)
             lk25 = Trim(DataGrid1.Item(l, 25).ToString())
             DataGrid1.Item(l, 25) = GsCurToString140(Val(lk25), 0)
             lk26 = Trim(DataGrid1.Item(l, 26).ToString())
-            ' Both 매익율o and 이익율o get GcPiik1 of 매출이익 (25) and 실제매출 (24).
+            ' 매익율o and 이익율o get GcPiik1 and GcPiik2 of 매출이익 (25) and 실제매출 (24).
             DataGrid1.Item(l, 26) = GsCurToString122(GcPiik1(Val(lk25), Val(lk24)), 0)
             lk27 = Trim(DataGrid1.Item(l, 27).ToString())
-            DataGrid1.Item(l, 27) = GsCurToString122(GcPiik1(Val(lk25), Val(lk24)), 0)
+            DataGrid1.Item(l, 27) = GsCurToString122(GcPiik2(Val(lk25), Val(lk24)), 0)
             lk28 = Trim(DataGrid1.Item(l, 28).ToString())
             lk29 = Trim(DataGrid1.Item(l, 29).ToString())
 
