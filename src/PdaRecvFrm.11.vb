@@ -55,10 +55,13 @@ Partial Public Class PdaRecvFrm
         ' The server reader is opened before the local delete, so a failing server query leaves
         ' the local month untouched.
         SRdr = SAdoCmd.ExecuteReader
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
-        ' No transaction wraps this delete and the inserts below. The month's local rows for this
-        ' direction are gone even if the server returned no rows, and a failure partway leaves
-        ' only the rows copied so far.
+        ' One transaction wraps this delete and the inserts below. The month's local rows for this
+        ' direction are gone even if the server returned no rows, and a failure partway rolls
+        ' them back.
         GAdoCmd.CommandText = " Delete from MipChit Where MctYear=" & iYear & " And MctMon=" & iMon & " " _
                               & IIf(iSel = 1, " And MctIO=1 ", " And MctIO=2 ")
         Dim DlN As Long
@@ -290,7 +293,14 @@ Partial Public Class PdaRecvFrm
             ' Cleared again so the next statement on the shared command starts with no parameters.
             GAdoCmd.Parameters.Clear()
         End While
-        SRdr.Close()
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
+            SRdr.Close()
+        End Try
     End Sub
 
 
