@@ -36,6 +36,9 @@ Partial Public Class PdaRecvFrm
         ' The server query runs before the local delete, so if it throws, the device's existing
         ' lines for the month are left in place.
         Dim SreadMipGods As System.Data.SqlClient.SqlDataReader = SAdoCmd.ExecuteReader
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         Dim iCnt As Long
 
@@ -181,9 +184,16 @@ Partial Public Class PdaRecvFrm
             ' parameter.
             GAdoCmd.Parameters.Clear()
         Loop
-        ' The reader is closed only after every row is inserted, since rows are inserted while it
-        ' is still being read.
-        SreadMipGods.Close()
+        ' On the normal path the reader is closed only after every row is inserted, since rows are
+        ' inserted while it is still being read.
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
+            SreadMipGods.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -230,6 +240,9 @@ Partial Public Class PdaRecvFrm
                  & "   And   " & IIf(iSel = 1, "EctIO=1", "EctIO>1") & " " _
                  & " Order by EctYear, EctMon, EctIO, EctDay, EctChtNo "
         Dim SRdr As System.Data.SqlClient.SqlDataReader = SAdoCmd.ExecuteReader
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
         Dim iCnt As Long
 
         GAdoCmd.CommandText = " Delete from ExtChit Where EctYear=@EctYear And EctMon=@EctMon And " & IIf(iSel = 1, "EctIO=1", "EctIO>1")
@@ -278,7 +291,14 @@ Partial Public Class PdaRecvFrm
             iCnt = GAdoCmd.ExecuteNonQuery
             GAdoCmd.Parameters.Clear()
         Loop
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         SRdr.Close()
+        End Try
     End Sub
 
     '   함수설명 : 차량/기타전표 내역(ExtGods)을 Pc =>> Pda 로 저장한다.
@@ -308,6 +328,9 @@ Partial Public Class PdaRecvFrm
                  & "   And   " & IIf(iSel = 1, "EcgIO=1", "EcgIO>1") & " " _
                  & " Order by EcgYear, EcgMon, EcgIO, EcgDay, EcgChtNo, EcgSeq "
         Dim SRdr As System.Data.SqlClient.SqlDataReader = SAdoCmd.ExecuteReader
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
         Dim iCnt As Long
 
         GAdoCmd.CommandText = " Delete from ExtGods Where EcgYear=@EcgYear And EcgMon=@EcgMon And " & IIf(iSel = 1, "EcgIO=1", "EcgIO>1")
@@ -343,6 +366,13 @@ Partial Public Class PdaRecvFrm
             iCnt = GAdoCmd.ExecuteNonQuery
             GAdoCmd.Parameters.Clear()
         Loop
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         SRdr.Close()
+        End Try
     End Sub
 End Class
