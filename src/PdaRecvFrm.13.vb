@@ -27,6 +27,9 @@ Partial Public Class PdaRecvFrm
         ' The server reader is opened before the local delete. The delete runs even when the
         ' server returns no rows, so an empty month on the server leaves the local month empty.
         Dim SRead As SqlClient.SqlDataReader = SAdoCmd.ExecuteReader
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
         Dim lRecvInx As Long
         Dim lRecCnt As Long
         Dim iIdx As Integer
@@ -412,9 +415,16 @@ Partial Public Class PdaRecvFrm
             GAdoCmd.Parameters.Clear()
 
         Loop
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         ' The reader must be closed before SAdoCmd's connection is used for another reader,
         ' because SqlClient allows only one open reader per connection here.
         SRead.Close()
+        End Try
 
     End Sub
 
@@ -489,6 +499,9 @@ Partial Public Class PdaRecvFrm
         ' As in PsnMast, the local delete follows regardless of how many rows the server returns,
         ' so a month with no server rows ends up empty locally.
         Dim SRead As SqlClient.SqlDataReader = SAdoCmd.ExecuteReader
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
         Dim lRecvInx As Long
         Dim lRecCnt As Long
         Dim iIdx As Integer
@@ -668,8 +681,15 @@ Partial Public Class PdaRecvFrm
             GAdoCmd.Parameters.Clear()
 
         Loop
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         ' The reader is closed so SAdoCmd's connection can open the next month's reader.
         SRead.Close()
+        End Try
 
     End Sub
 
