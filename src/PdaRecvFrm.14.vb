@@ -44,7 +44,11 @@ Partial Public Class PdaRecvFrm
                 " Order by GmsYear, GmsMon, GmsGdsKey, GmsDay "
         Dim GDtRd As SqlDataReader = SAdoCmd.ExecuteReader()
         Dim iExecRows As Long
+        Dim GTrn As SqlCeTransaction = Nothing
+        Try
 
+        GTrn = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
         GAdoCmd.CommandText = " Delete from GdsMast Where GmsYear=@GmsYear And GmsMon=@GmsMon "
         GAdoCmd.Parameters.Clear()
         GAdoCmd.Parameters.AddWithValue("@GmsYear", iYear)
@@ -98,7 +102,14 @@ Partial Public Class PdaRecvFrm
             iExecRows = GAdoCmd.ExecuteNonQuery()
             GAdoCmd.Parameters.Clear()
         Loop
+        GTrn.Commit()
+        Catch
+            If GTrn IsNot Nothing Then GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         GDtRd.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -145,6 +156,8 @@ RtrySameLoop:
         ' otherwise the single TrsMast table is read. The local table is always plain TrsMast, so
         ' every month lands in one local table told apart by TmsYear and TmsMon.
         GDtRd = SAdoCmd.ExecuteReader()
+        Dim GTrn As SqlCeTransaction = Nothing
+        Try
 
         '       Pda 에 쓰기
         Dim iRowEaf As Integer
@@ -190,6 +203,8 @@ RtrySameLoop:
         ' The local month is deleted only after the server query has opened without error, so a
         ' failing server query leaves the existing local rows in place. If the server month has no
         ' rows, the local month is left empty.
+        GTrn = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
         GAdoCmd.CommandText = " Delete from TrsMast Where TmsYear=" & iYear & " And TmsMon=" & iMon & " "
         iExecRows = GAdoCmd.ExecuteNonQuery()
 
@@ -274,8 +289,15 @@ RtrySameLoop:
             GAdoCmd.Parameters.Clear()
 
         Loop
+        GTrn.Commit()
+        Catch
+            If GTrn IsNot Nothing Then GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         ' The reader must be closed before the next month opens a new reader on SAdoCmd.
         GDtRd.Close()
+        End Try
     End Sub
 
     '   함수설명 : 차량재고(CarMast)를 Pc =>> Pda 로 저장한다. 
@@ -307,6 +329,8 @@ RtrySameLoop:
                 "   And   CmsMon=" & iMon & " " & _
                 " Order by CmsYear, CmsMon, CmsPsnKey, CmsGdsKey, CmsDay "
         GDtRd = SAdoCmd.ExecuteReader()
+        Dim GTrn As SqlCeTransaction = Nothing
+        Try
         '       Pda 에 쓰기
         Dim iRowEaf As Integer
         Dim lvOdn, iExecRows As Long
@@ -325,6 +349,8 @@ RtrySameLoop:
         lvOdn = 0
         ' As with TrsMast, the delete runs only after the server reader has opened. An empty
         ' server month therefore clears the local month.
+        GTrn = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
         GAdoCmd.CommandText = " Delete from CarMast Where CmsYear=" & iYear & " And CmsMon=" & iMon & " "
         iExecRows = GAdoCmd.ExecuteNonQuery()
 
@@ -365,8 +391,15 @@ RtrySameLoop:
             iExecRows = GAdoCmd.ExecuteNonQuery()
             GAdoCmd.Parameters.Clear()
         Loop
+        GTrn.Commit()
+        Catch
+            If GTrn IsNot Nothing Then GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         ' The reader is closed before returning so that SAdoCmd can open the next month's reader.
         GDtRd.Close()
+        End Try
     End Sub
 
     '   함수설명 : 창고재고(BnkMast)를 Pc =>> Pda 로 저장한다. 
