@@ -37,10 +37,14 @@ Dim lRet As Long, iOrd as Integer
     ' The central query runs before the local delete, so if it throws, the month's existing local
     ' rows are kept.
     rs = SAdoCmd.ExecuteReader()
+    Dim GTrn As SqlCeTransaction = Nothing
+    Try
 
     ' The text is set through GR but run through GAdoCmd, so both must refer to the same local
     ' command object.
     GR = GAdoCmd
+    GTrn = GAdoCmd.Connection.BeginTransaction()
+    GAdoCmd.Transaction = GTrn
     ' Only the local rows of this year and month are removed. Other months stay as they are.
     GR.CommandText = " Delete from BnkMast Where BmsYear=" & iYear & _
                     " And BmsMon=" & iMon & " "
@@ -239,8 +243,15 @@ Dim lRet As Long, iOrd as Integer
                     "          ) "
         lRet = GAdoCmd.ExecuteNonQuery
     Loop
+    GTrn.Commit()
 
-    rs.Close()
+    Catch
+        If GTrn IsNot Nothing Then GTrn.Rollback()
+        Throw
+    Finally
+        GAdoCmd.Transaction = Nothing
+        rs.Close()
+    End Try
 
 End Sub
 
@@ -301,8 +312,12 @@ Private Sub ftRecvExtMastSub(ByVal iYear As Integer, ByVal iMon As Integer)
     ' If this query throws, the local delete below is never reached and the month's local rows are
     ' kept.
     rs = SAdoCmd.ExecuteReader()
+    Dim GTrn As SqlCeTransaction = Nothing
+    Try
 
     GR = GAdoCmd
+    GTrn = GAdoCmd.Connection.BeginTransaction()
+    GAdoCmd.Transaction = GTrn
     ' Only this year and month are cleared locally. The rows are rebuilt from the open reader.
     GR.CommandText = " Delete from ExtMast Where EmsYear=" & iYear & _
                         " And EmsMon=" & iMon & " "
@@ -382,8 +397,15 @@ Private Sub ftRecvExtMastSub(ByVal iYear As Integer, ByVal iMon As Integer)
                     "          ) "
         lRet = GAdoCmd.ExecuteNonQuery
     Loop
+    GTrn.Commit()
 
-    rs.Close()
+    Catch
+        If GTrn IsNot Nothing Then GTrn.Rollback()
+        Throw
+    Finally
+        GAdoCmd.Transaction = Nothing
+        rs.Close()
+    End Try
 
 End Sub
 
