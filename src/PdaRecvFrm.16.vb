@@ -45,6 +45,7 @@ Partial Public Class PdaRecvFrm
             " Order by TpsTrsKey, TpsGdsKey "
         PdaRdr = basCommon.GAdoCmd.ExecuteReader
         '-------------------------------------------------------------------------------------
+        Try
         Do
             ' A held row (2) is set back to 0 without reading, so its values are compared again
             ' this pass. The next row is read on the following pass.
@@ -159,8 +160,10 @@ Partial Public Class PdaRecvFrm
                 End If
             End If
         Loop
-        PcRdr.Close()
-        PdaRdr.Close()
+        Finally
+            PcRdr.Close()
+            PdaRdr.Close()
+        End Try
     End Sub
 #End Region
 #Region "Receive GdsLmip"
@@ -201,6 +204,7 @@ Partial Public Class PdaRecvFrm
             " Order by LmiKey, LmiTrsKey "
         PdaRdr = basCommon.GAdoCmd.ExecuteReader
         '-------------------------------------------------------------------------------------
+        Try
         Do
             If fiPcRead = 0 Or fiPcRead = 2 Then
                 If fiPcRead = 0 Then
@@ -296,8 +300,10 @@ Partial Public Class PdaRecvFrm
                 End If
             End If
         Loop
-        PcRdr.Close()
-        PdaRdr.Close()
+        Finally
+            PcRdr.Close()
+            PdaRdr.Close()
+        End Try
     End Sub
 #End Region
 #Region "Receive GdsLmch"
@@ -338,6 +344,7 @@ Partial Public Class PdaRecvFrm
             " Order by LmcKey, LmcTrsKey "
         PdaRdr = basCommon.GAdoCmd.ExecuteReader
         '-------------------------------------------------------------------------------------
+        Try
         Do
             If fiPcRead = 0 Or fiPcRead = 2 Then
                 If fiPcRead = 0 Then
@@ -431,8 +438,10 @@ Partial Public Class PdaRecvFrm
                 End If
             End If
         Loop
-        PcRdr.Close()
-        PdaRdr.Close()
+        Finally
+            PcRdr.Close()
+            PdaRdr.Close()
+        End Try
     End Sub
 #End Region
 #Region "Receive Mip/Chit"
