@@ -132,6 +132,7 @@ Partial Public Class PdaRecvFrm
                               " Order by McgYear, McgMon, McgIO, McgDay, McgChtNo, McgSeq "
         CeRd = GAdoCmd.ExecuteReader()
 
+        Try
         Do While True
             ' Merge join over two readers sorted the same way. Each flag is 0 to read the next
             ' row, 1 once its reader is exhausted, and 2 to keep the current row for one more
@@ -208,17 +209,14 @@ Partial Public Class PdaRecvFrm
             fsPcDelete = " Delete  from    MipGods " & _
                          " Where   McgYear=" & iPdYear & " And McgMon=" & iPdMon & " And McgIO=" & iPdIO & " And McgDay=" & iPdDay & " And McgChtNo=" & iPdChtNo & " And McgSeq=" & iPdSeq & " "
 
-            ' This delete is bounded only from below. It removes every handheld row whose key is
-            ' at or after the current handheld row, so it also removes rows of later months and of
-            ' the other McgIO value. Later per-month calls insert those rows again from the office
-            ' data.
+            ' This delete is limited to the month and McgIO value of the current handheld row. It
+            ' removes every handheld row of that month and kind whose key is at or after the
+            ' current handheld row.
             fsPcNextDelt = " Delete  from    MipGods " & _
-                           " Where   (           (McgYear>" & iPdYear & ") Or " & _
-                           "          (McgYear=" & iPdYear & " And McgMon>" & iPdMon & ") Or " & _
-                           "          (McgYear=" & iPdYear & " And McgMon=" & iPdMon & " And McgIO>" & iPdIO & ") Or " & _
-                           "          (McgYear=" & iPdYear & " And McgMon=" & iPdMon & " And McgIO=" & iPdIO & " And McgDay>" & iPdDay & ") Or " & _
-                           "          (McgYear=" & iPdYear & " And McgMon=" & iPdMon & " And McgIO=" & iPdIO & " And McgDay=" & iPdDay & " And McgChtNo>" & iPdChtNo & ") Or " & _
-                           "          (McgYear=" & iPdYear & " And McgMon=" & iPdMon & " And McgIO=" & iPdIO & " And McgDay=" & iPdDay & " And McgChtNo=" & iPdChtNo & " And McgSeq>=" & iPdSeq & ") " & _
+                           " Where   McgYear=" & iPdYear & " And McgMon=" & iPdMon & " And McgIO=" & iPdIO & " And " & _
+                           "         (           (McgDay>" & iPdDay & ") Or " & _
+                           "          (McgDay=" & iPdDay & " And McgChtNo>" & iPdChtNo & ") Or " & _
+                           "          (McgDay=" & iPdDay & " And McgChtNo=" & iPdChtNo & " And McgSeq>=" & iPdSeq & ") " & _
                            "         ) "
 
             ' The handheld reader is exhausted, so each remaining office row is inserted. The loop
@@ -240,7 +238,8 @@ Partial Public Class PdaRecvFrm
                     ' Unchanged rows cost no write.
                     If iPcGdsKey <> iPdGdsKey Or dPcSu <> dPdSu Or dPcDanga <> dPdDanga Or dPcGdanga <> dPdGdanga Or _
                        dPcHab <> dPdHab Or dPcGum <> dPdGum Or dPcBuga <> dPdBuga Or dPcNtx <> dPdNtx Or dPcZtax <> dPdZtax Or iPcPasonChk <> iPdPasonChk Or dPcPdanga <> dPdPdanga Or _
-                       dPcIik <> dPdIik Or iPcChaek <> iPdChaek Or iPcSss1 <> iPdSss1 Or iPcSss2 <> iPdSss2 Or iPcSss3 <> iPdSss3 Or iPcSss4 <> iPdSss4 Or iPcSss5 <> iPdSss5 Then
+                       dPcIik <> dPdIik Or iPcChaek <> iPdChaek Or iPcSss1 <> iPdSss1 Or iPcSss2 <> iPdSss2 Or iPcSss3 <> iPdSss3 Or iPcSss4 <> iPdSss4 Or iPcSss5 <> iPdSss5 Or _
+                       sPcDate <> sPdDate Or iPcChaChk <> iPdChaChk Then
                         GAdoCmd.CommandText = fsPcUpdate
                         iUpdCnt = GAdoCmd.ExecuteNonQuery()
                     End If
@@ -265,8 +264,10 @@ Partial Public Class PdaRecvFrm
                 End If
             End If
         Loop
-        SqlRd.Close()
-        CeRd.Close()
+        Finally
+            SqlRd.Close()
+            CeRd.Close()
+        End Try
     End Sub
 
     ''' <summary>
