@@ -131,6 +131,8 @@ Partial Public Class PdaRecvFrm
 
 		GAdoRs = basCommon.GAdoCmd.ExecuteReader
 
+		Try
+
         
         
 		Do While True
@@ -257,10 +259,10 @@ Partial Public Class PdaRecvFrm
 			fsPcDelete = " Delete  from    ExtChit " & _
 						 " Where   EctYear=" & viYear & " And EctMon=" & viMon & " And EctIO=" & viIO & " And EctDay=" & viDay & " And EctChtNo=" & viChtNo & " "
 
-			' Covers every handheld row whose key is at or after the current handheld row. This
-			' reaches later months and higher EctIO values as well.
+			' Covers every handheld row of this month and EctIO group whose key is at or after the
+			' current handheld row.
 			fsPcNextDelt = " Delete  from    ExtChit " & _
-						  " Where   ( " & _
+						  " Where   EctYear=" & iYear & " And EctMon=" & iMon & " And " & IIf(iSel = 1, "EctIO=1", "EctIO>1") & " And ( " & _
 						  "          (EctYear>" & viYear & ") Or " & _
 						  "          (EctYear=" & viYear & " And EctMon>" & viMon & ") Or " & _
 						  "          (EctYear=" & viYear & " And EctMon=" & viMon & " And EctIO>" & viIO & ") Or " & _
@@ -281,10 +283,11 @@ Partial Public Class PdaRecvFrm
                 ' only if each part has a fixed width on both sides. Otherwise month 10 would sort
                 ' before month 9 as text.
                 If (basString.GsNos4(viYear_p, 0) & basString.GsNos2(viMon_p, 0) & basString.GsNos2(viIO_p, 0) & basString.GsNos2(viDay_p, 0) & basString.GsNos6(viChtNo_p, 0)) = (basString.GsNos4(viYear, 0) & basString.GsNos2(viMon, 0) & basString.GsNos2(viIO, 0) & basString.GsNos2(viDay, 0) & basString.GsNos6(viChtNo, 0)) Then
-                    ' Same key. The row is rewritten only when a compared field differs. EctDate,
+                    ' Same key. The row is rewritten only when a compared field differs.
                     ' EctWrtDate and EctWrtTime are not compared, so a change in only those fields
                     ' is not sent.
-                    If viSangHa_p <> viSangHa _
+                    If VsDate_p <> VsDate _
+                          Or viSangHa_p <> viSangHa _
                           Or viPsnKey_p <> viPsnKey _
                           Or viTrsKey_p <> viTrsKey _
                           Or viBankKey_p <> viBankKey _
@@ -328,8 +331,10 @@ Partial Public Class PdaRecvFrm
             End If
 		Loop
 
-		SAdoRs.Close()
-		GAdoRs.Close()
+		Finally
+			SAdoRs.Close()
+			GAdoRs.Close()
+		End Try
 	End Sub
 	
 	''' <summary>
