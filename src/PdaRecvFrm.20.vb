@@ -80,6 +80,7 @@ Partial Public Class PdaRecvFrm
                             " Order by EcgYear, EcgMon, EcgIO, EcgDay, EcgChtNo, EcgSeq "
         RdrPda = GAdoCmd.ExecuteReader
 
+        Try
         Do
             If fiPcRead = 0 Or fiPcRead = 2 Then   'READ PC DATA
                 If fiPcRead = 0 Then
@@ -160,11 +161,11 @@ Partial Public Class PdaRecvFrm
             fsPcDelete = " Delete  from    ExtGods " &
                         " Where   EcgYear=" & iPdaEcgYear & " And EcgMon=" & iPdaEcgMon & " And EcgIO=" & iPdaEcgIO & " And EcgDay=" & iPdaEcgDay &
                         " And EcgChtNo=" & lPdaEcgChtNo & " And EcgSeq=" & iPdaEcgSeq & " "
-            ' Deletes the current handheld row and every row after it in key order (EcgSeq>=
-            ' includes the current one). It runs once, when the office side ends first, and then
-            ' the loop stops.
+            ' Deletes the current handheld row and every row after it in key order within this
+            ' month and in/out group (EcgSeq>= includes the current one). It runs once, when the
+            ' office side ends first, and then the loop stops.
             fsPcNextDelt = " Delete  from    ExtGods " &
-                            " Where   ( " &
+                            " Where   EcgYear=" & iYear & " And EcgMon=" & iMon & " And " & IIf(iSel = 1, "EcgIO=1", "EcgIO>1") & " And ( " &
                             "          (EcgYear>" & iPdaEcgYear & ") Or " &
                             "          (EcgYear=" & iPdaEcgYear & " And EcgMon>" & iPdaEcgMon & ") Or " &
                             "          (EcgYear=" & iPdaEcgYear & " And EcgMon=" & iPdaEcgMon & " And EcgIO>" & iPdaEcgIO & ") Or " &
@@ -189,7 +190,7 @@ Partial Public Class PdaRecvFrm
                 sNos = GsNos4(iPcEcgYear, 0) & GsNos2(iPcEcgMon, 0) & GsNos2(iPcEcgIO, 0) & GsNos2(iPcEcgDay, 0) & GsNos6(lPcEcgChtNo, 0) & GsNos3(iPcEcgSeq, 0)
                 If sNos = GsNos4(iPdaEcgYear, 0) & GsNos2(iPdaEcgMon, 0) & GsNos2(iPdaEcgIO, 0) & GsNos2(iPdaEcgDay, 0) & GsNos6(lPdaEcgChtNo, 0) & GsNos3(iPdaEcgSeq, 0) Then
                     ' Writes only when a non-key value differs, so matching rows cost no update.
-                    If sPcEcgGdsKey <> sPdaEcgGdsKey Or sPcEcgSu <> sPdaEcgSu Or lPcEcgSss1 <> lPdaEcgSss1 Or lPcEcgSss2 <> lPdaEcgSss2 Or lPcEcgSss3 <> lPdaEcgSss3 Or lPcEcgSss4 <> lPdaEcgSss4 Or lPcEcgSss5 <> lPdaEcgSss5 Then
+                    If sPcEcgDate <> sPdaEcgDate Or sPcEcgGdsKey <> sPdaEcgGdsKey Or sPcEcgSu <> sPdaEcgSu Or lPcEcgSss1 <> lPdaEcgSss1 Or lPcEcgSss2 <> lPdaEcgSss2 Or lPcEcgSss3 <> lPdaEcgSss3 Or lPcEcgSss4 <> lPdaEcgSss4 Or lPcEcgSss5 <> lPdaEcgSss5 Then
                         GAdoCmd.CommandText = fsPcUpdate 'PC DATA로 PDA DATA를 UPDATE
                         lRecCnt = GAdoCmd.ExecuteNonQuery
                     End If
@@ -205,9 +206,11 @@ Partial Public Class PdaRecvFrm
             End If
         Loop
 
+        Finally
         ' Closing here frees both connections for the next month's call.
         SdrPc.Close()
         RdrPda.Close()
+        End Try
     End Sub
 
     ''' <summary>
