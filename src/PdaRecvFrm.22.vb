@@ -75,6 +75,7 @@ Partial Public Class PdaRecvFrm
 
         cPda = GAdoCmd.ExecuteReader()
 
+        Try
         While True
             If Me.fiPcRead = 0 Or Me.fiPcRead = 2 Then
                 If Me.fiPcRead = 0 Then
@@ -217,7 +218,8 @@ Partial Public Class PdaRecvFrm
 
             'delete될것 앞에 next가 insert일 것이고 insert될것 앞에 next가 delete일 것이므로 같은 방법으로 delt 처리
             Me.fsPcNextDelt = " Delete  from    PsnMast " & _
-                              " Where   (           (PmsYear>" & icPdaPmsYear & ") Or " & _
+                              " Where   PmsYear=" & icPdaPmsYear & " And PmsMon=" & icPdaPmsMon & " And (" & _
+                              "          (PmsYear>" & icPdaPmsYear & ") Or " & _
                               "          (PmsYear=" & icPdaPmsYear & " And PmsMon>" & icPdaPmsMon & ") Or " & _
                               "          (PmsYear=" & icPdaPmsYear & " And PmsMon=" & icPdaPmsMon & " And PmsPsnKey>" & icPdaPmsPsnKey & ") Or " & _
                               "          (PmsYear=" & icPdaPmsYear & " And PmsMon=" & icPdaPmsMon & " And PmsPsnKey=" & icPdaPmsPsnKey & " And PmsDay>=" & ioPdaPmsDay & ")" & _
@@ -234,8 +236,8 @@ Partial Public Class PdaRecvFrm
                 GAdoCmd.CommandText = Me.fsPcNextDelt
                 ' The server side is exhausted, so the current device row and every device row
                 ' after it in key order have no match, and one delete removes them all. Its
-                ' condition compares the full key, so device rows of later months and years fall
-                ' under it too. The walk then ends.
+                ' condition is limited to the synced month, so device rows of other months and
+                ' years are kept. The walk then ends.
                 lRow = GAdoCmd.ExecuteNonQuery()
                 Exit While
             Else
@@ -243,9 +245,9 @@ Partial Public Class PdaRecvFrm
                 ' and day order. This ranking has to agree with the ORDER BY of both queries, or
                 ' the forward pass pairs the wrong rows and inserts or deletes them wrongly.
                 If GsNos4(icPcPmsYear, 0) & GsNos2(icPcPmsMon, 0) & GsNos10(dgPcPmsPsnKey, 0) & GsNos2(ioPcPmsDay, 0) = GsNos4(icPdaPmsYear, 0) & GsNos2(icPdaPmsMon, 0) & GsNos10(icPdaPmsPsnKey, 0) & GsNos2(ioPdaPmsDay, 0) Then 'Pc=Pda
-                    ' The keys are equal. The device row is rewritten only when at least one
-                    ' amount column differs, and an identical row causes no write.
-                    If dgPcPmsMeip <> icPdaPmsMeip Or dgPcPmsMiGum <> icPdaPmsMiGum Or _
+                    ' The keys are equal. The device row is rewritten only when the date or at
+                    ' least one amount column differs, and an identical row causes no write.
+                    If isPcPmsDate <> isPdaPmsDate Or dgPcPmsMeip <> icPdaPmsMeip Or dgPcPmsMiGum <> icPdaPmsMiGum Or _
                        dgPcPmsMiBuga <> icPdaPmsMiBuga Or dgPcPmsMiNtx <> icPdaPmsMiNtx Or dgPcPmsMiZtax <> icPdaPmsMiZtax Or _
                        dgPcPmsMiDc <> icPdaPmsMiDc Or dgPcPmsMiJikup <> icPdaPmsMiJikup Or dgPcPmsMiMiji <> icPdaPmsMiMiji Or _
                        dgPcPmsMiBanpum <> icPdaPmsMiBanpum Or dgPcPmsMiPason <> icPdaPmsMiPason Or dgPcPmsMiIik <> icPdaPmsMiIik Or _
@@ -279,9 +281,12 @@ Partial Public Class PdaRecvFrm
             End If
         End While
 
-        ' Both readers are closed only here, after the walk has ended by one of its two exits.
+        Finally
+        ' Both readers are closed here, after the walk has ended by one of its two exits or by an
+        ' error.
         diPc.Close()
         cPda.Close()
+        End Try
 
     End Sub
 
