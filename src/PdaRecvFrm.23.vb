@@ -50,6 +50,7 @@ Partial Public Class PdaRecvFrm
                          " Order by PtlYear, PtlMon, PtlSel, PtlIO, PtlPtsKey, PtlDay "
             PdaDr = .ExecuteReader
         End With
+        Try
         While True
             ' State 2 falls back to 0 without reading, so the held server row is compared again
             ' with the next device row.
@@ -107,7 +108,7 @@ Partial Public Class PdaRecvFrm
                        "           " & cPcMnyPan & ", " & cPcOisPan & ", " & cPcOiWhesu & _
                        "          ) "
             ' The Where uses the device key and the Set uses the server values. It only runs when
-            ' both keys are equal, so in effect only the amounts change.
+            ' both keys are equal, so in effect only the date and the amounts change.
             fsPcUpdate = " Update  PtsList " & _
                        " Set     PtlYear=" & iPcYear & ", PtlMon=" & iPcMon & ", PtlSel=" & iPcSel & ", PtlIO=" & iPcIO & "," & _
                        "          PtlPtsKey=" & lPcPtsKey & ", PtlDay=" & iPcDay & ", PtlDate='" & Replace(sPcDate, "'", "''") & "'," & _
@@ -119,9 +120,9 @@ Partial Public Class PdaRecvFrm
                          " Where   PtlYear=" & iPdaYear & " And PtlMon=" & iPdaMon & " And PtlSel=" & iPdaSel & " And PtlIO=" & iPdaIO & _
                          " And PtlPtsKey=" & lPdaPtsKey & " And PtlDay=" & iPdaDay & " "
             ' Deletes the current device row and every row whose key sorts after it. The order is
-            ' Year, Mon, Sel, IO, PtsKey, Day, so later months are removed too.
+            ' Year, Mon, Sel, IO, PtsKey, Day, and only rows of this month are removed.
             fsPcNextDelt = " Delete  from    PtsList " & _
-                         " Where   (" & _
+                         " Where   PtlYear=" & iPdaYear & " And PtlMon=" & iPdaMon & " And (" & _
                          "           (PtlYear>" & iPdaYear & ") Or" & _
                          "           (PtlYear=" & iPdaYear & " And PtlMon>" & iPdaMon & ") Or" & _
                          "           (PtlYear=" & iPdaYear & " And PtlMon=" & iPdaMon & " And PtlSel>" & iPdaSel & ") Or" & _
@@ -141,7 +142,7 @@ Partial Public Class PdaRecvFrm
                 If basString.GsNos4(iPcYear) & basString.GsNos2(iPcMon) & basString.GsNos2(iPcSel) & basString.GsNos2(iPcIO) & basString.GsNos10(lPcPtsKey) & basString.GsNos2(iPcDay) = _
                    basString.GsNos4(iPdaYear) & basString.GsNos2(iPdaMon) & basString.GsNos2(iPdaSel) & basString.GsNos2(iPdaIO) & basString.GsNos10(lPdaPtsKey) & basString.GsNos2(iPdaDay) Then
                     ' Equal
-                    If cPcMech <> cPdaMech Or cPcDc <> cPdaDc Or _
+                    If sPcDate <> sPdaDate Or cPcMech <> cPdaMech Or cPcDc <> cPdaDc Or _
                        cPcPanme <> cPdaPanme Or cPcSugum <> cPdaSugum Or _
                        cPcMnyPan <> cPdaMnyPan Or cPcOisPan <> cPdaOisPan Or _
                        cPcOiWhesu <> cPdaOiWhesu Then
@@ -166,7 +167,9 @@ Partial Public Class PdaRecvFrm
                 End If
             End If
         End While
+        Finally
         ListDr.Close() : PdaDr.Close()
+        End Try
     End Sub
 
     ''' <summary>
