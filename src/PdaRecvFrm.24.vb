@@ -130,6 +130,7 @@ Partial Public Class PdaRecvFrm
         & " Order by TmsYear, TmsMon, TmsTrsKey, TmsDay "
         rs2 = GAdoCmd.ExecuteReader
 
+        Try
         ' The loop leaves only through the two Exit Do statements: when both readers are done, or
         ' when the office side runs out first.
         Do While 1
@@ -276,10 +277,10 @@ Partial Public Class PdaRecvFrm
             fsPcDelete = " Delete  from    TrsMast " _
             & " Where   TmsYear=" & iPd_TmsYear & " And TmsMon=" & iPd_TmsMon & " And TmsTrsKey=" & lPd_TmsTrsKey & " And TmsDay=" & iPd_TmsDay & " "
 
-            ' This deletes the current handheld row and every row after it in key order. The first
-            ' clause has no month bound, so handheld rows of later months are removed as well.
+            ' This deletes the current handheld row and every row after it in key order. The outer
+            ' month bound keeps handheld rows of other months untouched.
             fsPcNextDelt = " Delete  from    TrsMast " _
-            & " Where   (           (TmsYear>" & iPd_TmsYear & ") " _
+            & " Where   TmsYear=" & iPd_TmsYear & " And TmsMon=" & iPd_TmsMon & " And (           (TmsYear>" & iPd_TmsYear & ") " _
             & "Or           (TmsYear=" & iPd_TmsYear & " And TmsMon>" & iPd_TmsMon & ") " _
             & "Or           (TmsYear=" & iPd_TmsYear & " And TmsMon=" & iPd_TmsMon & " And TmsTrsKey>" & lPd_TmsTrsKey & ") " _
             & "Or           (TmsYear=" & iPd_TmsYear & " And TmsMon=" & iPd_TmsMon & " And TmsTrsKey=" & lPd_TmsTrsKey & " And TmsDay>=" & iPd_TmsDay & ") " _
@@ -307,9 +308,10 @@ Partial Public Class PdaRecvFrm
                     If GsNos4(iPc_TmsYear, 0) & GsNos2(iPc_TmsMon, 0) & GsNos10(lPc_TmsTrsKey, 0) & GsNos2(iPc_TmsDay, 0) _
                     = GsNos4(iPd_TmsYear, 0) & GsNos2(iPd_TmsMon, 0) & GsNos10(lPd_TmsTrsKey, 0) & GsNos2(iPd_TmsDay, 0) Then
                         ' The rows are equal, so both flags stay 0 and both sides move on. TmsDate
-                        ' is not among the compared columns, so a row that differs only in TmsDate
-                        ' is left as is.
-                        If nPd_TmsMeip <> nPc_TmsMeip Or nPd_TmsMiGum <> nPc_TmsMiGum _
+                        ' is among the compared columns, so a row that differs only in TmsDate
+                        ' is updated too.
+                        If sPd_TmsDate <> sPc_TmsDate _
+                        Or nPd_TmsMeip <> nPc_TmsMeip Or nPd_TmsMiGum <> nPc_TmsMiGum _
                         Or nPd_TmsMiBuga <> nPc_TmsMiBuga Or nPd_TmsMiNtx <> nPc_TmsMiNtx _
                         Or nPd_TmsMiZtax <> nPc_TmsMiZtax Or nPd_TmsMiDc <> nPc_TmsMiDc _
                         Or nPd_TmsMiJikup <> nPc_TmsMiJikup Or nPd_TmsMiMiji <> nPc_TmsMiMiji _
@@ -350,8 +352,10 @@ Partial Public Class PdaRecvFrm
                 End If
             End If
         Loop
+        Finally
         rs1.Close()
         rs2.Close()
+        End Try
     End Sub
 
     ''' <summary>
