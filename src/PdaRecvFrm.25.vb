@@ -66,6 +66,8 @@ Partial Public Class PdaRecvFrm
                               " Order by CmsYear, CmsMon, CmsPsnKey, CmsGdsKey, CmsDay "
         rsPda = GAdoCmd.ExecuteReader
 
+        Try
+
         ' This is a merge of two key-ordered streams. Both ORDER BY clauses must stay identical
         ' and must match the key strings built below, or rows get inserted or deleted wrongly.
         Do
@@ -142,7 +144,7 @@ Partial Public Class PdaRecvFrm
                          " Where   CmsYear=" & iPdaYear & " And CmsMon=" & iPdaMon & " And CmsPsnKey=" & dPdaPsnKey & " And CmsGdsKey=" & dPdaGdsKey & " And CmsDay=" & iPdaDay & " "
             ' 삭제 SQL문
             fsPcNextDelt = " Delete  from    CarMast " & _
-                           " Where   ( " & _
+                           " Where   CmsYear=" & iPdaYear & " And CmsMon=" & iPdaMon & " And ( " & _
                                     "          (CmsYear>" & iPdaYear & ") Or " & _
                                     "          (CmsYear=" & iPdaYear & " And CmsMon>" & iPdaMon & ") Or " & _
                                     "          (CmsYear=" & iPdaYear & " And CmsMon=" & iPdaMon & " And CmsPsnKey>" & dPdaPsnKey & ") Or " & _
@@ -156,9 +158,8 @@ Partial Public Class PdaRecvFrm
                 GAdoCmd.CommandText = fsPcInsert
                 lRow = GAdoCmd.ExecuteNonQuery
             ElseIf fiPcRead = 1 And fiPdaRead = 0 Then
-                ' The server is exhausted, so this local row and every later one in key order is
-                ' deleted in one statement. That includes rows of later months and years, not just
-                ' this month, and the loop ends.
+                ' The server is exhausted, so this local row and every later one of this month in
+                ' key order is deleted in one statement, and the loop ends.
                 GAdoCmd.CommandText = fsPcNextDelt
                 lRow = GAdoCmd.ExecuteNonQuery
                 Exit Do
@@ -170,9 +171,9 @@ Partial Public Class PdaRecvFrm
                 sPdaKey = GsNos4(iPdaYear, 0) & GsNos2(iPdaMon, 0) & GsNos10(dPdaPsnKey, 0) & GsNos10(dPdaGdsKey, 0) & GsNos2(iPdaDay, 0)
 
                 If sPcKey = sPdaKey Then
-                    ' Only the four quantities are compared, so a difference in CmsDate alone is
-                    ' never sent to the local table.
-                    If dPcMiSu <> dPdaMiSu Or dPcMcSu <> dPdaMcSu Or dPcSaSu <> dPdaSaSu Or dPcHaSu <> dPdaHaSu Then
+                    ' CmsDate and the four quantities are compared, so a difference in any of
+                    ' them is sent to the local table.
+                    If sPcDate <> sPdaDate Or dPcMiSu <> dPdaMiSu Or dPcMcSu <> dPdaMcSu Or dPcSaSu <> dPdaSaSu Or dPcHaSu <> dPdaHaSu Then
                         GAdoCmd.CommandText = fsPcUpdate
                         lRow = GAdoCmd.ExecuteNonQuery
                     End If
@@ -203,8 +204,10 @@ Partial Public Class PdaRecvFrm
                 End If
             End If
         Loop
+        Finally
         rsPc.Close()
         rsPda.Close()
+        End Try
     End Sub
     
 	
