@@ -47,6 +47,8 @@ Partial Public Class PdaRecvFrm
 
         Dim nPcInsert, nPcUpdate, nPcDelete As Long
 
+        Try
+
         ' Runs until both readers are exhausted. The branch for an office stream that ends first
         ' leaves the loop early.
         Do While fiPcRead = 0 Or fiPcRead = 2 Or fiPdaRead = 0 Or fiPdaRead = 2
@@ -126,12 +128,11 @@ Partial Public Class PdaRecvFrm
             " And EmsTrsKey=" & mPdaEmsTrsKey & _
             " And EmsGdsKey=" & mPdaEmsGdsKey & _
             " And EmsDay=" & iPdaEmsDay & " "
-            ' Deletes the current handheld row and every row after it in sort order. Because of
-            ' the EmsYear and EmsMon terms, this also reaches rows of later months and years, not
-            ' only the chosen month.
+            ' Deletes the current handheld row and every row after it in sort order. The outer
+            ' EmsYear and EmsMon bound keeps rows of other months and years.
             fsPcNextDelt = _
             " Delete  from    ExtMast " & _
-            " Where   ( " & _
+            " Where   EmsYear=" & iPdaEmsYear & " And EmsMon=" & iPdaEmsMon & " And ( " & _
             "          (EmsYear>" & iPdaEmsYear & ") Or " & _
             "          (EmsYear=" & iPdaEmsYear & " And EmsMon>" & iPdaEmsMon & ") Or " & _
             "          (EmsYear=" & iPdaEmsYear & " And EmsMon=" & iPdaEmsMon & " And EmsIO>" & iPdaEmsIO & ") Or " & _
@@ -154,9 +155,8 @@ Partial Public Class PdaRecvFrm
                 ' would misorder rows and trigger wrong inserts and deletes.
                 Select Case GsNos4(iPcEmsYear, 0) & GsNos2(iPcEmsMon, 0) & GsNos2(iPcEmsIO, 0) & GsNos10(mPcEmsTrsKey, 0) & GsNos10(mPcEmsGdsKey, 0) & GsNos2(iPcEmsDay, 0)
                     Case GsNos4(iPdaEmsYear, 0) & GsNos2(iPdaEmsMon, 0) & GsNos2(iPdaEmsIO, 0) & GsNos10(mPdaEmsTrsKey, 0) & GsNos10(mPdaEmsGdsKey, 0) & GsNos2(iPdaEmsDay, 0)
-                        ' Only a change in EmsBaSu or EmsWaSu triggers an update. A row whose
-                        ' EmsDate alone differs is left as it is.
-                        If lPcEmsBaSu <> lPdaEmsBaSu Or lPcEmsWaSu <> lPdaEmsWaSu Then
+                        ' A change in EmsDate, EmsBaSu or EmsWaSu triggers an update.
+                        If sPcEmsDate <> sPdaEmsDate Or lPcEmsBaSu <> lPdaEmsBaSu Or lPcEmsWaSu <> lPdaEmsWaSu Then
                             GAdoCmd.CommandText = fsPcUpdate : nPcUpdate = GAdoCmd.ExecuteNonQuery
                         End If
                     ' The handheld row has no office match, so it is deleted. The office row is
@@ -171,8 +171,10 @@ Partial Public Class PdaRecvFrm
             End If
         Loop
 
+        Finally
         rPcDataReader.Close()
         rPdaDataReader.Close()
+        End Try
 
     End Sub
 
