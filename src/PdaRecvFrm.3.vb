@@ -164,6 +164,10 @@ Partial Public Class PdaRecvFrm
         fiWelderixDbConnect = 1
 
 ErrRtn:
+        If fiWelderixDbConnect = 0 Then
+            If Not sAdoDr Is Nothing Then sAdoDr.Close()
+            SAdoCon.Close()
+        End If
 
     End Sub
 
@@ -221,8 +225,7 @@ ErrRtn:
         ' The first digit, sign or point typed after the box gets focus clears the old value, so
         ' typing replaces it instead of adding to it.
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or _
-               fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtMonTxt.Text = ""
             End If
             fiSw = 1
