@@ -35,6 +35,8 @@ Partial Public Class PdaRecvFrm
             Enabled = False
             GtDoEvents()
 
+            Try
+
             ' Groups above the ChkAllDown test are received the same way whichever way that box is
             ' set.
             If ChkComCode.Checked = True Then ftRecvComCode()
@@ -138,9 +140,11 @@ Partial Public Class PdaRecvFrm
                 End If
             End If
 
+            Finally
             Enabled() = True
             ChtEnterCmd.Enabled = True
             GtMouseWait(0)
+            End Try
 
             ' Shown only on the Yes path. The refresh below runs on both paths.
             ChtMsg1Lbl.Text = "수신완료"
@@ -194,9 +198,13 @@ Partial Public Class PdaRecvFrm
         ' The server query runs before the local delete. If the query throws, the local table is
         ' left as it was.
         DgR = sAdoCmd.ExecuteReader()
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+
+        Try
 
         ' The delete has no condition, so it clears the whole table. An empty server result leaves
-        ' ComCode empty, and a failure in the loop leaves only the rows inserted so far.
+        ' ComCode empty, and a failure in the loop rolls the table back to its earlier rows.
         gAdoCmd.CommandText = " Delete from ComCode "
         Dim iRowsAffected As Long = gAdoCmd.ExecuteNonQuery()
         Dim iR As Long = 0
@@ -396,8 +404,14 @@ Partial Public Class PdaRecvFrm
             gAdoCmd.Parameters.Clear()
 
         Loop
-
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         DgR.Close()
+        End Try
 
     End Sub
 
@@ -425,6 +439,9 @@ Partial Public Class PdaRecvFrm
         ' As in ftRecvComCode, the query runs first, so a failing query leaves the local LogOn
         ' rows untouched.
         DgR = sAdoCmd.ExecuteReader()
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         ' Clears the whole local table before the refill.
         gAdoCmd.CommandText = " Delete from LogOn "
@@ -587,8 +604,14 @@ Partial Public Class PdaRecvFrm
             gAdoCmd.Parameters.Clear()
 
         Loop
-
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         DgR.Close()
+        End Try
 
     End Sub
 
@@ -613,6 +636,9 @@ Partial Public Class PdaRecvFrm
         Dim DgR As SqlClient.SqlDataReader
 
         DgR = sAdoCmd.ExecuteReader()
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         ' Clears the whole local table. A server table with no rows leaves LogOns empty.
         gAdoCmd.CommandText = " Delete from LogOns "
@@ -711,8 +737,14 @@ Partial Public Class PdaRecvFrm
             gAdoCmd.Parameters.Clear()
 
         Loop
-
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         DgR.Close()
+        End Try
 
     End Sub
 End Class
