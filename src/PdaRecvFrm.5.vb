@@ -29,8 +29,12 @@ Partial Public Class PdaRecvFrm
 
         '기존자료 삭제
         Dim lRec As Long
+        Dim sAdoTr As System.Data.SqlServerCe.SqlCeTransaction
+        sAdoTr = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = sAdoTr
+        Try
         ' From here the local rows are gone, and server rows are inserted one at a time. If an
-        ' insert throws partway, the table holds only the rows added before it.
+        ' insert throws partway, the delete and the inserts are rolled back together.
         GAdoCmd.CommandText = " Delete from Manage "
         lRec = GAdoCmd.ExecuteNonQuery
 
@@ -59,7 +63,7 @@ Partial Public Class PdaRecvFrm
                 If bNull.ToString = "False" Then
                     ' GetValue returns an Object, and this assignment converts it implicitly to
                     ' Decimal. A server value that cannot convert throws here and stops the
-                    ' receive with the table partly filled.
+                    ' receive, and the table is rolled back to its earlier rows.
                     sMngPsnKey = .GetValue(lField)
                 Else
                     sMngPsnKey = 0
@@ -219,6 +223,14 @@ Partial Public Class PdaRecvFrm
             ' SAdoCmd is used for the next table.
             .Close()
         End With
+            sAdoTr.Commit()
+        Catch
+            sAdoTr.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
+            sAdoRd.Close()
+        End Try
     End Sub
 
 #End Region
@@ -250,8 +262,12 @@ Partial Public Class PdaRecvFrm
 
         '기존자료 삭제
         Dim lRec As Long
+        Dim sAdoTr As System.Data.SqlServerCe.SqlCeTransaction
+        sAdoTr = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = sAdoTr
+        Try
         GAdoCmd.CommandText = " Delete from WelderixRegistry "
-        ' From here, a failed insert leaves WelderixRegistry holding only the rows written so far.
+        ' From here, a failed insert rolls WelderixRegistry back to its earlier rows.
         lRec = GAdoCmd.ExecuteNonQuery
 
         Dim i As Long
@@ -365,6 +381,14 @@ Partial Public Class PdaRecvFrm
             End While
             .Close()
         End With
+            sAdoTr.Commit()
+        Catch
+            sAdoTr.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
+            sAdoRd.Close()
+        End Try
     End Sub
 
 #End Region
@@ -397,8 +421,12 @@ Partial Public Class PdaRecvFrm
 
         '기존자료 삭제
         Dim lRec As Long
+        Dim sAdoTr As System.Data.SqlServerCe.SqlCeTransaction
+        sAdoTr = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = sAdoTr
+        Try
         GAdoCmd.CommandText = " Delete from WelderixEnvironment "
-        ' From here, a failed insert leaves WelderixEnvironment holding only the rows written so far.
+        ' From here, a failed insert rolls WelderixEnvironment back to its earlier rows.
         lRec = GAdoCmd.ExecuteNonQuery
 
         Dim i As Long
@@ -531,6 +559,14 @@ Partial Public Class PdaRecvFrm
             ' The reader is closed here before SAdoCmd is used again.
             .Close()
         End With
+            sAdoTr.Commit()
+        Catch
+            sAdoTr.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
+            sAdoRd.Close()
+        End Try
     End Sub
 
 #End Region
