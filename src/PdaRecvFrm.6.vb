@@ -51,16 +51,20 @@ Partial Public Class PdaRecvFrm
         ' another command, so all server work here must go through this one reader.
         Dim SRsAdo As SqlClient.SqlDataReader = SAdoCmd.ExecuteReader()
 
-        ' No transaction is opened in this method. If an insert fails later in the loop, the local
-        ' table holds only the rows copied before it.
+        ' The delete and every insert run in one local transaction. If an insert fails later in the
+        ' loop, the transaction is rolled back and the local table keeps its old rows.
+        Dim RtTrans As SqlServerCe.SqlCeTransaction = Nothing
+        Try
+        RtTrans = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = RtTrans
         GAdoCmd.CommandText = " Delete from GdsCode "
         Dim RiAffected As Long = GAdoCmd.ExecuteNonQuery()
 
         ' RiAffected drops the delete count and from here on counts server rows read. If the
         ' server table is empty, the local table ends up empty and the count stays 0.
         RiAffected = 0
-        ' The reader is closed and GiGdsBarSeekPdaRecv is set only when this loop ends normally.
-        ' An exception inside the loop skips both.
+        ' GiGdsBarSeekPdaRecv is set only when this loop ends normally. The reader is closed
+        ' either way.
         Do While SRsAdo.Read()
             RiAffected = RiAffected + 1
 
@@ -802,8 +806,15 @@ Partial Public Class PdaRecvFrm
             RlInsAffected = GAdoCmd.ExecuteNonQuery()
 
         Loop
-        ' 해당 명령 완료
-        SRsAdo.Close()
+            RtTrans.Commit()
+        Catch
+            If RtTrans IsNot Nothing Then RtTrans.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
+            ' 해당 명령 완료
+            SRsAdo.Close()
+        End Try
 
         ' Pda상담 조회 시 새로생성된 상품이 있으면, 부족한 항목을 Pc로 부터 자동으로 추가한다.
         GiGdsBarSeekPdaRecv = 1
