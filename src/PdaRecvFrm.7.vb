@@ -29,9 +29,12 @@ Partial Public Class PdaRecvFrm
         '         지기 때문 )
         ' ---------------------------------------------------------------------------------------------------
         RdrX = SAdoCmd.ExecuteReader()
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         ' The server query is already open before this delete runs, so a failed select leaves the
-        ' local rows untouched. A failure inside the loop leaves the table only partly filled.
+        ' local rows untouched. A failure inside the loop rolls the table back to its earlier rows.
         GAdoCmd.CommandText = " Delete from GdsAbcd "
         iCount = GAdoCmd.ExecuteNonQuery()
 
@@ -132,7 +135,14 @@ Partial Public Class PdaRecvFrm
                                   "         ) "
             iRowCount = GAdoCmd.ExecuteNonQuery()
         End While
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         RdrX.Close()
+        End Try
 
     End Sub
 
@@ -171,9 +181,12 @@ Partial Public Class PdaRecvFrm
                               " Where   (GcdBboxBarcode is Not Null) And (GcdBboxBarcode<>'') " & _
                               " Order By GcdBarcode, GcdKey, GcdNo "
         RdrX = SAdoCmd.ExecuteReader()
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         ' The server query is already open before this delete runs, so a failed select leaves the
-        ' local barcodes untouched. A failure inside the loop leaves the table only partly filled.
+        ' local barcodes untouched. A failure inside the loop rolls the table back to its earlier rows.
         GAdoCmd.CommandText = " Delete from GdsBarcode "
         iCount = GAdoCmd.ExecuteNonQuery()
 
@@ -202,7 +215,14 @@ Partial Public Class PdaRecvFrm
             ' counted in iCount.
             If (sGbrBarcode <> "") Then iRowCount = GAdoCmd.ExecuteNonQuery()
         End While
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         RdrX.Close()
+        End Try
 
     End Sub
 
