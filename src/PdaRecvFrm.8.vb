@@ -39,9 +39,12 @@ Partial Public Class PdaRecvFrm
         ' The server query runs before the local delete. If this call throws, the local table is
         ' still untouched and keeps its previous contents.
         Dim SAdoDataReader1 As SqlClient.SqlDataReader = SAdoCmd.ExecuteReader()
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         ' Removes all local rows with no filter. From here on, a failure partway through the loop
-        ' leaves the local table holding only the rows inserted before the failure.
+        ' rolls the local table back to the rows it held before the delete.
         GAdoCmd.CommandText = " Delete from PsnCode "
         ' The deleted-row count stored here is overwritten on the next line and never read.
         Dim RowCount As Long = GAdoCmd.ExecuteNonQuery()
@@ -536,10 +539,17 @@ Partial Public Class PdaRecvFrm
             InsCount = GAdoCmd.ExecuteNonQuery()
 
         Loop
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         ' Closing the reader frees SAdoCmd's connection. SqlClient allows only one open reader per
         ' connection by default, so the next query on that connection would fail while this reader
         ' is still open.
         SAdoDataReader1.Close()
+        End Try
 
     End Sub
 
