@@ -71,10 +71,13 @@ Partial Public Class PdaRecvFrm
         ' The reader stays open across the whole loop, so the connection behind SAdoCmd is busy
         ' until Close below. Local writes go through GAdoCmd instead.
         TrsCodeRd = SAdoCmd.ExecuteReader
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         ' The delete runs only after the server Select has opened its reader. If the Select fails,
-        ' the local rows are still there. From here on, the local table holds only what the loop
-        ' copies.
+        ' the local rows are still there. If the loop fails, the delete and the copied rows are
+        ' rolled back together.
         GAdoCmd.CommandText = " Delete from TrsCode "
         GAdoRds = GAdoCmd.ExecuteNonQuery
         ' GAdoRds first receives the delete count, which is then discarded. From here it counts
@@ -298,9 +301,16 @@ Partial Public Class PdaRecvFrm
             LongTemp = GAdoCmd.ExecuteNonQuery
         Loop
 
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         ' Closing the reader releases the server connection for the next command. This line is
-        ' reached only when the loop finishes.
+        ' reached whether the loop finishes or throws.
         TrsCodeRd.Close()
+        End Try
     End Sub
 #End Region
 End Class
