@@ -173,6 +173,11 @@ Public Class PdaSendFrm
 
 L0:
 
+        If fiWelderixDbConnect <> 1 Then
+            If sdr IsNot Nothing Then sdr.Close()
+            SAdoCon.Close()
+        End If
+
         Exit Sub
 
     End Sub
@@ -356,10 +361,19 @@ L0:
                               "          ChtSss1=1" & _
                               "  Where   ChtPdaNo=" & foPdaNumber & " "
 
-        liResult = SAdoCmd.ExecuteNonQuery()
+        Try
+            liResult = SAdoCmd.ExecuteNonQuery()
+        Catch ex As Exception
+            MyTrans.Rollback()
+            MyGAdoCmd.Dispose()
+            MyTrans.Dispose()
+            Throw
+        End Try
 
         If liResult = 0 Then
-
+            MyTrans.Rollback()
+            MyGAdoCmd.Dispose()
+            MyTrans.Dispose()
         Else
             MyGAdoCmd.Transaction = MyTrans
             ' The send routines select only rows flagged 1. Moving them to 2 after the batch is
