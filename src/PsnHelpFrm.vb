@@ -444,6 +444,9 @@ Public Class PsnHelpFrm
 
             basCommon.GiPsnHelpIsName = 0
             MsgBox("[" & basString.GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            iAdo.SelectCommand.Dispose()
+            iAdo.Dispose()
         End Try
         '-------------------------------------------------------------------------------
 
