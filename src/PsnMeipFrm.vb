@@ -60,21 +60,18 @@ Public Class PsnMeipFrm
 	
 	Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
 		
-		Dim oDate As String
 		Dim j As Integer
 		Dim i As Integer
 		
-		' Date parts are taken by position from ToShortDateString. This requires the device's
-		' short date to be year first with two-digit month and day, e.g. yyyy/MM/dd.
-		oDate = DateTimePicker1.Value.ToShortDateString
-		fiStYear = Val(GsMid(oDate, 1, 4))
-		fiStMon = Val(GsMid(oDate, 6, 2))
-		fiStDay = Val(GsMid(oDate, 9, 2))
+		' Date parts are taken from the picker values, so the device's short-date layout does not
+		' affect them.
+		fiStYear = DateTimePicker1.Value.Year
+		fiStMon = DateTimePicker1.Value.Month
+		fiStDay = DateTimePicker1.Value.Day
 		
-		oDate = DateTimePicker2.Value.ToShortDateString
-		fiEdYear = Val(GsMid(oDate, 1, 4))
-		fiEdMon = Val(GsMid(oDate, 6, 2))
-		fiEdDay = Val(GsMid(oDate, 9, 2))
+		fiEdYear = DateTimePicker2.Value.Year
+		fiEdMon = DateTimePicker2.Value.Month
+		fiEdDay = DateTimePicker2.Value.Day
 		
 		ChtSetsFme.Visible = False
 		
@@ -175,6 +172,7 @@ Public Class PsnMeipFrm
 		
 		'선택한 사원 로드
 		If oCode = 0 Then GoTo ExitProc
+		If oCode = 999999 And Trim(DataGrid1.Item(DataGrid1.CurrentCell.RowNumber, 1).ToString) = "*담당없음*" Then GoTo ExitProc
 		GcPsnCodeNos = oCode
 		mdiMain.GtRunPsnCode(0)
 		
@@ -678,6 +676,9 @@ ExitProc:
 			foMaxRow = 0
 			MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
 			
+		Finally
+			oAdo.SelectCommand.Dispose()
+			oAdo.Dispose()
 		End Try
 		
 		'최대칼럼수 설정
