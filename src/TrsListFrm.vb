@@ -337,7 +337,7 @@ Public Class TrsListFrm
         ' appending to it. fiSw is reset to 0 on each GotFocus.
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -401,6 +401,9 @@ Public Class TrsListFrm
             msTitle = msTitle & " "
             '--------------------------------------------------------------------------
             msTitle = msTitle & Replace(Trim(Me.DataGrid1.Item(Me.DataGrid1.CurrentCell.RowNumber, 3).ToString), " ", "")
+            msTitle = msTitle & " "
+            '--------------------------------------------------------------------------
+            msTitle = msTitle & Replace(Trim(Me.DataGrid1.Item(Me.DataGrid1.CurrentCell.RowNumber, 4).ToString), " ", "")
             msTitle = msTitle & " "
             '--------------------------------------------------------------------------
         End If
@@ -488,6 +491,9 @@ Public Class TrsListFrm
             ' nothing. DataSource is not reassigned on failure.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            Adapter.SelectCommand.Dispose()
+            Adapter.Dispose()
         End Try
         ' 24 must equal the number of columns in the select and the number of styles built in
         ' ftInitColsRtn. It is set even when Fill fails, so InitColsCmd can still restyle.
