@@ -278,7 +278,7 @@ Partial Module basChitWrite
         Bms.GcBmsDybsu = GcGetNullValue(fAdoRst, "BmsDybsu")
         Bms.GcBmsDybsu2 = GcGetNullValue(fAdoRst, "BmsDybsu2")
         Bms.GcBmsDywsu = GcGetNullValue(fAdoRst, "BmsDywsu")
-        Bms.GcBmsDywsu = GcGetNullValue(fAdoRst, "BmsDywsu")
+        Bms.GcBmsDywsu2 = GcGetNullValue(fAdoRst, "BmsDywsu2")
         Bms.GcBmsBpbsu = GcGetNullValue(fAdoRst, "BmsBpbsu")
         Bms.GcBmsBpbsu2 = GcGetNullValue(fAdoRst, "BmsBpbsu2")
         Bms.GcBmsBpwsu = GcGetNullValue(fAdoRst, "BmsBpwsu")
