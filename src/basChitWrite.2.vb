@@ -10,12 +10,15 @@ Partial Module basChitWrite
     Public Function GtMipChitUpdate() As String
 
         Dim AdoTran As SqlCeTransaction
-        Dim AdoRsT As SqlCeDataReader
+        Dim AdoRsT As SqlCeDataReader = Nothing
         Dim totRd As Long, i As Integer
+        Dim sChtLogErr As String = ""
 
         AdoTran = GAdoCon.BeginTransaction
+        Try
         GtMipChitUpdate = "?"
         GsWrtChtErr = ""
+        Err.Clear()
         GoWrtChtNo = 0
         ' Runs before the clear-and-reload below, so whatever it keeps reflects Mct and Mcg as
         ' they were on entry.
@@ -302,7 +305,8 @@ Partial Module basChitWrite
                 Else
                     ' Commit needs an empty result from the log write. A failed add or a non-empty
                     ' log result falls through to the error path and rollback.
-                    If GsUpdateChtLogs(Mct.GiMctYear, Mct.GiMctMon, Mct.GiMctDay, iClgChit, iClgSel, Mct.GoMctChtNo, sClgText) = "" Then
+                    sChtLogErr = GsUpdateChtLogs(Mct.GiMctYear, Mct.GiMctMon, Mct.GiMctDay, iClgChit, iClgSel, Mct.GoMctChtNo, sClgText)
+                    If sChtLogErr = "" Then
                         GtMipChitUpdate = ""
                         Call AdoTran.Commit()
                         GoTo L_GoFinish
@@ -312,12 +316,25 @@ Partial Module basChitWrite
                 '============================================================================================================
 
             End If
-            ' The text comes from Err as it stands at this point.
-            GtMipChitUpdate = Trim(Str(Err.Number)) & " : " & Err.Description
+            ' The text comes from the log write when it returned one, else from Err, else from
+            ' GsWrtChtErr.
+            If sChtLogErr <> "" Then
+                GtMipChitUpdate = sChtLogErr
+            ElseIf Err.Number <> 0 Then
+                GtMipChitUpdate = Trim(Str(Err.Number)) & " : " & Err.Description
+            Else
+                GtMipChitUpdate = "0 : " & GsWrtChtErr
+            End If
             ' The tag is appended, not assigned, so text already in GsWrtChtErr is kept ahead of
             ' it.
             GsWrtChtErr = GsWrtChtErr & "[GsMipChitUpdate]"
         End If
+        Catch ex As Exception
+            If AdoRsT IsNot Nothing Then AdoRsT.Close()
+            GAdoCmd.Parameters.Clear()
+            GtMipChitUpdate = Trim(Str(Err.Number)) & " : " & ex.Message
+            GsWrtChtErr = GsWrtChtErr & "[GsMipChitUpdate]"
+        End Try
         Call AdoTran.Rollback()
 ' The success path jumps here past the rollback. Both paths dispose the transaction.
 L_GoFinish:
