@@ -3,7 +3,7 @@ Imports bbPDAapi
 Partial Module basChitWrite
 	'----------------------------------------------------------------------------------------------
 	Public Function GtMipChitDelete() As String
-		Dim GrdtReadMct As SqlCeDataReader
+		Dim GrdtReadMct As SqlCeDataReader = Nothing
 		Dim GlRowCount As Long
 		Dim iGoods As Integer
 		Dim GsSqlError As String
@@ -30,6 +30,7 @@ Partial Module basChitWrite
 			"    And   MctDate='" & Replace(Mct.GsMctDate, "'", "''") & "'" & _
 			"    And   MctChtNo=" & Mct.GoMctChtNo & _
 			" "
+		Try
 		GrdtReadMct = basCommon.GAdoCmd.ExecuteReader()
 		' The key values are already joined into the command text, so clearing Mct here does not
 		' change the query.
@@ -153,6 +154,11 @@ Partial Module basChitWrite
 			GsSqlError = Trim(Str(Err.Number)) & " : " & Err.Description
 			GsWrtChtErr = GsWrtChtErr + "[GsMipChitDelete]"
 		End If
+		Catch ex As Exception
+			If GrdtReadMct IsNot Nothing Then GrdtReadMct.Close()
+			GsSqlError = ex.Message
+			GsWrtChtErr = GsWrtChtErr + "[GsMipChitDelete]"
+		End Try
 		' Also reached when no MipChit row matches, in which case the result stays "?".
 		GtdaTrans.Rollback()
 		GtdaTrans.Dispose()
@@ -243,6 +249,7 @@ Partial Module basChitWrite
 		Ect.GsEctWrtDate = GsNowDate8(0)										' 데이터기록일자
 		Ect.GsEctWrtTime = GsNowTime6(0)										' 데이터기록시간
 		'----------------------------------------------------------------------------------------------
+		Try
 		basCommon.GAdoCmd.CommandText = GsExtChitInsSql()
 		GlRowCount = basCommon.GAdoCmd.ExecuteNonQuery()
 		For iGoods = 1 To 150
@@ -293,6 +300,12 @@ Partial Module basChitWrite
 			GsWrtChtErr = GsWrtChtErr + "[GsExtChitInsert]"
 			GtdaTrans.Rollback()
 		End If
+		Catch ex As Exception
+			GoWrtChtNo = 0
+			GsSqlError = ex.Message
+			GsWrtChtErr = GsWrtChtErr + "[GsExtChitInsert]"
+			GtdaTrans.Rollback()
+		End Try
 		GtdaTrans.Dispose()
 		' Ect keeps the number the caller asked for, even after a commit. The number actually
 		' stored is reported only through GoWrtChtNo.
