@@ -13,8 +13,9 @@ Partial Module basChitWrite
     Public Function GtExtChitUpdate() As String
         '
         Dim Tran As SqlCeTransaction = GAdoCon.BeginTransaction()
-
         Dim Rtn As String = "?" '리턴값
+        Try
+
         GsWrtChtErr = ""
         GoWrtChtNo = 0 '초기화
         '-----------------------------------------------------------------------
@@ -194,6 +195,10 @@ Partial Module basChitWrite
             Rtn = Trim(Str(Err.Number)) & " : " & Err.Description
             GsWrtChtErr &= "[GsExtChitUpdate]"
         End If
+        Catch ex As Exception
+            Rtn = Trim(Str(Err.Number)) & " : " & ex.Message
+            GsWrtChtErr &= "[GsExtChitUpdate]"
+        End Try
         ' Reached when the slip is missing or any step fails. The success path jumps past it after
         ' committing.
         Tran.Rollback()
@@ -213,6 +218,7 @@ lpX:
         Dim Tran As SqlCeTransaction = GAdoCon.BeginTransaction()
 
         Dim Rtn As String = "?" '리턴값
+        Try
         GsWrtChtErr = ""
         GoWrtChtNo = 0 '초기화
         '-----------------------------------------------------------------------
@@ -320,6 +326,10 @@ lpX:
             Rtn = Trim(Str(Err.Number)) & " : " & Err.Description
             GsWrtChtErr &= "[GsExtChitDelete]"
         End If
+        Catch ex As Exception
+            Rtn = Trim(Str(Err.Number)) & " : " & ex.Message
+            GsWrtChtErr &= "[GsExtChitDelete]"
+        End Try
         Tran.Rollback()
 lpX:
         Tran.Dispose()
