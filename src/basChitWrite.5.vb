@@ -61,6 +61,7 @@ Partial Module basChitWrite
         GAdoCmd.Parameters.Clear()
         GAdoCmd.Parameters.AddWithValue("@McgDate", Mct.GsMctDate)
         TcgMcg = GAdoCmd.ExecuteReader
+        Try
         GAdoCmd.Parameters.Clear()
 
         nMcgcnt = 0
@@ -223,6 +224,10 @@ Partial Module basChitWrite
             If GiBnkMastWrite(LiBadChk, 1) <> 1 Then TcgMcg.Close() : GoTo Record_Chk_1
         Loop
         TcgMcg.Close()
+        Finally
+            If TcgMcgR IsNot Nothing Then TcgMcgR.Close()
+            TcgMcg.Close()
+        End Try
 
 
 ' Normal completion also falls through to this label, so the early exit for IO 3 and a finished
@@ -287,6 +292,7 @@ Record_End:
         GAdoCmd.Parameters.Clear()
         GAdoCmd.Parameters.AddWithValue("@McgDate", Mct.GsMctDate)
         TcgMcg = GAdoCmd.ExecuteReader
+        Try
         GAdoCmd.Parameters.Clear()
 
         nMcgcnt = 0
@@ -439,6 +445,10 @@ Record_End:
             If GiBnkMastWrite(LiBadChk, 2) <> 1 Then TcgMcg.Close() : GoTo Record_Chk_1s
         Loop
         TcgMcg.Close()
+        Finally
+            If TcgMcgR IsNot Nothing Then TcgMcgR.Close()
+            TcgMcg.Close()
+        End Try
 
 
 ' As in GiMipMastAdd, normal completion falls through here, so a finished loop, an empty slip and
