@@ -59,6 +59,7 @@ Partial Module basChitWrite
         '///////////////////////////////////////////////////////////////
         Dim Rs As SqlServerCe.SqlCeDataReader, iX As Long, m As Integer, sRes As String
         Dim Tran As SqlServerCe.SqlCeTransaction = basCommon.GAdoCon.BeginTransaction()
+        On Error GoTo Rtn900
         sRes = "?"
         ' Cleared on each call; a failure appends the function tag to whatever message has
         ' gathered.
