@@ -721,13 +721,13 @@ Module basValue
 
         If s1 <> "" And s2 <> "" And s3 <> "" Then
 
-            GiGetGdsNo0 = Val(s1) : GiGetGdsNo1 = Val(s2) : GiGetGdsNo2 = Val(s3)
+            GiGetGdsNo0 = Math.Min(Val(s1), 10000) : GiGetGdsNo1 = Math.Min(Val(s2), 10000) : GiGetGdsNo2 = Math.Min(Val(s3), 10000)
 
         End If
 
         If s1 <> "" And s2 <> "" And s3 = "" Then
 
-            GiGetGdsNo0 = 1 : GiGetGdsNo1 = Val(s1) : GiGetGdsNo2 = Val(s2)
+            GiGetGdsNo0 = 1 : GiGetGdsNo1 = Math.Min(Val(s1), 10000) : GiGetGdsNo2 = Math.Min(Val(s2), 10000)
 
         End If
 
