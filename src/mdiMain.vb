@@ -163,14 +163,11 @@ Public Class mdiMain
     Private Sub DateTimePicker1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker1.ValueChanged
         Dim sDate As String
 
-        ' ToShortDateString follows the device's regional short-date pattern. The fixed slices
-        ' below hold only when that pattern is year first, with a four-digit year and two-digit
-        ' month and day.
-        sDate = DateTimePicker1.Value.ToShortDateString
+        ' Fixed format with zero padding, independent of the device's regional short-date
+        ' pattern, so the slices below always land on year, month and day.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
 
         ' Reads characters 1-4, 6-7 and 9-10, so "2013-01-05" gives GiYear 2013, GiMon 1, GiDay 5.
-        ' With a pattern such as "1/5/2013", the slices land on the wrong parts, and Val turns a
-        ' non-numeric slice into 0.
         GiYear = Val(GsMid(sDate, 1, 4))
         GiMon = Val(GsMid(sDate, 6, 2))
         GiDay = Val(GsMid(sDate, 9, 2))
@@ -178,7 +175,7 @@ Public Class mdiMain
     End Sub
 
     ''' <summary>
-    ''' Sets the work date to today. Unlike the picker handler, it formats the date explicitly as
+    ''' Sets the work date to today. Like the picker handler, it formats the date explicitly as
     ''' yyyy-MM-dd, so the slice positions always match.
     ''' </summary>
     Private Sub ftRunNowDateRtn()
