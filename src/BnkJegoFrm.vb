@@ -52,13 +52,13 @@ Public Class BnkJegoFrm
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         Dim sDate As String
 
-        ' Year, month and day are cut from positions 1-4, 6-7 and 9-10 of the short date string.
-        ' The device's short date format must put the year first, as in yyyy-ELLEDEX-dd.
-        sDate = DateTimePicker1.Value.ToShortDateString
+        ' Year, month and day are cut from positions 1-4, 6-7 and 9-10 of the date string.
+        ' The date is formatted as yyyy-MM-dd, so the slices hold.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(sDate, 1, 4))
         fiStMon = Val(GsMid(sDate, 6, 2))
         fiStDay = Val(GsMid(sDate, 9, 2))
-        sDate = DateTimePicker2.Value.ToShortDateString
+        sDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sDate, 1, 4))
         fiEdMon = Val(GsMid(sDate, 6, 2))
         fiEdDay = Val(GsMid(sDate, 9, 2))
@@ -151,8 +151,8 @@ Public Class BnkJegoFrm
         If iSel = 0 Then : GcGdsCodeNos = cGdsNos
             mdiMain.GtRunGdsCode(0)
         Else
-            sStDate = DateTimePicker1.Value.ToShortDateString
-            sEdDate = DateTimePicker2.Value.ToShortDateString
+            sStDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+            sEdDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
 
             GcBnkDjgoNos = cGdsNos
             GoBnkDjgoNos = foSetBnkNo
@@ -314,7 +314,7 @@ Public Class BnkJegoFrm
         ' that key passes the digit/sign test, typing replaces the old number instead of appending
         ' to it.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtBnkNoTxt.Text = ""
             End If
             fiSw = 1
@@ -541,6 +541,9 @@ Public Class BnkJegoFrm
             ' With a row count of 0, paging and the title bar do nothing after a failed query.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            cmdOrder.SelectCommand.Dispose()
+            cmdOrder.Dispose()
         End Try
 
         ' Fixed column count of the select list. It is set even when the fill fails, so
