@@ -59,6 +59,8 @@ Partial Public Class CarChitFrm
         WelderixDataTable = New DataTable("WelderixDataTable")
         BindingSource = New BindingSource
         Cmd.Fill(WelderixDataTable)
+        Cmd.SelectCommand.Dispose()
+        Cmd.Dispose()
 
         BindingSource.DataSource = WelderixDataTable
         DataGrid1.DataSource = BindingSource
