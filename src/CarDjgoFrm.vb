@@ -108,15 +108,14 @@ Public Class CarDjgoFrm
 
         Dim oSt, oEd As String
 
-        ' The date parts are cut from fixed positions in the short date string: year 1-4, month
-        ' 6-7, day 9-10. This matches only a year-first short date format with two-digit month and
-        ' day, such as yyyy-MM-dd. Any other format yields wrong parts.
-        oSt = DateTimePicker1.Value.ToShortDateString
+        ' The date parts are cut from fixed positions in the yyyy-MM-dd date string: year 1-4,
+        ' month 6-7, day 9-10.
+        oSt = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(oSt, 1, 4))
         fiStMon = Val(GsMid(oSt, 6, 2))
         fiStDay = Val(GsMid(oSt, 9, 2))
 
-        oEd = DateTimePicker2.Value.ToShortDateString
+        oEd = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(oEd, 1, 4))
         fiEdMon = Val(GsMid(oEd, 6, 2))
         fiEdDay = Val(GsMid(oEd, 9, 2))
@@ -359,7 +358,7 @@ Public Class CarDjgoFrm
             ' The first digit, '.', '+' or '-' typed after focus clears the field, so typing
             ' replaces the old value instead of appending to it. fiSw is shared by every input
             ' field and reset in each GotFocus.
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -531,7 +530,7 @@ Public Class CarDjgoFrm
 
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo0Txt.Text = ""
             End If
             fiSw = 1
@@ -607,7 +606,7 @@ Public Class CarDjgoFrm
 
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo1Txt.Text = ""
             End If
             fiSw = 1
@@ -682,7 +681,7 @@ Public Class CarDjgoFrm
 
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo2Txt.Text = ""
             End If
             fiSw = 1
@@ -805,6 +804,9 @@ Public Class CarDjgoFrm
         Catch ex As Exception
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            oDataAdapter.SelectCommand.Dispose()
+            oDataAdapter.Dispose()
         End Try
 
         ' Must equal the number of entries in the column list in ftInitColsRtn, which is 10.
