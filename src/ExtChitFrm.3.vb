@@ -51,11 +51,11 @@ Partial Public Class ExtChitFrm
         ChtSetPsnNoTxt.BackColor = Color.Yellow
     End Sub
     Private Sub ChtSetPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtSetPsnNoTxt.KeyDown
-        ' The test works on the character of the key code, not on the typed character, and only
+        ' The test works on the key code, not on the typed character, and only
         ' the first key after focus can clear the box.
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtSetPsnNoTxt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtSetPsnNoTxt.Text = ""
             fiSw = 1
         End If
         If e.KeyCode = Keys.Escape Then ChtCloseCmd.Focus()
@@ -113,7 +113,7 @@ Partial Public Class ExtChitFrm
     Private Sub ChtSetBnkNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtSetBnkNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtSetBnkNoTxt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtSetBnkNoTxt.Text = ""
             fiSw = 1
         End If
         If e.KeyCode = Keys.Escape Then ChtCloseCmd.Focus()
@@ -313,10 +313,9 @@ Partial Public Class ExtChitFrm
 
     Private Sub DateTimePicker1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTimePicker1.ValueChanged
         Dim sDate As String
-        ' The year, month and day are cut from fixed positions, which assumes the device's short
-        ' date is laid out year-first as yyyy?MM?dd. For example, characters 1-4 give the year,
-        ' 6-7 the month and 9-10 the day. Any other culture format gives wrong parts.
-        sDate = DateTimePicker1.Value.ToShortDateString
+        ' The year, month and day are cut from fixed positions of the date, formatted as
+        ' yyyy-MM-dd so that characters 1-4 give the year, 6-7 the month and 9-10 the day.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiYear = Val(GsMid(sDate, 1, 4))
         fiMon = Val(GsMid(sDate, 6, 2))
         fiDay = Val(GsMid(sDate, 9, 2))
@@ -384,7 +383,7 @@ Partial Public Class ExtChitFrm
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtPsnNoTxt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtPsnNoTxt.Text = ""
             fiSw = 1
         End If
         If e.KeyCode = Keys.Escape Then ChtCancelCmd.Focus()
@@ -506,7 +505,7 @@ Partial Public Class ExtChitFrm
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtTrsNoTxt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtTrsNoTxt.Text = ""
             fiSw = 1
         End If
         If e.KeyCode = Keys.Escape Then ChtCancelCmd.Focus()
