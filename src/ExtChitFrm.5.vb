@@ -141,6 +141,8 @@ Partial Public Class ExtChitFrm
         WelderixDataTable = New DataTable("WelderixDataTable")
         WelderixBindingSrc = New BindingSource
         WelderixAdapter.Fill(WelderixDataTable)
+        WelderixAdapter.SelectCommand.Dispose()
+        WelderixAdapter.Dispose()
 
         WelderixBindingSrc.DataSource = WelderixDataTable
         DataGrid1.DataSource = WelderixBindingSrc
