@@ -50,14 +50,13 @@ Public Class ExtJegoFrm
 
         Dim iDate As String
         ' StartDate
-        iDate = CStr(DateTimePicker1.Value.ToShortDateString)
-        ' The parsing assumes the short date text is year first, with a four-digit year and
-        ' two-digit month and day at positions 1, 6 and 9.
+        iDate = CStr(Format(DateTimePicker1.Value, "yyyy-MM-dd"))
+        ' The date is formatted as yyyy-MM-dd, so year, month and day are at positions 1, 6 and 9.
         fiStYear = Val(GsMid(iDate, 1, 4))
         fiStMon = Val(GsMid(iDate, 6, 2))
         fiStDay = Val(GsMid(iDate, 9, 2))
         ' EndDate
-        iDate = CStr(DateTimePicker2.Value.ToShortDateString)
+        iDate = CStr(Format(DateTimePicker2.Value, "yyyy-MM-dd"))
         fiEdYear = Val(GsMid(iDate, 1, 4))
         fiEdMon = Val(GsMid(iDate, 6, 2))
         fiEdDay = Val(GsMid(iDate, 9, 2))
@@ -156,9 +155,9 @@ Public Class ExtJegoFrm
             mdiMain.GtRunGdsCode(0)
         Else
             ' StartDate
-            iStr = CStr(DateTimePicker1.Value.ToShortDateString)
+            iStr = CStr(Format(DateTimePicker1.Value, "yyyy-MM-dd"))
             ' EndDate
-            iEdr = CStr(DateTimePicker2.Value.ToShortDateString)
+            iEdr = CStr(Format(DateTimePicker2.Value, "yyyy-MM-dd"))
             ' The type passed on is the one from the last query, while the dates are read from the
             ' pickers again here.
             GiExtDjgoNos = fiExtChitIO
@@ -357,6 +356,9 @@ Public Class ExtJegoFrm
             ' and the total pass.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number(), 0) & "] " & Err.Description())
+        Finally
+            Adapter.SelectCommand.Dispose()
+            Adapter.Dispose()
         End Try
 
         ' Must equal the number of columns in the Select above and the number of entries in the
