@@ -49,12 +49,10 @@ Public Class ExtTjgoFrm
         If ChtSetIO8Opt.Checked = True Then fiExtChitIO = 8
         If ChtSetIO9Opt.Checked = True Then fiExtChitIO = 9
 
-        Tdate = DateTimePicker1.Value.ToShortDateString
-        ' The fixed slices assume ToShortDateString puts a four-digit year first, then a two-digit
-        ' month and day, each after one separator, as in yyyy-mm-dd. Any other short date layout
-        ' yields wrong or zero parts.
+        Tdate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+        ' The date is formatted as yyyy-MM-dd, so the fixed slices hold.
         fiStYear = Val(GsMid(Tdate, 1, 4)) : fiStMon = Val(GsMid(Tdate, 6, 2)) : fiStDay = Val(GsMid(Tdate, 9, 2))
-        Tdate = DateTimePicker2.Value.ToShortDateString
+        Tdate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(Tdate, 1, 4)) : fiEdMon = Val(GsMid(Tdate, 6, 2)) : fiEdDay = Val(GsMid(Tdate, 9, 2))
 
         ChtSetsFme.Visible = False
@@ -139,8 +137,8 @@ Public Class ExtTjgoFrm
                         GcGdsCodeNos = fcGdsCodeNos
                         mdiMain.GtRunGdsCode(0)
                     Else
-                        fsStDate = DateTimePicker1.Value.ToShortDateString
-                        fsEdDate = DateTimePicker2.Value.ToShortDateString
+                        fsStDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+                        fsEdDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
                         GiExtDjgoNos = fiExtChitIO
                         GcExtDjgoNos = fcGdsCodeNos
                         ' The separators are dropped to make an eight-digit yyyymmdd string, so
