@@ -62,12 +62,11 @@ Public Class GdsDjgoFrm
         ' the lookup fails.
         If fcSetGdsKey = 0 Then Exit Sub
 
-        sDate = DateTimePicker1.Value.ToShortDateString
-        ' The short date string is cut by position. This assumes year first and a two-digit month
-        ' and day, with a single-character separator, so the month is at 6 and the day at 9.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+        ' The date is formatted as yyyy-MM-dd and cut by position: the month is at 6, the day at 9.
         fiStYear = Val(GsMid(sDate, 1, 4)) : fiStMon = Val(GsMid(sDate, 6, 2)) : fiStDay = Val(GsMid(sDate, 9, 2))
 
-        sDate = DateTimePicker2.Value.ToShortDateString
+        sDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sDate, 1, 4)) : fiEdMon = Val(GsMid(sDate, 6, 2)) : fiEdDay = Val(GsMid(sDate, 9, 2))
 
         ChtSetsFme.Visible = False
@@ -311,7 +310,7 @@ Public Class GdsDjgoFrm
         ' On the first key after focus, a digit or sign clears the box, so typing replaces the old
         ' value instead of appending. fiSw is reset in GotFocus.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo0Txt.Text = ""
             End If
             fiSw = 1
@@ -362,7 +361,7 @@ Public Class GdsDjgoFrm
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo1Txt.Text = ""
             End If
             fiSw = 1
@@ -411,7 +410,7 @@ Public Class GdsDjgoFrm
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo2Txt.Text = ""
             End If
             fiSw = 1
@@ -513,6 +512,9 @@ Public Class GdsDjgoFrm
         Catch ErrMsg
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            MyDbAdapter.SelectCommand.Dispose()
+            MyDbAdapter.Dispose()
         End Try
         ' This equals the eight columns selected by the query and listed in SNames.
         foMaxCol = 8
