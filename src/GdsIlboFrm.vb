@@ -58,15 +58,13 @@ Public Class GdsIlboFrm
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         Dim stDate, edDate As String
 
-        ' The positions assume the short date pattern gives a four-digit year first, with
-        ' two-digit month and day starting at characters 6 and 9. Any other regional pattern
-        ' yields wrong numbers here.
-        stDate = Me.DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd, so month and day start at characters 6 and 9.
+        stDate = Format(Me.DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(stDate, 1, 4))
         fiStMon = Val(GsMid(stDate, 6, 2))
         fiStDay = Val(GsMid(stDate, 9, 2))
 
-        edDate = Me.DateTimePicker2.Value.ToShortDateString
+        edDate = Format(Me.DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(edDate, 1, 4))
         fiEdMon = Val(GsMid(edDate, 6, 2))
         fiEdDay = Val(GsMid(edDate, 9, 2))
@@ -361,7 +359,7 @@ Public Class GdsIlboFrm
         ' The first key after focus clears the box if it is in the checked set, so typing replaces
         ' the old value. fiSw then stops later keys from clearing it.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 Me.ChtGdsNo0Txt.Text = ""
             End If
             fiSw = 1
@@ -425,7 +423,7 @@ Public Class GdsIlboFrm
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 Me.ChtGdsNo1Txt.Text = ""
             End If
             fiSw = 1
@@ -487,7 +485,7 @@ Public Class GdsIlboFrm
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or (fsCc = ".") Or (fsCc = "+") Or (fsCc = "-") Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 Me.ChtGdsNo2Txt.Text = ""
             End If
             fiSw = 1
@@ -687,6 +685,9 @@ Public Class GdsIlboFrm
             ' nothing.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            myDataAdapter.SelectCommand.Dispose()
+            myDataAdapter.Dispose()
         End Try
 
         ' Must equal the number of selected columns and the number of entries in rSplit (16).
