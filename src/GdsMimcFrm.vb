@@ -56,14 +56,13 @@ Public Class GdsMimcFrm
             Exit Sub
         End If
 
-        ' The fixed offsets assume a short date with a four-digit year first and two-digit month
-        ' and day, such as 2024/03/05. Another device date format gives wrong fields.
-        oYYYYMMDD = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd, such as 2024-03-05, so the fixed offsets hold.
+        oYYYYMMDD = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(oYYYYMMDD, 1, 4))
         fiStMon = Val(GsMid(oYYYYMMDD, 6, 2))
         fiStDay = Val(GsMid(oYYYYMMDD, 9, 2))
 
-        oYYYYMMDD = DateTimePicker2.Value.ToShortDateString
+        oYYYYMMDD = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(oYYYYMMDD, 1, 4))
         fiEdMon = Val(GsMid(oYYYYMMDD, 6, 2))
         fiEdDay = Val(GsMid(oYYYYMMDD, 9, 2))
@@ -431,7 +430,7 @@ Public Class GdsMimcFrm
         ' The first digit or sign key after the box gets focus clears it, so typing replaces the
         ' old value instead of appending to it. Later keys append.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtGdsNo0Txt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtGdsNo0Txt.Text = ""
             fiSw = 1
         End If
 
@@ -487,7 +486,7 @@ Public Class GdsMimcFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtGdsNo1Txt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtGdsNo1Txt.Text = ""
             fiSw = 1
         End If
 
@@ -541,7 +540,7 @@ Public Class GdsMimcFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then ChtGdsNo2Txt.Text = ""
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtGdsNo2Txt.Text = ""
             fiSw = 1
         End If
 
@@ -789,6 +788,9 @@ Public Class GdsMimcFrm
             ' nothing.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            da.SelectCommand.Dispose()
+            da.Dispose()
         End Try
 
         ' 24 must match both the number of select columns and the entries in oColStr.
