@@ -40,15 +40,14 @@ Partial Public Class GdsSeekFrm
         Dim cLocalTime As String
         ' With no slip type ticked there is nothing to list, so the screen is left as it is.
         If ChtMipChk.Checked = False And ChtMchChk.Checked = False And ChtJmnChk.Checked = False And ChtCarChk.Checked = False Then Exit Sub
-        ' Each part is read from a fixed position (1-4, 6-7, 9-10) of the short date string, so
-        ' this only comes out right when the device's short date puts a four-digit year first and
-        ' two-digit month and day after it.
-        cLocalTime = DateTimePicker1.Value.ToShortDateString()
+        ' Each part is read from a fixed position (1-4, 6-7, 9-10) of the date, formatted as
+        ' yyyy-MM-dd so the slices hold.
+        cLocalTime = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(cLocalTime, 1, 4))
         fiStMon = Val(GsMid(cLocalTime, 6, 2))
         fiStDay = Val(GsMid(cLocalTime, 9, 2))
 
-        cLocalTime = DateTimePicker2.Value.ToShortDateString()
+        cLocalTime = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(cLocalTime, 1, 4))
         fiEdMon = Val(GsMid(cLocalTime, 6, 2))
         fiEdDay = Val(GsMid(cLocalTime, 9, 2))
