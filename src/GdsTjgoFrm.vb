@@ -47,16 +47,15 @@ Public Class GdsTjgoFrm
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         Dim sTmp As String
 
-        sTmp = Me.DateTimePicker1.Value.ToShortDateString
+        sTmp = Format(Me.DateTimePicker1.Value, "yyyy-MM-dd")
 
-        ' Date parts are cut by fixed position, so this assumes a yyyy?ELLEDEX?dd short date with
-        ' zero-padded month and day. Another regional format gives wrong or zero values, because
-        ' Val returns 0 on text it can't read.
+        ' Date parts are cut by fixed position; the date is formatted as yyyy-MM-dd so the
+        ' slices hold.
         fiStYear = CInt(Val(GsMid(sTmp, 1, 4)))
         fiStMon = CInt(Val(GsMid(sTmp, 6, 2)))
         fiStDay = CInt(Val(GsMid(sTmp, 9, 2)))
 
-        sTmp = Me.DateTimePicker2.Value.ToShortDateString
+        sTmp = Format(Me.DateTimePicker2.Value, "yyyy-MM-dd")
 
         fiEdYear = CInt(Val(GsMid(sTmp, 1, 4)))
         fiEdMon = CInt(Val(GsMid(sTmp, 6, 2)))
@@ -147,12 +146,11 @@ Public Class GdsTjgoFrm
                     GcGdsCodeNos = xGdsNos
                     mdiMain.GtRunGdsCode(0)
                 Else
-                    sStr = Me.DateTimePicker1.Value.ToShortDateString
-                    sEdt = Me.DateTimePicker2.Value.ToShortDateString
+                    sStr = Format(Me.DateTimePicker1.Value, "yyyy-MM-dd")
+                    sEdt = Format(Me.DateTimePicker2.Value, "yyyy-MM-dd")
 
                     GcGdsDjgoNos = xGdsNos
-                    ' The same fixed positions build an eight-digit yyyyMMdd string, so it carries
-                    ' the same date-format assumption.
+                    ' The same fixed positions build an eight-digit yyyyMMdd string.
                     GsGdsDjgoStDate = GsMid(sStr, 1, 4) & GsMid(sStr, 6, 2) & GsMid(sStr, 9, 2)
                     GsGdsDjgoEdDate = GsMid(sEdt, 1, 4) & GsMid(sEdt, 6, 2) & GsMid(sEdt, 9, 2)
                     mdiMain.GtRunGdsDjgo(0)
