@@ -65,16 +65,14 @@ Public Class McgListFrm
 
         Dim oStrDate As String
 
-        oStrDate = DateTimePicker1.Value.ToShortDateString
-        ' ToShortDateString is cut by fixed positions: characters 1-4 become the year, 6-7 the
-        ' month and 9-10 the day. The device short date format must therefore put a four-digit
-        ' year first, then a two-digit month and day, each after a one-character separator. With
-        ' any other layout Val reads the wrong digits or returns 0.
+        oStrDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+        ' The yyyy-MM-dd text is cut by fixed positions: characters 1-4 become the year, 6-7 the
+        ' month and 9-10 the day.
         fiStYear = Val(basString.GsMid(oStrDate, 1, 4))
         fiStMon = Val(basString.GsMid(oStrDate, 6, 2))
         fiStDay = Val(basString.GsMid(oStrDate, 9, 2))
 
-        oStrDate = DateTimePicker2.Value.ToShortDateString
+        oStrDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(basString.GsMid(oStrDate, 1, 4))
         fiEdMon = Val(basString.GsMid(oStrDate, 6, 2))
         fiEdDay = Val(basString.GsMid(oStrDate, 9, 2))
@@ -392,14 +390,10 @@ Public Class McgListFrm
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
         ' The first qualifying key after the box gets focus empties it, so typing replaces the old
         ' number instead of appending to it. fiSw is shared by both number boxes and is reset in
-        ' each GotFocus. Only keys whose code equals the character code match, so the top-row
-        ' digit keys count but numpad digits do not.
+        ' each GotFocus. Top-row and numpad digit keys both count.
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or _
-                fsCc = "." Or _
-                fsCc = "+" Or _
-                fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -502,10 +496,7 @@ Public Class McgListFrm
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or _
-                fsCc = "." Or _
-                fsCc = "+" Or _
-                fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
