@@ -246,8 +246,7 @@ Partial Public Class MchChitFrm
 		' "+" or "-" clears the field so the typed value replaces the old one. Other keys leave
 		' the text as it is.
 		If fiSw = 0 Then
-			' And binds tighter than Or, so this is the range test Or "." Or "+" Or "-".
-			If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
 				ChtGdsNo1Txt.Text = ""
 			End If
 			fiSw = 1
@@ -487,7 +486,7 @@ Partial Public Class MchChitFrm
 		fsCc = Chr(e.KeyCode)
 
 		If fiSw = 0 Then
-			If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
 				ChtGdsNo2Txt.Text = ""
 			End If
 			fiSw = 1
@@ -670,7 +669,7 @@ Partial Public Class MchChitFrm
 		fsCc = Chr(e.KeyCode)
 
 		If fiSw = 0 Then
-			If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
 				ChtGdsSuTxt.Text = ""
 			End If
 			fiSw = 1
