@@ -59,14 +59,13 @@ Partial Public Class MchIlboFrm
 
         Dim strSDate As String
 
-        strSDate = DateTimePicker1.Value.ToShortDateString
-        ' This parse reads fixed positions 1-4, 6-7 and 9-10 of the short date string. It
-        ' therefore depends on a yyyy?MM?dd short date format, such as yyyy-MM-dd, on the device.
+        strSDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+        ' This parse reads fixed positions 1-4, 6-7 and 9-10 of the date, formatted as yyyy-MM-dd.
         fiStYear = Val(GsMid(strSDate, 1, 4))
         fiStMon = Val(GsMid(strSDate, 6, 2))
         fiStDay = Val(GsMid(strSDate, 9, 2))
 
-        strSDate = DateTimePicker2.Value.ToShortDateString
+        strSDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(strSDate, 1, 4))
         fiEdMon = Val(GsMid(strSDate, 6, 2))
         fiEdDay = Val(GsMid(strSDate, 9, 2))
