@@ -319,6 +319,9 @@ Partial Public Class MchIlboFrm
             foMaxRow = 0
             '-----------------------------------------------------------------------
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            dtaAdapter.SelectCommand.Dispose()
+            dtaAdapter.Dispose()
         End Try
         '---------------------------------------------------------------------------
         foMaxCol = 28
