@@ -65,16 +65,14 @@ Public Class MigListFrm
 
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         Dim sDate As String
-        sDate = DateTimePicker1.Value.ToShortDateString
-        ' ToShortDateString is cut at fixed positions: characters 1-4 are the year, 6-7 the month
-        ' and 9-10 the day. This holds only for a short date pattern laid out as yyyy?ELLEDEX?dd,
-        ' such as "yyyy-ELLEDEX-dd". A culture with another pattern gives wrong parts, and Val
-        ' turns unparsable text into 0.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
+        ' The yyyy-MM-dd text is cut at fixed positions: characters 1-4 are the year, 6-7 the month
+        ' and 9-10 the day.
         fiStYear = Val(GsMid(sDate, 1, 4))
         fiStMon = Val(GsMid(sDate, 6, 2))
         fiStDay = Val(GsMid(sDate, 9, 2))
 
-        sDate = DateTimePicker2.Value.ToShortDateString
+        sDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(sDate, 1, 4))
         fiEdMon = Val(GsMid(sDate, 6, 2))
         fiEdDay = Val(GsMid(sDate, 9, 2))
@@ -382,13 +380,13 @@ Public Class MigListFrm
         ByVal sender As Object, _
         ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
 
-        ' Chr of the key code is compared, not the typed character, so only keys whose code equals
-        ' the ASCII digit or sign match.
+        ' The key code is compared, not the typed character, so the digit, point and sign keys
+        ' match.
         fsCc = Chr(e.KeyCode)
         ' fiSw is reset to 0 on GotFocus. The first matching key after entering the box clears the
         ' old number, so typing replaces it; later keys append.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -509,7 +507,7 @@ Public Class MigListFrm
 
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
