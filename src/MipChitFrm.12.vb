@@ -71,11 +71,11 @@ Partial Public Class MipChitFrm
 
         fsCc = Chr(e.KeyCode)
 
-        ' The first key after focus decides the edit mode. If Chr of its key code is a digit or
+        ' The first key after focus decides the edit mode. If it is a digit key or
         ' one of . + -, the old text is cleared so typing replaces it. KeyDown runs before the
         ' character is inserted. Whatever the key, fiSw becomes 1, so later keys edit normally.
         If fiSw = 0 Then
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsBugaTxt.Text = ""
             End If
             fiSw = 1
