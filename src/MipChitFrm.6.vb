@@ -229,6 +229,8 @@ Partial Public Class MipChitFrm
         WelderixBindingSource = New BindingSource()
 
         WelderixDapater.Fill(WelderixDataTable)
+        WelderixDapater.SelectCommand.Dispose()
+        WelderixDapater.Dispose()
         WelderixBindingSource.DataSource = WelderixDataTable
         DataGrid1.DataSource = WelderixBindingSource
 
