@@ -66,14 +66,13 @@ Public Class MipClstFrm
 
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         Dim sDate As String
-        ' The fixed positions assume the short date text has the year in characters 1-4, the month
-        ' in 6-7 and the day in 9-10. A device short-date pattern in a different layout fills
-        ' these fields wrongly.
-        sDate = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd, so the year is in characters 1-4, the month in 6-7
+        ' and the day in 9-10.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = CInt(Val(GsMid(sDate, 1, 4)))
         fiStMon = CInt(Val(GsMid(sDate, 6, 2)))
         fiStDay = CInt(Val(GsMid(sDate, 9, 2)))
-        sDate = DateTimePicker2.Value.ToShortDateString
+        sDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = CInt(Val(GsMid(sDate, 1, 4)))
         fiEdMon = CInt(Val(GsMid(sDate, 6, 2)))
         fiEdDay = CInt(Val(GsMid(sDate, 9, 2)))
@@ -531,7 +530,7 @@ Public Class MipClstFrm
         ' normally.
         If fiSw = 0 Then
             ' KeyCode에 대한 아스키값 : 백스페이스-8, 엔터-13, ESC-27, Delete-46, 스페이스바-32
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -621,7 +620,7 @@ Public Class MipClstFrm
         fsCc = Chr(e.KeyCode)                               ' Chr(Asc(".")) = "."
         If fiSw = 0 Then
             ' KeyCode에 대한 아스키값 : 백스페이스-8, 엔터-13, ESC-27, Delete-46, 스페이스바-32
-            If fsCc >= "0" And fsCc <= "9" Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
@@ -802,6 +801,9 @@ Public Class MipClstFrm
             ' query.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            myAdapter.SelectCommand.Dispose()
+            myAdapter.Dispose()
         End Try
         ' This is set even when the query fails, because InitColsCmd only checks foMaxCol. It must
         ' equal the number of entries in the column list in ftInitColsRtn.
