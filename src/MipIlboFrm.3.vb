@@ -82,16 +82,14 @@ Partial Public Class MipIlboFrm
 
         Dim s_date As String
 
-        ' Fixed offsets 1-4, 6-2 and 9-2 only fit a short-date pattern of the form yyyy-MM-dd,
-        ' with any one-character separator. Any other regional short-date order would give wrong
-        ' year, month and day values.
-        s_date = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd, so fixed offsets 1-4, 6-2 and 9-2 hold.
+        s_date = Format(DateTimePicker1.Value, "yyyy-MM-dd")
 
         fiStYear = Val(GsMid(s_date, 1, 4))
         fiStMon = Val(GsMid(s_date, 6, 2))
         fiStDay = Val(GsMid(s_date, 9, 2))
 
-        s_date = DateTimePicker2.Value.ToShortDateString
+        s_date = Format(DateTimePicker2.Value, "yyyy-MM-dd")
 
         fiEdYear = Val(GsMid(s_date, 1, 4))
         fiEdMon = Val(GsMid(s_date, 6, 2))
