@@ -317,6 +317,9 @@ Partial Public Class MipIlboFrm
       foMaxRow = 0
       ' Err holds the number and text of the caught exception.
       MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+    Finally
+      loDataAdp.SelectCommand.Dispose()
+      loDataAdp.Dispose()
     End Try
 
     ' This must equal the 28 columns listed in every Select.
