@@ -199,6 +199,9 @@ Public Class PsnListFrm
         Catch ex As Exception
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            da.SelectCommand.Dispose()
+            da.Dispose()
         End Try
 
         foMaxCol = 17 : If foMaxRow > 0 Then Call ftInitColsRtn(1) : Call ftDisplayNotDisp()
