@@ -38,15 +38,14 @@ Public Class PsnMechFrm
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
         Dim tt As String
 
-        ' The date parts are cut by fixed position, so the short date must read as yyyy?ELLEDEX?dd
-        ' with zero-padded month and day, e.g. "2024-03-05" gives 2024, 3, 5. Any other short date
-        ' layout yields wrong parts.
-        tt = DateTimePicker1.Value.ToShortDateString
+        ' The date parts are cut by fixed position from the yyyy-MM-dd text, e.g. "2024-03-05"
+        ' gives 2024, 3, 5.
+        tt = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = CInt(Val(GsMid(tt, 1, 4)))
         fiStMon = CInt(Val(GsMid(tt, 6, 2)))
         fiStDay = CInt(Val(GsMid(tt, 9, 2)))
 
-        tt = DateTimePicker2.Value.ToShortDateString
+        tt = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = CInt(Val(GsMid(tt, 1, 4)))
         fiEdMon = CInt(Val(GsMid(tt, 6, 2)))
         fiEdDay = CInt(Val(GsMid(tt, 9, 2)))
@@ -122,6 +121,7 @@ Public Class PsnMechFrm
         ' Rows whose number reads as 0 (the total row) are not opened.
         xPsnCode = CDec(Val(DataGrid1.Item(DataGrid1.CurrentCell.RowNumber, 0).ToString))
         If xPsnCode = 0 Then Exit Sub
+        If xPsnCode = 999999 And Trim(DataGrid1.Item(DataGrid1.CurrentCell.RowNumber, 1).ToString) = "*담당없음*" Then Exit Sub
 
         GcPsnCodeNos = xPsnCode
         mdiMain.GtRunPsnCode(0)
@@ -460,6 +460,9 @@ Public Class PsnMechFrm
             ' With foMaxRow at 0, formatting is skipped and every navigation button does nothing.
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            fOcmd.SelectCommand.Dispose()
+            fOcmd.Dispose()
         End Try
 
         ' This must equal the number of SELECT columns and of entries in the column list in
