@@ -449,6 +449,9 @@ Public Class TrsHelpFrm
 
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
 
+        Finally
+            WelderixDataAdapter.SelectCommand.Dispose()
+            WelderixDataAdapter.Dispose()
         End Try
 
         ' 14 must match the number of columns in the SELECT, since ftInitColsRtn builds one style
