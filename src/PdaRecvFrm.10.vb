@@ -59,6 +59,9 @@ Partial Public Class PdaRecvFrm
         Dim lEcdGrub As Long
         Dim dEcdSusu As Decimal
         Dim dEcdYsIrt As Decimal
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         '기존 자료 삭제
         GAdoCmd.CommandText = " Delete from ExtCode "
@@ -275,7 +278,14 @@ Partial Public Class PdaRecvFrm
             ' carries no stale parameters.
             GAdoCmd.Parameters.Clear()
         Loop
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         SRdr.Close()
+        End Try
 
     End Sub
 
@@ -303,6 +313,9 @@ Partial Public Class PdaRecvFrm
                 " from    TrsPris " & _
                 " Order by TpsTrsKey, TpsGdsKey "
         Dim SRdr As SqlDataReader = SAdoCmd.ExecuteReader()
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         '기존자료 삭제
         GAdoCmd.CommandText = " Delete from TrsPris "
@@ -386,7 +399,14 @@ Partial Public Class PdaRecvFrm
                 GAdoCmd.Parameters.Clear()
             End If
         Loop
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         SRdr.Close()
+        End Try
 
     End Sub
 
@@ -413,6 +433,9 @@ Partial Public Class PdaRecvFrm
                 " from    GdsLmip " & _
                 " Order by LmiKey, LmiTrsKey "
         Dim SRdr As SqlDataReader = SAdoCmd.ExecuteReader()
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         '기존자료 삭제
         GAdoCmd.CommandText = " Delete from GdsLmip "
@@ -485,7 +508,14 @@ Partial Public Class PdaRecvFrm
                 GAdoCmd.Parameters.Clear()
             End If
         Loop
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         SRdr.Close()
+        End Try
 
     End Sub
 
@@ -512,6 +542,9 @@ Partial Public Class PdaRecvFrm
                 " from    GdsLmch " & _
                 " Order by LmcKey, LmcTrsKey "
         Dim SRdr As SqlDataReader = SAdoCmd.ExecuteReader()
+        Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
+        GAdoCmd.Transaction = GTrn
+        Try
 
         '기존자료 삭제
         GAdoCmd.CommandText = " Delete from GdsLmch "
@@ -584,7 +617,14 @@ Partial Public Class PdaRecvFrm
                 GAdoCmd.Parameters.Clear()
             End If
         Loop
+        GTrn.Commit()
+        Catch
+            GTrn.Rollback()
+            Throw
+        Finally
+            GAdoCmd.Transaction = Nothing
         SRdr.Close()
+        End Try
 
     End Sub
 
