@@ -97,6 +97,7 @@ Partial Public Class PdaRecvFrm
             " Order by MctYear, MctMon, MctIO, MctDay, MctChtNo "
         SRsPda = GAdoCmd.ExecuteReader()
 
+        Try
         While True
             ' A held row (flag 2) is not re-read on this pass. The flag drops to 0, so the next
             ' pass advances that reader.
@@ -268,9 +269,10 @@ Partial Public Class PdaRecvFrm
 
             ' Each Or branch is one step of a lexicographic comparison on (year, month, IO, day,
             ' chit). Together they select every device row at or after the current device key, in
-            ' the same order the readers use.
+            ' the same order the readers use. The outer bound keeps them to the month and MctIO
+            ' value of the current device row.
             fsPcNextDelt =
-                " Delete  from    MipChit  Where   (           (MctYear>" & iPdaYear &
+                " Delete  from    MipChit  Where   MctYear=" & iPdaYear & " And MctMon=" & iPdaMon & " And MctIO=" & iPdaIO & " And (           (MctYear>" & iPdaYear &
                 ") Or           (MctYear=" & iPdaYear & " And MctMon>" & iPdaMon &
                 ") Or           (MctYear=" & iPdaYear & " And MctMon=" & iPdaMon & " And MctIO>" & iPdaIO &
                 ") Or           (MctYear=" & iPdaYear & " And MctMon=" & iPdaMon & " And MctIO=" & iPdaIO & " And MctDay>" & iPdaDay &
@@ -292,8 +294,8 @@ Partial Public Class PdaRecvFrm
                 ' unpadded, "5" would sort after "12".
                 If GsNos4(iPcYear, 0) & GsNos2(iPcMon, 0) & GsNos2(iPcIO, 0) & GsNos2(iPcDay, 0) & GsNos6(iPcChtNo, 0) = GsNos4(iPdaYear, 0) & GsNos2(iPdaMon, 0) & GsNos2(iPdaIO, 0) & GsNos2(iPdaDay, 0) & GsNos6(iPdaChtNo, 0) Then
                     ' Only these fields decide whether an update runs. A difference only in
-                    ' MctDate, Irt1, Irt2, WrtDate or WrtTime leaves the device row unchanged.
-                    If (iPcGubun <> iPdaGubun) Or (iPcTax <> iPdaTax) Or (iPcCarBank <> iPdaCarBank) Or
+                    ' Irt1, Irt2, WrtDate or WrtTime leaves the device row unchanged.
+                    If (sPcDate <> sPdaDate) Or (iPcGubun <> iPdaGubun) Or (iPcTax <> iPdaTax) Or (iPcCarBank <> iPdaCarBank) Or
                         (cPcPsnKey <> cPdaPsnKey) Or (cPcTrsKey <> cPdaTrsKey) Or (cPcBankKey <> cPdaBankKey) Or
                         (cPcHab <> cPdaHab) Or (cPcGum <> cPdaGum) Or (cPcBuga <> cPdaBuga) Or (cPcNtx <> cPdaNtx) Or (cPcZtax <> cPdaZtax) Or
                         (cPcDc <> cPdaDc) Or (cPcJikup <> cPdaJikup) Or (cPcMiji <> cPdaMiji) Or
@@ -329,8 +331,10 @@ Partial Public Class PdaRecvFrm
             End If
         End While
 
-        SRsPc.Close()
-        SRsPda.Close()
+        Finally
+            SRsPc.Close()
+            SRsPda.Close()
+        End Try
 
     End Sub
 #End Region
