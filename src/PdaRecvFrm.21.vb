@@ -9,7 +9,7 @@ Partial Public Class PdaRecvFrm
     ''' <summary>
     ''' Merges one month of office rows into the handheld copy. Both readers are walked in key order
     ''' (year, month, goods key, day), like a sorted merge. If the office month is empty, every
-    ''' handheld row from that month onward is deleted. If the handheld month is empty, every office
+    ''' handheld row of that month is deleted. If the handheld month is empty, every office
     ''' row is inserted. If both are empty, nothing is written.
     ''' </summary>
     Private Sub gtRecvGdsMastSub(ByVal iYear As Integer, ByVal iMon As Integer)
@@ -128,6 +128,7 @@ Partial Public Class PdaRecvFrm
                          " Order by GmsYear, GmsMon, GmsGdsKey, GmsDay "
         rsPda = basCommon.GAdoCmd.ExecuteReader
 
+        Try
         Do
             ' A held row (2) is reused unchanged, and resetting to 0 makes the following pass read
             ' again.
@@ -264,11 +265,10 @@ Partial Public Class PdaRecvFrm
                          "Where   GmsYear=" & liPdaYear & " And GmsMon=" & liPdaMon & " And GmsGdsKey=" & lcGdsKey & " And GmsDay=" & liDay & " "
             ' Removes only the current handheld row.
             fsPcDelete = " Delete  from    GdsMast  Where   GmsYear=" & liPdaYear & " And GmsMon=" & liPdaMon & " And GmsGdsKey=" & lcGdsKey & " And GmsDay=" & liDay & " "
-            ' Removes the current handheld row and everything after it in key order, including
-            ' rows of later months and years, not just the rest of this month. For a handheld key
-            ' of year Y, month 5, goods 100, day 3, it deletes goods 100 from day 3 on, goods
-            ' above 100 in month 5, months after 5 in year Y, and all later years.
-            fsPcNextDelt = " Delete  from    GdsMast  Where   (" & _
+            ' Removes the current handheld row and everything after it in key order within this
+            ' month. For a handheld key of year Y, month 5, goods 100, day 3, it deletes goods 100
+            ' from day 3 on and goods above 100 in month 5; other months and years are kept.
+            fsPcNextDelt = " Delete  from    GdsMast  Where   GmsYear=" & liPdaYear & " And GmsMon=" & liPdaMon & " And (" & _
                          "           (GmsYear>" & liPdaYear & ") Or  " & _
                          "         (GmsYear=" & liPdaYear & " And GmsMon>" & liPdaMon & ") Or  " & _
                          "         (GmsYear=" & liPdaYear & " And GmsMon=" & liPdaMon & " And GmsGdsKey>" & lcGdsKey & ") Or  " & _
@@ -289,10 +289,9 @@ Partial Public Class PdaRecvFrm
                 Exit Do
             ElseIf basString.GsNos4(liPcYear, 0) & basString.GsNos2(liPcMon, 0) & basString.GsNos10(lcPcGdsKey, 0) & basString.GsNos2(liPcDay, 0) =
                     basString.GsNos4(liPdaYear, 0) & basString.GsNos2(liPdaMon, 0) & basString.GsNos10(lcGdsKey, 0) & basString.GsNos2(liDay, 0) Then
-                ' Keys match, so both sides advance next pass. The row is rewritten only when one
-                ' of the 30 quantity and amount fields differs. GmsDate is not compared, so a
-                ' difference in the date alone leaves the handheld row as it is.
-                If lcPcMiSu <> lcPdaMiSu Or lcPcMiSuBapu <> lcPdaMiSuBapu Or lcPcMiSuPaso <> lcPdaMiSuPaso Or lcPcMiDanga <> lcPdaMiDanga Or lcPcMiGdanga <> lcPdaMiGdanga Or
+                ' Keys match, so both sides advance next pass. The row is rewritten only when
+                ' GmsDate or one of the 30 quantity and amount fields differs.
+                If lsPcDate <> lsDate Or lcPcMiSu <> lcPdaMiSu Or lcPcMiSuBapu <> lcPdaMiSuBapu Or lcPcMiSuPaso <> lcPdaMiSuPaso Or lcPcMiDanga <> lcPdaMiDanga Or lcPcMiGdanga <> lcPdaMiGdanga Or
                         lcPcMiHab <> lcPdaMiHab Or lcPcMiGum <> lcPdaMiGum Or lcPcMiBuga <> lcPdaMiBuga Or lcPcMiNtx <> lcPdaMiNtx Or lcPcMiZtax <> lcPdaMiZtax Or
                         lcPcMiBanpum <> lcPdaMiBanpum Or lcPcMiPason <> lcPdaMiPason Or lcPcMiIik <> lcPdaMiIik Or lcPcMiChaek <> lcPdaMiChaek Or lcPcMiAvIik <> lcPdaMiAvIik Or
                         lcPcMcSu <> lcPdaMcSu Or lcPcMcSuBapu <> lcPdaMcSuBapu Or lcPcMcSuPaso <> lcPdaMcSuPaso Or lcPcMcDanga <> lcPdaMcDanga Or lcPcMcGdanga <> lcPdaMcGdanga Or
@@ -321,8 +320,10 @@ Partial Public Class PdaRecvFrm
             End If
         Loop
 
+        Finally
         rsPc.Close()
         rsPda.Close()
+        End Try
     End Sub
 
     ''' <summary>
