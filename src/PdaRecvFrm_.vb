@@ -63,6 +63,7 @@ Partial Public Class PdaRecvFrm
             & "    And   BmsMon=" & iMon _
             & "  Order by BmsYear, BmsMon, BmsBankKey, BmsGdsKey, BmsDay "
         DRdr = GAdoCmd.ExecuteReader()
+        Try
         While True
             ' fiPcRead follows the SqlDataReader on the server, and fiPdaRead follows the device
             ' reader. 0 reads the next row, 1 marks the reader as exhausted, and 2 keeps the
@@ -191,7 +192,7 @@ Partial Public Class PdaRecvFrm
 
             fsPcNextDelt = _
                      " Delete  from    BnkMast " _
-                     & " Where   ( " _
+                     & " Where   BmsYear=" & iPcBmsYear & " And BmsMon=" & iPcBmsMon & " And ( " _
                      & "          (BmsYear>" & iPcBmsYear & ") " _
                      & "Or " _
                      & "          (BmsYear=" & iPcBmsYear & " And BmsMon>" & iPcBmsMon & ") " _
@@ -219,9 +220,10 @@ Partial Public Class PdaRecvFrm
                         = _
                    GsNos4(iPcBmsYear, 0) & GsNos2(iPcBmsMon, 0) _
                         & GsNos10(dPcBmsBankKey, 0) & GsNos10(dPcBmsGdsKey, 0) & GsNos2(iPcBmsDay, 0) Then
-                    ' Only the twenty quantity columns are compared. BmsDate is written by the
-                    ' update but never causes one, and equal rows are left untouched.
-                    If Not (dPdaBmsMiSu = dPcBmsMiSu) _
+                    ' BmsDate and the twenty quantity columns are compared, and equal rows are
+                    ' left untouched.
+                    If Not (sPdaBmsDate = sPcBmsDate) _
+                    Or Not (dPdaBmsMiSu = dPcBmsMiSu) _
                     Or Not (dPdaBmsMcSu = dPcBmsMcSu) _
                     Or Not (dPdaBmsBiSu = dPcBmsBiSu) _
                     Or Not (dPdaBmsBoSu = dPcBmsBoSu) _
@@ -273,10 +275,12 @@ Partial Public Class PdaRecvFrm
                 End If
             End If
         End While
-        ' Both readers are closed only after the loop, so they stay open while the device
-        ' statements run.
+        Finally
+        ' Both readers are closed after the loop, or when a statement fails, so they stay open
+        ' while the device statements run.
         DReader.Close()
         DRdr.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Syncs each month from the start month to the end month, both included. Going from month 11
