@@ -144,14 +144,13 @@ Public Class ExtGlstFrm
             fiExtChitIO = 9
         End If
 
-        ' The slicing expects a zero-padded, year-first short date (yyyy?mm?dd). Any other short
-        ' date format gives the wrong year, month and day.
-        StDate = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd, so the slices hold.
+        StDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiStYear = Val(GsMid(StDate, 1, 4))
         fiStMon = Val(GsMid(StDate, 6, 2))
         fiStDay = Val(GsMid(StDate, 9, 2))
 
-        StDate = DateTimePicker2.Value.ToShortDateString
+        StDate = Format(DateTimePicker2.Value, "yyyy-MM-dd")
         fiEdYear = Val(GsMid(StDate, 1, 4))
         fiEdMon = Val(GsMid(StDate, 6, 2))
         fiEdDay = Val(GsMid(StDate, 9, 2))
@@ -448,6 +447,9 @@ Public Class ExtGlstFrm
         GsClgText = GsClgText & "담 당 자: " & fsPrtPsnName & vbCrLf
         GsClgText = GsClgText & "거 래 처: " & fsPrtTrsName & vbCrLf
         GsClgText = GsClgText & "조회기간: " & GsDateFormat8(fiPrtStYear, fiPrtStMon, fiPrtStDay, 1) & " ~ " & GsDateFormat8(fiPrtEdYear, fiPrtEdMon, fiPrtEdDay, 1) & vbCrLf
+        fiPrtYear = GiYear
+        fiPrtMon = GiMon
+        fiPrtDay = GiDay
 
         ' Line breaks are stored as <BR> in the log text.
         GtChtLogsInsert(5, fiPrtYear, fiPrtMon, fiPrtDay, 90, 0, 9000, Replace(GsClgText, vbCrLf, "<BR>"))
@@ -697,7 +699,7 @@ Public Class ExtGlstFrm
         ' instead of appending to it. GotFocus resets fiSw.
         If fiSw = 0 Then
 
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtPsnNoTxt.Text = ""
             End If
 
@@ -798,7 +800,7 @@ Public Class ExtGlstFrm
 
         If fiSw = 0 Then
 
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtTrsNoTxt.Text = ""
             End If
 
@@ -1006,6 +1008,9 @@ Public Class ExtGlstFrm
         Catch ex As Exception
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
+        Finally
+            sq.SelectCommand.Dispose()
+            sq.Dispose()
         End Try
 
         ' 18 must match the number of select aliases and the number of entries in the column spec
