@@ -201,9 +201,9 @@ Partial Public Class MchChitFrm
 
         Dim sDate As String
 
-        ' Relies on a year-first short date with four-digit year, two-digit month and two-digit
-        ' day. Year is read at positions 1-4, month at 6-7, day at 9-10.
-        sDate = DateTimePicker1.Value.ToShortDateString
+        ' The date is formatted as yyyy-MM-dd, so year is read at positions 1-4, month at 6-7,
+        ' day at 9-10.
+        sDate = Format(DateTimePicker1.Value, "yyyy-MM-dd")
         fiYear = Val(GsMid(sDate, 1, 4))
         fiMon = Val(GsMid(sDate, 6, 2))
         fiDay = Val(GsMid(sDate, 9, 2))
@@ -296,8 +296,7 @@ Partial Public Class MchChitFrm
         ' the field, so typing replaces the old value instead of appending. Digit-row key codes
         ' equal the characters '0' to '9'.
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." _
-            Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtPsnNoTxt.Text = ""
             End If
             fiSw = 1
@@ -491,8 +490,7 @@ Partial Public Class MchChitFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." _
-                Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtTrsNoTxt.Text = ""
             End If
             fiSw = 1
@@ -533,10 +531,12 @@ Partial Public Class MchChitFrm
         Dim sStr As String
 
         If iSel = 0 Then
+            Me.Enabled = False
             GtMouseWait(1)
             GtDoEvents()
             ftDisplayTrsName()
             GtMouseWait(0)
+            Me.Enabled = True
         Else
             sStr = GsTextToSeekString(ChtTrsNoTxt.Text)
             If sStr <> "" Then
@@ -721,8 +721,7 @@ Partial Public Class MchChitFrm
         fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." _
-                Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtBnkNoTxt.Text = ""
             End If
             fiSw = 1
