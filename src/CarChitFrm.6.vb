@@ -110,8 +110,7 @@ EndChtGdsNo1Cmd_Click:
         fsCc = Chr(eventArgs.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or _
-            fsCc = "+" Or fsCc = "-" Then ChtGdsNo1Txt.Text = ""
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) Or (eventArgs.KeyCode = Keys.OemPeriod) Or (eventArgs.KeyCode = Keys.Decimal) Or (eventArgs.KeyCode = Keys.Oemplus) Or (eventArgs.KeyCode = Keys.Add) Or (eventArgs.KeyCode = Keys.OemMinus) Or (eventArgs.KeyCode = Keys.Subtract) Then ChtGdsNo1Txt.Text = ""
             fiSw = 1
         End If
 
@@ -303,7 +302,7 @@ EndChtGdsNo1Txt_LostFocus:
         ElseIf fcEcgGdsKey <> 0 Then
             ChtGdsSuTxt.Focus()
         Else
-            ChtGdsSuTxt.Focus()
+            ChtGdsNo0Txt.Focus()
         End If
 EndChtGdsNo2Cmd_Click:
     End Sub
@@ -324,8 +323,7 @@ EndChtGdsNo2Cmd_Click:
         fsCc = Chr(eventArgs.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or _
-            fsCc = "+" Or fsCc = "-" Then ChtGdsNo2Txt.Text = ""
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) Or (eventArgs.KeyCode = Keys.OemPeriod) Or (eventArgs.KeyCode = Keys.Decimal) Or (eventArgs.KeyCode = Keys.Oemplus) Or (eventArgs.KeyCode = Keys.Add) Or (eventArgs.KeyCode = Keys.OemMinus) Or (eventArgs.KeyCode = Keys.Subtract) Then ChtGdsNo2Txt.Text = ""
             fiSw = 1
         End If
 
@@ -478,8 +476,7 @@ EndChtGdsNo2Txt_LostFocus:
         fsCc = Chr(eventArgs.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or _
-            fsCc = "+" Or fsCc = "-" Then
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) Or (eventArgs.KeyCode = Keys.OemPeriod) Or (eventArgs.KeyCode = Keys.Decimal) Or (eventArgs.KeyCode = Keys.Oemplus) Or (eventArgs.KeyCode = Keys.Add) Or (eventArgs.KeyCode = Keys.OemMinus) Or (eventArgs.KeyCode = Keys.Subtract) Then
                 ChtGdsSuTxt.Text = ""
             End If
             fiSw = 1
@@ -604,8 +601,7 @@ EndChtGdsNo2Txt_LostFocus:
         fsCc = Chr(eventArgs.KeyCode)
 
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or _
-            fsCc = "+" Or fsCc = "-" Then
+            If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) Or (eventArgs.KeyCode = Keys.OemPeriod) Or (eventArgs.KeyCode = Keys.Decimal) Or (eventArgs.KeyCode = Keys.Oemplus) Or (eventArgs.KeyCode = Keys.Add) Or (eventArgs.KeyCode = Keys.OemMinus) Or (eventArgs.KeyCode = Keys.Subtract) Then
                 ChtGdsBoxTxt.Text = ""
             End If
             fiSw = 1
