@@ -194,7 +194,7 @@ Partial Public Class ExtChitFrm
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo1Txt.Text = ""
             End If
             fiSw = 1
@@ -311,7 +311,7 @@ Partial Public Class ExtChitFrm
     End Sub
 
     ''' <summary>
-    ''' Same flow as ChtGdsNo1Cmd_Click, but a not-found or plain entry still lands on the quantity.
+    ''' Same flow as ChtGdsNo1Cmd_Click, but a not-found entry goes back to the first part.
     ''' </summary>
     Private Sub ChtGdsNo2Cmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtGdsNo2Cmd.Click
         Dim iFm0 As Decimal
@@ -373,7 +373,7 @@ Partial Public Class ExtChitFrm
             ElseIf fcEcgGdsKey <> 0 Then
                 ChtGdsSuTxt.Focus()
             Else
-                ChtGdsSuTxt.Focus()
+                ChtGdsNo0Txt.Focus()
             End If
         Else
             ChtGdsNo2Txt.Focus()
@@ -390,7 +390,7 @@ Partial Public Class ExtChitFrm
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo2Txt.Text = ""
             End If
             fiSw = 1
@@ -537,7 +537,7 @@ Partial Public Class ExtChitFrm
     Private Sub ChtGdsSuTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsSuTxt.KeyDown
         fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
-            If (fsCc >= "0" And fsCc <= "9") Or fsCc = "." Or fsCc = "+" Or fsCc = "-" Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsSuTxt.Text = ""
             End If
             fiSw = 1
