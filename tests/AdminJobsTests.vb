@@ -240,4 +240,20 @@ Public Class AdminJobsTests
         Run(Sub() Forms.mdiMain.MnuCalculate.PerformClick())
         Assert.Equal({False, True}, bAuto)
     End Sub
+    ' A number typed with a point keeps its decimals on the tape: 1 . 5 + 2 gives 3.50.
+    <Fact>
+    Public Sub CalculatorTapeKeepsTheDecimalsTyped()
+        SeededHandheld()
+        Dim c As CalculateFrm = Forms.CalculateFrm
+        Dim sResults As New List(Of String)
+        Answers.Enqueue(New Action(Of Form)(Sub(f)
+                                                 c.CalTextTxt.Focus()
+                                                 Press("Key1Cmd", "KeyPointCmd", "Key5Cmd", "KeyPlusCmd", "Key2Cmd")(f)
+                                                 sResults.Add(c.CalResultTxt.Text)
+                                                 sResults.Add(c.CalTextTxt.Text)
+                                                 c.CalExitCmd.PerformClick()
+                                             End Sub))
+        Run(Sub() Forms.mdiMain.MnuCalculate.PerformClick())
+        Assert.Equal({"3.50", " 1.5" & vbCrLf & " +2"}, sResults)
+    End Sub
 End Class

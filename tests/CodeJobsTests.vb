@@ -231,4 +231,27 @@ Public Class CodeJobsTests
         Assert.Equal({12D, 2D, 2D, 302D}, {"GdsSu", "GdsBox", "GdsEa", "GdsKey"}.Select(Function(c) GcGetNullValue(r, c)).ToArray())
         r.Close()
     End Sub
+    ' 수량 칸의 첫 키: Delete 는 값을 지우지 않고, 숫자판(NumPad) 숫자는 옛 값을 지우고 새로 받는다.
+    <Fact>
+    Public Sub GdsAmntFirstKeyDeleteKeepsKeypadDigitClears()
+        SeededHandheld()
+        Run(Sub() Forms.mdiMain.MnuGdsAmnt.PerformClick())
+        Dim f As GdsAmntFrm = CType(GxFrmGdsAmnt, GdsAmntFrm)
+        Run(Sub() f.ChtEnterCmd.PerformClick())
+        Run(Sub() f.GdsInputCmd.PerformClick())
+        Answers.Enqueue(Keys("8", "8", "0", "1", "2", "3", "4", "5", "6", "7", "9", "0", "9"))
+        Run(Sub() f.ChtGdsBarcodeCmd.PerformClick())
+        Answers.Enqueue(Keys("1", "2"))
+        Run(Sub() f.ChtGdsSuCmd.PerformClick())
+        Dim FirstKey As Action(Of System.Windows.Forms.Keys) =
+            Sub(k)
+                Dim t As Type = GetType(Control), b As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                t.GetMethod("OnGotFocus", b).Invoke(f.ChtGdsSuTxt, {EventArgs.Empty})
+                t.GetMethod("OnKeyDown", b).Invoke(f.ChtGdsSuTxt, {New KeyEventArgs(k)})
+            End Sub
+        FirstKey(System.Windows.Forms.Keys.Delete)
+        Assert.Equal("12", f.ChtGdsSuTxt.Text)
+        FirstKey(System.Windows.Forms.Keys.NumPad5)
+        Assert.Equal("", f.ChtGdsSuTxt.Text)
+    End Sub
 End Class

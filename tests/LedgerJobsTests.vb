@@ -111,6 +111,8 @@ Public Class LedgerJobsTests
         Run(Sub() f.ChtEnterCmd.PerformClick())
         Assert.Equal({"合計", "매출"}, Col(f, "구분"))
         Assert.Equal({"3,000", "8,000"}, Col(f, "현재잔액"))
+        Assert.Equal({"45.00", "45.00"}, Col(f, "매익율o"))
+        Assert.Equal({"81.81", "81.81"}, Col(f, "이익율o"))
         Dim sPrn As String = Printed(f)
         Assert.Contains("매출처원장", sPrn)
         Assert.Contains("현잔액         8,000", sPrn)

@@ -244,6 +244,51 @@ Public Class OfficeServerTests
         Assert.Equal("301:5:" & If(bAll, "", "3") & ",303:9:", Local(" Select GmsGdsKey, GmsMiSu, GmsMiSu2 From GdsMast Order By GmsGdsKey "))
     End Sub
 
+    ' Without 전체수신, 매입전표 and 차량전표 merge the month's IO 1 slips only: where the office runs out
+    ' first, the handheld's IO 2 slips of the month and its slips of the next month stay.
+    <Fact>
+    Public Sub RecvMergeKeepsTheOtherKindAndOtherMonths()
+        Connect()
+        Dim dNx As Date = New Date(GiYear, GiMon, 1).AddMonths(1)
+        For Each ai As Integer() In {New Integer() {GiYear, GiMon, 1, 5}, New Integer() {GiYear, GiMon, 2, 1}, New Integer() {dNx.Year, dNx.Month, 1, 1}}
+            Dim d As String = GsDate8(ai(0), ai(1), 1)
+            Row("MipChit", "MctYear", ai(0), "MctMon", ai(1), "MctIO", ai(2), "MctDay", 1, "MctDate", d, "MctChtNo", ai(3))
+            Row("ExtChit", "EctYear", ai(0), "EctMon", ai(1), "EctIO", ai(2), "EctDay", 1, "EctDate", d, "EctChtNo", ai(3), "EctPsnKey", 101, "EctBankKey", 401)
+            Row("ExtGods", "EcgYear", ai(0), "EcgMon", ai(1), "EcgIO", ai(2), "EcgDay", 1, "EcgDate", d, "EcgChtNo", ai(3), "EcgSeq", 1, "EcgGdsKey", 301, "EcgSu", 2)
+        Next
+        Dim f As PdaRecvFrm = Connected(Of PdaRecvFrm)(Forms.mdiMain.MnuPdaRecv, Function() GxFrmPdaRecv)
+        For Each c As CheckBox In f.Controls.OfType(Of CheckBox)()
+            c.Checked = c Is f.ChkMipChit OrElse c Is f.ChkCarChit
+        Next
+        Recv(f, False)
+        f.Close()
+        Dim sLeft As String = String.Format("{0}:2:1,{1}:1:1", GiMon, dNx.Month)
+        Assert.Equal(sLeft & "|" & sLeft & "|" & sLeft, Local(" Select MctMon, MctIO, MctChtNo From MipChit Order By MctYear, MctMon, MctIO ") & "|" &
+                     Local(" Select EctMon, EctIO, EctChtNo From ExtChit Order By EctYear, EctMon, EctIO ") & "|" & Local(" Select EcgMon, EcgIO, EcgChtNo From ExtGods Order By EcgYear, EcgMon, EcgIO "))
+    End Sub
+
+    ' Without 전체수신 a 거래미수, 상품재고 and 은행재고 row the office changed only in its date gets the
+    ' office's date.
+    <Fact>
+    Public Sub RecvMergeTakesTheOfficeDate()
+        Connect()
+        Dim ym As String = GiYear & ", " & GiMon & ", ", sOld As String = GsDate8(GiYear, GiMon, 1), sNew As String = GsDate8(GiYear, GiMon, 2)
+        Office("Insert into TrsMast (TmsYear, TmsMon, TmsTrsKey, TmsDay, TmsDate, TmsMeip) Values (" & ym & "201, 1, '" & sNew & "', 100)",
+               "Insert into GdsMast (GmsYear, GmsMon, GmsGdsKey, GmsDay, GmsDate, GmsMiSu) Values (" & ym & "301, 1, '" & sNew & "', 5)",
+               "Insert into BnkMast (BmsYear, BmsMon, BmsBankKey, BmsGdsKey, BmsDay, BmsDate, BmsMiSu) Values (" & ym & "401, 301, 1, '" & sNew & "', 5)")
+        Row("TrsMast", "TmsYear", GiYear, "TmsMon", GiMon, "TmsTrsKey", 201, "TmsDay", 1, "TmsDate", sOld, "TmsMeip", 100)
+        Row("GdsMast", "GmsYear", GiYear, "GmsMon", GiMon, "GmsGdsKey", 301, "GmsDay", 1, "GmsDate", sOld, "GmsMiSu", 5)
+        Row("BnkMast", "BmsYear", GiYear, "BmsMon", GiMon, "BmsBankKey", 401, "BmsGdsKey", 301, "BmsDay", 1, "BmsDate", sOld, "BmsMiSu", 5)
+        Dim f As PdaRecvFrm = Connected(Of PdaRecvFrm)(Forms.mdiMain.MnuPdaRecv, Function() GxFrmPdaRecv)
+        For Each c As CheckBox In f.Controls.OfType(Of CheckBox)()
+            c.Checked = c Is f.ChkTrsMast OrElse c Is f.ChkGdsMast OrElse c Is f.ChkBnkMast
+        Next
+        Recv(f, False)
+        f.Close()
+        Assert.Equal(sNew & ":100|" & sNew & ":5|" & sNew & ":5", Local(" Select TmsDate, TmsMeip From TrsMast ") & "|" &
+                     Local(" Select GmsDate, GmsMiSu From GdsMast ") & "|" & Local(" Select BmsDate, BmsMiSu From BnkMast "))
+    End Sub
+
     ' An office with WelderixMultiTable 1 keeps each month in its own table (GdsMast2612 ...): the
     ' receive reads that one.
     <Fact>
@@ -261,6 +306,30 @@ Public Class OfficeServerTests
         Recv(f, True)
         f.Close()
         Assert.Equal("301:5", Local(" Select GmsGdsKey, GmsMiSu From GdsMast "))
+    End Sub
+
+    ' An office ID that differs from another only by a leading blank fails the handheld's key once
+    ' trimmed: the handheld keeps its users, the screen can be used again, and once the office is
+    ' corrected the next 자료수신 goes through.
+    <Fact>
+    Public Sub RecvFailingPartwayKeepsTheOldRowsAndCanBeRepeated()
+        Connect()
+        Office("Insert into LogOn (LogID, LogPWD, LogPsnKey) Values (' abc', 'x', 102)",
+               "Insert into LogOn (LogID, LogPWD, LogPsnKey) Values ('abc', 'y', 102)",
+               "Insert into LogOn (LogID, LogPWD, LogPsnKey) Values ('kim', '1234', 101)")
+        Dim f As PdaRecvFrm = Connected(Of PdaRecvFrm)(Forms.mdiMain.MnuPdaRecv, Function() GxFrmPdaRecv)
+        For Each c As CheckBox In f.Controls.OfType(Of CheckBox)()
+            c.Checked = c Is f.ChkIdPass
+        Next
+        Assert.ThrowsAny(Of Exception)(Sub() Recv(f, True))
+        Assert.Equal("Admin,kim", Local(" Select LogID From LogOn Order By LogID "))
+        Assert.True(f.Enabled AndAlso f.ChtEnterCmd.Enabled)
+
+        Office("Delete From LogOn Where LogID=' abc'")
+        Recv(f, True)
+        Assert.Equal("수신완료", f.ChtMsg1Lbl.Text)
+        f.Close()
+        Assert.Equal("abc,kim", Local(" Select LogID From LogOn Order By LogID "))
     End Sub
 
     ' J44: the slips entered on the handheld reach the office's Pda tables under a new PdaChtName

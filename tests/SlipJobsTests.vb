@@ -158,6 +158,20 @@ Public Class SlipJobsTests
         Assert.Equal({0D, 0D}, {Num("Select Count(*) From ExtGods"), Num("Select CmsHaSu From CarMast Where CmsGdsKey=301")})
     End Sub
 
+    ' A warehouse row of the day that already holds 대여완결 수량2 keeps it when a car slip posts to that row.
+    <Fact>
+    Public Sub CarSlipKeepsTheWarehouseRowsOtherQuantities()
+        Seed()
+        Row("BnkMast", "BmsYear", GiYear, "BmsMon", GiMon, "BmsDay", GiDay, "BmsDate", GsDate8(GiYear, GiMon, GiDay, 0, 0), "BmsBankKey", 401, "BmsGdsKey", 301, "BmsDywSu", 5, "BmsDywSu2", 7)
+        Run(Sub() Forms.mdiMain.MnuCarChit.PerformClick())
+        Dim f As CarChitFrm = CType(GxFrmCarChit, CarChitFrm)
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtPsnNoCmd", "2")
+        Lines(f, "8801234567893", "3")
+        Click(f, "ChtWriteCmd")
+        Assert.Equal({3D, 5D, 7D}, {Num("Select BmsSaSu From BnkMast Where BmsBankKey=401 And BmsGdsKey=301"), Num("Select BmsDywSu From BnkMast Where BmsBankKey=401 And BmsGdsKey=301"), Num("Select BmsDywSu2 From BnkMast Where BmsBankKey=401 And BmsGdsKey=301")})
+    End Sub
+
     ' 기타 전표, 이관: a new slip is refused without 창고2, then moves the goods from 창고 to 창고2.
     <Fact>
     Public Sub TransferSlipNeedsSecondWarehouse()
@@ -201,6 +215,41 @@ Public Class SlipJobsTests
         Click(f, "ChtGdsTaxCmd")
         Key(f, "ChtGdsGumCmd", "10000")
         Assert.Equal({"1,000", "11,000", "1,100"}, {f.ChtGdsBugaTxt.Text, f.ChtGdsHabTxt.Text, f.ChtGdsDangaTxt.Text})
+    End Sub
+
+    ' 이전단가 on (the default): 사과 keyed first has a last sales price for 다라마트; keyed over by 배 in the
+    ' same line, which has none, the line is offered 배's own 2,000.
+    <Fact>
+    Public Sub SalesLastPriceIsNotCarriedToTheNextProduct()
+        Seed()
+        Row("GdsLmch", "LmcKey", 301, "LmcTrsKey", 202, "LmcDanga", 900)
+        Run(Sub() Forms.mdiMain.MnuMchChit.PerformClick())
+        Dim f As MchChitFrm = CType(GxFrmMchChit, MchChitFrm)
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtTrsNoCmd", "2")
+        Click(f, "ChtGdsEditCmd")
+        Click(f, "ChtEdtInputCmd")
+        Key(f, "ChtGdsNo0Cmd", "8801234567893")
+        Assert.Equal({"900", "900"}, {f.ChtGdsDangaTxt.Text, f.ChtGdsLstDan1Cmd.Text})
+        Key(f, "ChtGdsNo0Cmd", "8801234567909")
+        Assert.Equal({"2,000", ""}, {f.ChtGdsDangaTxt.Text, f.ChtGdsLstDan1Cmd.Text})
+    End Sub
+
+    ' A supplier price set for 사과 only is not offered for 배 keyed over it in the same line.
+    <Fact>
+    Public Sub SupplierPriceIsNotCarriedToTheNextGoods()
+        Seed()
+        Row("TrsPris", "TpsTrsKey", 201, "TpsGdsKey", 301, "TpsMeip1", 900)
+        Run(Sub() Forms.mdiMain.MnuMipChit.PerformClick())
+        Dim f As MipChitFrm = CType(GxFrmMipChit, MipChitFrm)
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtTrsNoCmd", "1")
+        Click(f, "ChtGdsEditCmd")
+        Click(f, "ChtEdtInputCmd")
+        Key(f, "ChtGdsNo0Cmd", "8801234567893")
+        Assert.Equal("900", f.ChtGdsDangaTxt.Text)
+        Key(f, "ChtGdsNo0Cmd", "8801234567909")
+        Assert.Equal("2,000", f.ChtGdsDangaTxt.Text)
     End Sub
 
     ' 저장 without a partner, and (MipBankSet=1 received) a purchase without a warehouse, is refused with its message.

@@ -195,6 +195,22 @@ Public Class SlipListJobsTests
         Assert.Contains("* 출력완료 !", Messages)
     End Sub
 
+    ' 출력 of 매입상품집계 is logged on the work date.
+    <Fact>
+    Public Sub J20_PurchaseGoodsTotalsPrintIsLoggedOnTheWorkDate()
+        Seed()
+        Dim f As Form = Open("MnuMipGlst")
+        Click(f, "ChtEnterCmd")
+        Print(f, 0)
+        GAdoCmd.Parameters.Clear()
+        GAdoCmd.CommandText = " Select ClgYear, ClgMon, ClgDay From ChtLogs Where ClgIO=90 "
+        Dim oRd As System.Data.SqlServerCe.SqlCeDataReader = GAdoCmd.ExecuteReader()
+        Assert.True(oRd.Read())
+        Dim s As String = oRd.GetValue(0).ToString() & "/" & oRd.GetValue(1).ToString() & "/" & oRd.GetValue(2).ToString()
+        oRd.Close()
+        Assert.Equal(GiYear & "/" & GiMon & "/" & GiDay, s)
+    End Sub
+
     <Fact>
     Public Sub J24_PurchaseDailyFiguresMonthlyAndPrint()
         Seed()

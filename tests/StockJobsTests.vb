@@ -150,6 +150,8 @@ Public Class StockJobsTests
         Assert.Equal("본창고", d.ChtBnkNameTxt.Text)
         Assert.Equal("40.00", d.ChtTotGum1Lbl.Text)
         Assert.Equal("42.00", Grid(d)(0)(Grid(d).Table.Columns.IndexOf("현재수량")))
+        Query(d, #4/1/2024#, #4/30/2024#)         ' no movement in April: March's totals are not kept
+        Assert.Equal({"0.00", "", ""}, {d.ChtTotGum1Lbl.Text, d.ChtTotGum2Lbl.Text, d.ChtTotGum6Lbl.Text})
     End Sub
 
     <Fact>
