@@ -5,7 +5,7 @@ Imports System.Data.SqlServerCe
 
 ''' <summary>
 ''' 사용자별 화면 설정(WelderixEnvironment). EnvID holds GsStringEncoding(GsLow(ID)), as the settings
-''' receive (PdaRecvFrm.5.vb) stores it, and EnvID2 the plain ID.
+''' receive (PdaRecvFrm.MenuRightsSettings.vb) stores it, and EnvID2 the plain ID.
 ''' </summary>
 Module basEnvironment
 

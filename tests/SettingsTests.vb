@@ -15,7 +15,7 @@ Public Class SettingsTests
         basCommon.GAdoCon.ConnectionString = sCon & "; Password ="
         basCommon.GAdoCon.Open()
         basCommon.GAdoCmd.Connection = basCommon.GAdoCon
-        ' Test setup: the tables the settings receive (PdaRecvFrm.5/.7) fills.
+        ' Test setup: the tables the settings receive (PdaRecvFrm.MenuRightsSettings.vb, PdaRecvFrm.GoodsGradesBarcodes.vb) fills.
         For Each sSql As String In {
             "Create Table WelderixEnvironment (EnvID nvarchar(100), EnvID2 nvarchar(50), EnvKey nvarchar(50), EnvInt bigint, EnvChar nvarchar(100))",
             "Create Table WelderixRegistry (RegKey nvarchar(50), RegInt bigint, RegChar nvarchar(100), RegText nvarchar(255))",

@@ -1,6 +1,6 @@
 -- Office SQL Server tables for the stand-in (OfficeServer.vb), loaded into a new database file.
 -- The columns are those the program reads (자료 수신, PdaRecvFrm*.vb) and writes (자료 전송, PdaSendFrm.vb;
--- 상품 수량 입력's 메인 전송, GdsAmntFrm.5.vb); text is what it reads with GetString, numbers what it reads
+-- 상품 수량 입력's 메인 전송, GdsAmntFrm.SendToOffice.vb); text is what it reads with GetString, numbers what it reads
 -- with GetValue. Keys follow the receive's Order By. Only the plain table names (WelderixMultiTable 0).
 Create Table ComCode (
   ComNo numeric(18,0), ComName nvarchar(100), ComPsn nvarchar(100), ComSaupNo nvarchar(100),
