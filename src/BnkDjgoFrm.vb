@@ -691,15 +691,15 @@ Public Class BnkDjgoFrm
         DataGrid1.Visible = False
 
         Dim gridsource As System.Windows.Forms.BindingSource
-        Dim gridapdapter As SqlCeDataAdapter
+        Dim gridadapter As SqlCeDataAdapter
         Dim griddtb As DataTable
-        gridapdapter = New SqlCeDataAdapter(stSeltSQL, GAdoCon)
+        gridadapter = New SqlCeDataAdapter(stSeltSQL, GAdoCon)
         ' The table name must equal tsHeader.MappingName in ftInitColsRtn, or the column widths
         ' and headers are not applied.
         griddtb = New DataTable("WelderixDataTable")
         gridsource = New BindingSource
         Try
-            gridapdapter.Fill(griddtb)
+            gridadapter.Fill(griddtb)
             gridsource.DataSource = griddtb
             DataGrid1.DataSource = gridsource
             foMaxRow = gridsource.Count
@@ -710,8 +710,8 @@ Public Class BnkDjgoFrm
             foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
         Finally
-            If gridapdapter.SelectCommand IsNot Nothing Then gridapdapter.SelectCommand.Dispose()
-            gridapdapter.Dispose()
+            If gridadapter.SelectCommand IsNot Nothing Then gridadapter.SelectCommand.Dispose()
+            gridadapter.Dispose()
         End Try
 
         foMaxCol = 26
