@@ -717,7 +717,7 @@ Public Class CarClstFrm
         ' query fails or returns nothing.
         DataGrid1.Visible = False
         MdSqlAdapter = New SqlCeDataAdapter(sSqlWhere, GAdoCon)
-        ' The table name must stay equal to DGTS.MappingName in ftInitColsRtn, or the grid ignores
+        ' The table name must stay equal to oTableStyle.MappingName in ftInitColsRtn, or the grid ignores
         ' the custom column styles.
         MdDataTable = New DataTable("WelderixDataTable")
         MdDataView = New BindingSource
@@ -809,33 +809,33 @@ Public Class CarClstFrm
 
         Dim i As Integer
 
-        Dim DGTS As New DataGridTableStyle
-        DGTS.MappingName = "WelderixDataTable"
+        Dim oTableStyle As New DataGridTableStyle
+        oTableStyle.MappingName = "WelderixDataTable"
         sCol = "연도[30], 월[20], 일[20], 구분[30], 전표[40], 담당자[], 거래처[], 창고[], 담당[30], T[30], 상태[30], 기타[] "
         iInx = GiGetTxtData(sCol, ",")
-        DGTS.GridColumnStyles.Clear()
+        oTableStyle.GridColumnStyles.Clear()
 
-        Dim TSDTB As DataGridTextBoxColumn
+        Dim oColStyle As DataGridTextBoxColumn
         For i = 1 To foMaxCol
-            TSDTB = New DataGridTextBoxColumn()
+            oColStyle = New DataGridTextBoxColumn()
             sTit = GsLeft(GsString(i), InStr(GsString(i), "[") - 1)
             iLen = GiStrToInteger3(Mid(GsString(i), InStr(GsString(i), "[") + 1))
             If iLen = 0 Then
                 iLen = 50
             End If
-            TSDTB.MappingName = sTit
-            TSDTB.HeaderText = sTit
-            TSDTB.Width = iLen
-            TSDTB.NullText = ""
+            oColStyle.MappingName = sTit
+            oColStyle.HeaderText = sTit
+            oColStyle.Width = iLen
+            oColStyle.NullText = ""
             If iSel = 0 Then
-                TSDTB.Width = 30
+                oColStyle.Width = 30
             End If
-            DGTS.GridColumnStyles.Add(TSDTB)
+            oTableStyle.GridColumnStyles.Add(oColStyle)
         Next i
 
         DataGrid1.TableStyles.Clear()
         ' Append the new DataGridTableStyle to the GridSetup
-        DataGrid1.TableStyles.Add(DGTS)
+        DataGrid1.TableStyles.Add(oTableStyle)
         DataGrid1.Focus()
     End Sub
 

@@ -870,7 +870,7 @@ End If
         sSelt = sSelt & " Order By 연도, 월, 일, 구분, 전표 "
 
         DataGrid1.Visible = False
-		' The table name must match Gtsm.MappingName in ftInitColsRtn, or the column styles are
+		' The table name must match oTableStyle.MappingName in ftInitColsRtn, or the column styles are
 		' not applied.
 		SqlCon = New SqlServerCe.SqlCeDataAdapter(sSelt, GAdoCon)
 		GmcDataTable = New DataTable("WelderixDataTable")
@@ -1049,36 +1049,36 @@ End If
     Private Sub ftInitColsRtn(ByVal iSel As Integer)
         Dim sMsg As String, sTitle As String
         Dim iGets As Integer, iTitleWidth As Integer
-        Dim Gtsm As New DataGridTableStyle
+        Dim oTableStyle As New DataGridTableStyle
         ' Each entry is Name[width]. The name must equal the query alias, and entries are read 1
         ' to foMaxCol in order.
         sTitle = "연도[30], 월[20], 일[20], 구분[30], 전표[40], 매출금액[70], 할인[], 수금금액[70], 외상매출[70], 현재잔액[70], 매출자[], 창고[], 차액[70], 교환[70], 반품[70], 과세매출[70], 공급가[70], 세액[70], 면세매출[70], 영세매출[70], 실제매입[70], 예상이익[70], 매익율i[], 이익율i[], 실제매출[70], 매출이익[70], 매익율o[], 이익율o[], T[30], 기타[] "
 
-		Gtsm.MappingName = "WelderixDataTable"
+		oTableStyle.MappingName = "WelderixDataTable"
         iGets = GiGetTxtData(sTitle, ",")      '-- 헤드가공하기				
 
-        Gtsm.GridColumnStyles.Clear()
+        oTableStyle.GridColumnStyles.Clear()
         Dim i As Integer
-        Dim Gts As DataGridTextBoxColumn
+        Dim oColStyle As DataGridTextBoxColumn
         For i = 1 To foMaxCol
-            Gts = New DataGridTextBoxColumn
+            oColStyle = New DataGridTextBoxColumn
 			sMsg = GsLeft(GsString(i), InStr(GsString(i), "[", vbBinaryCompare) - 1)
 			iTitleWidth = GiStrToInteger3(Mid(GsString(i), InStr(GsString(i), "[", vbBinaryCompare) + 1))
             ' A width that reads as 0 falls back to 50.
             If iTitleWidth = 0 Then
                 iTitleWidth = 50
             End If
-            Gts.MappingName = sMsg
-            Gts.HeaderText = sMsg
-            Gts.Width = iTitleWidth
-            Gts.NullText = ""
+            oColStyle.MappingName = sMsg
+            oColStyle.HeaderText = sMsg
+            oColStyle.Width = iTitleWidth
+            oColStyle.NullText = ""
             If iSel = 0 Then
-                Gts.Width = 30
+                oColStyle.Width = 30
             End If
-            Gtsm.GridColumnStyles.Add(Gts)
+            oTableStyle.GridColumnStyles.Add(oColStyle)
         Next
         DataGrid1.TableStyles.Clear()
-        DataGrid1.TableStyles.Add(Gtsm)
+        DataGrid1.TableStyles.Add(oTableStyle)
         DataGrid1.Focus()
 
     End Sub

@@ -519,89 +519,89 @@ Public Class PsnHelpFrm
     ''' </summary>
     Private Sub ftInitColsRtn(ByVal iSel As Integer)
 
-        Dim GdbV2 As DataGridTableStyle, GdbC2 As DataGridTextBoxColumn
+        Dim oTableStyle As DataGridTableStyle, oColStyle As DataGridTextBoxColumn
         Dim oCol As Integer
 
-        GdbV2 = New DataGridTableStyle()
-        GdbV2.MappingName = "WelderixDataTable"
+        oTableStyle = New DataGridTableStyle()
+        oTableStyle.MappingName = "WelderixDataTable"
 
-        GdbV2.GridColumnStyles.Clear()
+        oTableStyle.GridColumnStyles.Clear()
 
         For oCol = 1 To foMaxCol
-            GdbC2 = New DataGridTextBoxColumn
+            oColStyle = New DataGridTextBoxColumn
 
             If oCol = 1 Then
-                GdbC2.MappingName = "번호"
-                GdbC2.HeaderText = "번호"
-                GdbC2.Width = 40
-                GdbC2.NullText = ""
+                oColStyle.MappingName = "번호"
+                oColStyle.HeaderText = "번호"
+                oColStyle.Width = 40
+                oColStyle.NullText = ""
             End If
 
             If oCol = 2 Then
-                GdbC2.MappingName = "사원명"
-                GdbC2.HeaderText = "사원명"
-                GdbC2.Width = 60
-                GdbC2.NullText = ""
+                oColStyle.MappingName = "사원명"
+                oColStyle.HeaderText = "사원명"
+                oColStyle.Width = 60
+                oColStyle.NullText = ""
             End If
 
             If oCol = 3 Then
-                GdbC2.MappingName = "차량번호"
-                GdbC2.HeaderText = "차량번호"
-                GdbC2.Width = 50
-                GdbC2.NullText = ""
+                oColStyle.MappingName = "차량번호"
+                oColStyle.HeaderText = "차량번호"
+                oColStyle.Width = 50
+                oColStyle.NullText = ""
             End If
 
             If oCol = 4 Then
-                GdbC2.MappingName = "전화번호1"
-                GdbC2.HeaderText = "전화번호1"
-                GdbC2.Width = 50
-                GdbC2.NullText = ""
+                oColStyle.MappingName = "전화번호1"
+                oColStyle.HeaderText = "전화번호1"
+                oColStyle.Width = 50
+                oColStyle.NullText = ""
             End If
 
             If oCol = 5 Then
-                GdbC2.MappingName = "전화번호2"
-                GdbC2.HeaderText = "전화번호2"
-                GdbC2.Width = 50
-                GdbC2.NullText = ""
+                oColStyle.MappingName = "전화번호2"
+                oColStyle.HeaderText = "전화번호2"
+                oColStyle.Width = 50
+                oColStyle.NullText = ""
             End If
 
             If oCol = 6 Then
-                GdbC2.MappingName = "핸드폰"
-                GdbC2.HeaderText = "핸드폰"
-                GdbC2.Width = 50
-                GdbC2.NullText = ""
+                oColStyle.MappingName = "핸드폰"
+                oColStyle.HeaderText = "핸드폰"
+                oColStyle.Width = 50
+                oColStyle.NullText = ""
             End If
 
             If oCol = 7 Then
-                GdbC2.MappingName = "상차"
-                GdbC2.HeaderText = "상차"
-                GdbC2.Width = 50
-                GdbC2.NullText = ""
+                oColStyle.MappingName = "상차"
+                oColStyle.HeaderText = "상차"
+                oColStyle.Width = 50
+                oColStyle.NullText = ""
             End If
 
             If oCol = 8 Then
-                GdbC2.MappingName = "상태"
-                GdbC2.HeaderText = "상태"
-                GdbC2.Width = 30
-                GdbC2.NullText = ""
+                oColStyle.MappingName = "상태"
+                oColStyle.HeaderText = "상태"
+                oColStyle.Width = 30
+                oColStyle.NullText = ""
             End If
 
             If oCol = 9 Then
-                GdbC2.MappingName = "기타"
-                GdbC2.HeaderText = "기타"
-                GdbC2.Width = 50
-                GdbC2.NullText = ""
+                oColStyle.MappingName = "기타"
+                oColStyle.HeaderText = "기타"
+                oColStyle.Width = 50
+                oColStyle.NullText = ""
             End If
 
             If iSel = 0 Then
-                GdbC2.Width = 30
+                oColStyle.Width = 30
             End If
 
-            GdbV2.GridColumnStyles.Add(GdbC2)
+            oTableStyle.GridColumnStyles.Add(oColStyle)
         Next oCol
 
         Me.DataGrid1.TableStyles.Clear()
-        Me.DataGrid1.TableStyles.Add(GdbV2)
+        Me.DataGrid1.TableStyles.Add(oTableStyle)
 
         Me.DataGrid1.Focus()
 
