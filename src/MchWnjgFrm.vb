@@ -758,7 +758,7 @@ End If
     ''' </summary>
     Private Sub ftDisplayTrsCode()
         Dim sStartDate As String, sEndDate As String, sSelt As String
-        Dim SqlCon As SqlServerCe.SqlCeDataAdapter
+        Dim oDataAdapter As SqlServerCe.SqlCeDataAdapter
         Dim GmcDataTable As DataTable
         Dim GbsGrid As BindingSource
 
@@ -872,11 +872,11 @@ End If
         DataGrid1.Visible = False
 		' The table name must match oTableStyle.MappingName in ftInitColsRtn, or the column styles are
 		' not applied.
-		SqlCon = New SqlServerCe.SqlCeDataAdapter(sSelt, GAdoCon)
+		oDataAdapter = New SqlServerCe.SqlCeDataAdapter(sSelt, GAdoCon)
 		GmcDataTable = New DataTable("WelderixDataTable")
 		GbsGrid = New BindingSource
 		Try
-			SqlCon.Fill(GmcDataTable)
+			oDataAdapter.Fill(GmcDataTable)
 			GbsGrid.DataSource = GmcDataTable
 			DataGrid1.DataSource = GbsGrid
 			foMaxRow = GbsGrid.Count
@@ -886,8 +886,8 @@ End If
 			foMaxRow = 0
             MsgBox("[" & GsCstr(Err.Number, 0) & "] " & Err.Description)
 		Finally
-			SqlCon.SelectCommand.Dispose()
-			SqlCon.Dispose()
+			oDataAdapter.SelectCommand.Dispose()
+			oDataAdapter.Dispose()
 		End Try
 
 		' This must equal the number of query columns and title entries.
