@@ -273,7 +273,7 @@ LblExit:
         GAdoCmd.Parameters.Add(New SqlCeParameter("@GdsKey2", fcMcgGdsKey))
         Dim MyRd As SqlCeDataReader = GAdoCmd.ExecuteReader
         Dim DBdate As String
-        Dim cBuga, cSu As Decimal
+        Dim cDanga, cSu As Decimal
         Dim DbCount As Long = 0
         ChtTpsDate1Lbl.Text = "" : ChtTpsSu1Cmd.Text = "" : ChtTpsDanga1Cmd.Text = ""
         ChtTpsDate2Lbl.Text = "" : ChtTpsSu2Cmd.Text = "" : ChtTpsDanga2Cmd.Text = ""
@@ -287,26 +287,26 @@ LblExit:
             DBdate = GsRight("0000" & GcGetNullValue(MyRd, "McgYear"), 2) & "." & GsRight("00" & GcGetNullValue(MyRd, "McgMon"), 2) & "." & _
                 GsRight("00" & GcGetNullValue(MyRd, "McgDay"), 2)
             cSu = GcGetNullValue(MyRd, "McgSu")
-            cBuga = GcGetNullValue(MyRd, "McgDanga")
+            cDanga = GcGetNullValue(MyRd, "McgDanga")
             ' The newest sale goes to slot 6 and older ones fill downward, so slot 1 holds the
             ' oldest of the six.
             If DbCount = 1 Then
-                ChtTpsDate6Lbl.Text = DBdate : ChtTpsSu6Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga6Cmd.Text = GsCurToString122int(cBuga, 1)
+                ChtTpsDate6Lbl.Text = DBdate : ChtTpsSu6Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga6Cmd.Text = GsCurToString122int(cDanga, 1)
             End If
             If DbCount = 2 Then
-                ChtTpsDate5Lbl.Text = DBdate : ChtTpsSu5Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga5Cmd.Text = GsCurToString122int(cBuga, 1)
+                ChtTpsDate5Lbl.Text = DBdate : ChtTpsSu5Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga5Cmd.Text = GsCurToString122int(cDanga, 1)
             End If
             If DbCount = 3 Then
-                ChtTpsDate4Lbl.Text = DBdate : ChtTpsSu4Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga4Cmd.Text = GsCurToString122int(cBuga, 1)
+                ChtTpsDate4Lbl.Text = DBdate : ChtTpsSu4Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga4Cmd.Text = GsCurToString122int(cDanga, 1)
             End If
             If DbCount = 4 Then
-                ChtTpsDate3Lbl.Text = DBdate : ChtTpsSu3Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga3Cmd.Text = GsCurToString122int(cBuga, 1)
+                ChtTpsDate3Lbl.Text = DBdate : ChtTpsSu3Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga3Cmd.Text = GsCurToString122int(cDanga, 1)
             End If
             If DbCount = 5 Then
-                ChtTpsDate2Lbl.Text = DBdate : ChtTpsSu2Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga2Cmd.Text = GsCurToString122int(cBuga, 1)
+                ChtTpsDate2Lbl.Text = DBdate : ChtTpsSu2Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga2Cmd.Text = GsCurToString122int(cDanga, 1)
             End If
             If DbCount = 6 Then
-                ChtTpsDate1Lbl.Text = DBdate : ChtTpsSu1Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga1Cmd.Text = GsCurToString122int(cBuga, 1)
+                ChtTpsDate1Lbl.Text = DBdate : ChtTpsSu1Cmd.Text = GsCurToString122int(cSu, 1) : ChtTpsDanga1Cmd.Text = GsCurToString122int(cDanga, 1)
                 ' At most six rows are shown; reading stops after the sixth.
                 Exit Do
             End If
