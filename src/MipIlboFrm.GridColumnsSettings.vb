@@ -49,9 +49,9 @@ Partial Public Class MipIlboFrm
             Dim scVat5 As String
             Dim scSupply5 As String
             Dim scPrice5 As String
-            Dim scComET As String
+            Dim scNtx As String
 
-            Dim scEncoding As String
+            Dim scZtax As String
             Dim scGeneral As String
             Dim scidetrg As String
             Dim scIpgoptrg As String
@@ -112,11 +112,11 @@ Partial Public Class MipIlboFrm
             scPrice5 = Trim$(DataGrid1.Item(siRow, 17).ToString) '세액 
             DataGrid1.Item(siRow, 17) = GsCurToString140(Val(scPrice5), 0) '세액 
 
-            scComET = Trim$(DataGrid1.Item(siRow, 18).ToString) '면세매입 
-            DataGrid1.Item(siRow, 18) = GsCurToString140(Val(scComET), 0) '면세매입 
+            scNtx = Trim$(DataGrid1.Item(siRow, 18).ToString) '면세매입 
+            DataGrid1.Item(siRow, 18) = GsCurToString140(Val(scNtx), 0) '면세매입 
 
-            scEncoding = Trim$(DataGrid1.Item(siRow, 19).ToString) '영세매입 
-            DataGrid1.Item(siRow, 19) = GsCurToString140(Val(scEncoding), 0) '영세매입 
+            scZtax = Trim$(DataGrid1.Item(siRow, 19).ToString) '영세매입 
+            DataGrid1.Item(siRow, 19) = GsCurToString140(Val(scZtax), 0) '영세매입 
 
             scGeneral = Trim$(DataGrid1.Item(siRow, 20).ToString) '매입금액p 
             DataGrid1.Item(siRow, 20) = GsCurToString140(Val(scGeneral), 0) '매입금액p 
