@@ -636,32 +636,32 @@ Public Class MipMijiFrm
     Private Sub ftDisplayNotDisp()
 
         '① 변수정의
-        Dim sTcode, sTmark, sTn, sTpsn, sPy1, sIp1, sMc1, sBp1, sPs1 As String
-        Dim sGm1, sBn1, sBr1, sZt1, sCi1, sIk1, sCy1, sVm1, sCy2, sVm2 As String
-        Dim sYs1, sWr1, sWr2, sSm1, sSi1, sPr1, sPr2, sEu1, sEu2 As String
+        Dim sTcode, sTmark, sTn, sTpsn, sPy1, sIp1, sDc1, sJikup1, sOesang1 As String
+        Dim sNowJan1, sDamdang1, sGyohwan1, sBanpum1, sTaxMeip1, sGum1, sBuga1, sNtx1, sZtax1, sMeip1 As String
+        Dim sYs1, sWr1, sWr2, sSm1, sSi1, sPr1, sPr2, sStatus1, sEtc1 As String
         Dim lRow, lSrow As Long
-        Dim dPy1, dIp1, dMc1, dBp1, dPs1 As Decimal
-        Dim dGm1, dBr1, dZt1, dCi1, dIk1, dCy1, dVm1, dCy2, dVm2 As Decimal
-        Dim dYi1, dYs1, dEu1 As Decimal
+        Dim dPy1, dIp1, dDc1, dJikup1, dOesang1 As Decimal
+        Dim dNowJan1, dGyohwan1, dBanpum1, dTaxMeip1, dGum1, dBuga1, dNtx1, dZtax1, dMeip1 As Decimal
+        Dim dYi1, dSm1, dSi1 As Decimal
 
         '② 토탈변수 설정
         dPy1 = 0
         dIp1 = 0
-        dMc1 = 0
-        dBp1 = 0
-        dPs1 = 0
-        dGm1 = 0
-        dBr1 = 0
-        dZt1 = 0
-        dCi1 = 0
-        dIk1 = 0
-        dCy1 = 0
-        dVm1 = 0
-        dCy2 = 0
-        dVm2 = 0
+        dDc1 = 0
+        dJikup1 = 0
+        dOesang1 = 0
+        dNowJan1 = 0
+        dGyohwan1 = 0
+        dBanpum1 = 0
+        dTaxMeip1 = 0
+        dGum1 = 0
+        dBuga1 = 0
+        dNtx1 = 0
+        dZtax1 = 0
+        dMeip1 = 0
         dYi1 = 0
-        dYs1 = 0
-        dEu1 = 0
+        dSm1 = 0
+        dSi1 = 0
 
         ChtTotTitle1Lbl.Text = "이전잔액"
         ChtTotTitle2Lbl.Text = "매입금액"
@@ -700,36 +700,36 @@ Public Class MipMijiFrm
             DataGrid1.Item(lRow, 4) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 4).ToString())), 0)
             sIp1 = Trim(DataGrid1.Item(lRow, 5).ToString()) '매입금액
             DataGrid1.Item(lRow, 5) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 5).ToString())), 0)
-            sMc1 = Trim(DataGrid1.Item(lRow, 6).ToString()) '할인
+            sDc1 = Trim(DataGrid1.Item(lRow, 6).ToString()) '할인
             DataGrid1.Item(lRow, 6) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 6).ToString())), 0)
-            sBp1 = Trim(DataGrid1.Item(lRow, 7).ToString()) '지급금액
+            sJikup1 = Trim(DataGrid1.Item(lRow, 7).ToString()) '지급금액
             DataGrid1.Item(lRow, 7) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 7).ToString())), 0)
-            sPs1 = Trim(DataGrid1.Item(lRow, 8).ToString()) '외상매입금액
+            sOesang1 = Trim(DataGrid1.Item(lRow, 8).ToString()) '외상매입금액
             DataGrid1.Item(lRow, 8) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 8).ToString())), 0)
-            sGm1 = Trim(DataGrid1.Item(lRow, 9).ToString()) '현재잔액
+            sNowJan1 = Trim(DataGrid1.Item(lRow, 9).ToString()) '현재잔액
             DataGrid1.Item(lRow, 9) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 9).ToString())), 0)
-            sBn1 = Trim(DataGrid1.Item(lRow, 10).ToString()) '담당
-            sBr1 = Trim(DataGrid1.Item(lRow, 11).ToString()) '교환
+            sDamdang1 = Trim(DataGrid1.Item(lRow, 10).ToString()) '담당
+            sGyohwan1 = Trim(DataGrid1.Item(lRow, 11).ToString()) '교환
             DataGrid1.Item(lRow, 11) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 11).ToString())), 0)
-            sZt1 = Trim(DataGrid1.Item(lRow, 12).ToString()) '반품
+            sBanpum1 = Trim(DataGrid1.Item(lRow, 12).ToString()) '반품
             DataGrid1.Item(lRow, 12) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 12).ToString())), 0)
-            sCi1 = Trim(DataGrid1.Item(lRow, 13).ToString()) '과세매입금액
-            sIk1 = Trim(DataGrid1.Item(lRow, 14).ToString()) '공급가
+            sTaxMeip1 = Trim(DataGrid1.Item(lRow, 13).ToString()) '과세매입금액
+            sGum1 = Trim(DataGrid1.Item(lRow, 14).ToString()) '공급가
             DataGrid1.Item(lRow, 14) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 14).ToString())), 0)
-            sCy1 = Trim(DataGrid1.Item(lRow, 15).ToString()) '세액
+            sBuga1 = Trim(DataGrid1.Item(lRow, 15).ToString()) '세액
             DataGrid1.Item(lRow, 15) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 15).ToString())), 0)
-            sVm1 = Trim(DataGrid1.Item(lRow, 16).ToString()) '면세매입금액
+            sNtx1 = Trim(DataGrid1.Item(lRow, 16).ToString()) '면세매입금액
             DataGrid1.Item(lRow, 16) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 16).ToString())), 0)
-            sCy2 = Trim(DataGrid1.Item(lRow, 17).ToString()) '영세매입금액
+            sZtax1 = Trim(DataGrid1.Item(lRow, 17).ToString()) '영세매입금액
             DataGrid1.Item(lRow, 17) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 17).ToString())), 0)
-            sVm2 = Trim(DataGrid1.Item(lRow, 18).ToString()) '실제매입
+            sMeip1 = Trim(DataGrid1.Item(lRow, 18).ToString()) '실제매입
             DataGrid1.Item(lRow, 18) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 18).ToString())), 0)
             sYs1 = Trim(DataGrid1.Item(lRow, 19).ToString()) '예상이익금액
             DataGrid1.Item(lRow, 19) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 19).ToString())), 0)
             sWr1 = Trim(DataGrid1.Item(lRow, 20).ToString()) '매입율(%)
-            DataGrid1.Item(lRow, 20) = GsCurToString122(CDec(GcWiik1(Val(sYs1), Val(sVm2))), 0)
+            DataGrid1.Item(lRow, 20) = GsCurToString122(CDec(GcWiik1(Val(sYs1), Val(sMeip1))), 0)
             sWr2 = Trim(DataGrid1.Item(lRow, 21).ToString()) '이익율(%)
-            DataGrid1.Item(lRow, 21) = GsCurToString122(CDec(GcWiik2(Val(sYs1), Val(sVm2))), 0)
+            DataGrid1.Item(lRow, 21) = GsCurToString122(CDec(GcWiik2(Val(sYs1), Val(sMeip1))), 0)
             sSm1 = Trim(DataGrid1.Item(lRow, 22).ToString()) '실제매출
             DataGrid1.Item(lRow, 22) = GsCurToString140(CDec(Val(DataGrid1.Item(lRow, 22).ToString())), 0)
             sSi1 = Trim(DataGrid1.Item(lRow, 23).ToString()) '매출이익금액
@@ -738,36 +738,36 @@ Public Class MipMijiFrm
             DataGrid1.Item(lRow, 24) = GsCurToString122(GcPiik1(Val(sSi1), Val(sSm1)), 0)
             sPr2 = Trim(DataGrid1.Item(lRow, 25).ToString()) '매출이익율2(%)
             DataGrid1.Item(lRow, 25) = GsCurToString122(GcPiik2(Val(sSi1), Val(sSm1)), 0)
-            sEu1 = Trim(DataGrid1.Item(lRow, 26).ToString())
-            sEu2 = Trim(DataGrid1.Item(lRow, 27).ToString())
+            sStatus1 = Trim(DataGrid1.Item(lRow, 26).ToString())
+            sEtc1 = Trim(DataGrid1.Item(lRow, 27).ToString())
 
             ' 과세매입 is not summed by the query. It is rebuilt here as 공급가 plus 세액 from the raw
             ' strings, so 10000 and 1000 give 11000.
-            DataGrid1.Item(lRow, 13) = GsCurToString140(CDec(Val(sIk1) + Val(sCy1)), 0)  '과세매입
+            DataGrid1.Item(lRow, 13) = GsCurToString140(CDec(Val(sGum1) + Val(sBuga1)), 0)  '과세매입
 
             ' Column 26 is 상태. Any status text (폐업, 중지, 보류) prefixes the supplier name with 'X'.
-            If sEu1 <> "" Then
+            If sStatus1 <> "" Then
                 DataGrid1.Item(lRow, 2) = "'X'" & Trim(DataGrid1.Item(lRow, 2).ToString())
             End If
 
             '토탈값
             dPy1 = dPy1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 4).ToString()))
             dIp1 = dIp1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 5).ToString()))
-            dMc1 = dMc1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 6).ToString()))
-            dBp1 = dBp1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 7).ToString()))
-            dPs1 = dPs1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 8).ToString()))
-            dGm1 = dGm1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 9).ToString()))
-            dBr1 = dBr1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 11).ToString()))
-            dZt1 = dZt1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 12).ToString()))
-            dCi1 = dCi1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 13).ToString()))
-            dIk1 = dIk1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 14).ToString()))
-            dCy1 = dCy1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 15).ToString()))
-            dVm1 = dVm1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 16).ToString()))
-            dCy2 = dCy2 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 17).ToString()))
-            dVm2 = dVm2 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 18).ToString()))
+            dDc1 = dDc1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 6).ToString()))
+            dJikup1 = dJikup1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 7).ToString()))
+            dOesang1 = dOesang1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 8).ToString()))
+            dNowJan1 = dNowJan1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 9).ToString()))
+            dGyohwan1 = dGyohwan1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 11).ToString()))
+            dBanpum1 = dBanpum1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 12).ToString()))
+            dTaxMeip1 = dTaxMeip1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 13).ToString()))
+            dGum1 = dGum1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 14).ToString()))
+            dBuga1 = dBuga1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 15).ToString()))
+            dNtx1 = dNtx1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 16).ToString()))
+            dZtax1 = dZtax1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 17).ToString()))
+            dMeip1 = dMeip1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 18).ToString()))
             dYi1 = dYi1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 19).ToString()))
-            dYs1 = dYs1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 22).ToString()))
-            dEu1 = dEu1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 23).ToString()))
+            dSm1 = dSm1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 22).ToString()))
+            dSi1 = dSi1 + GcStrToCurrency(Trim(DataGrid1.Item(lRow, 23).ToString()))
 
         Next
 
@@ -776,35 +776,35 @@ Public Class MipMijiFrm
         DataGrid1.Item(lRow, 2) = "*[합  계]*"
         DataGrid1.Item(lRow, 4) = GsCurToString140(dPy1, 0)
         DataGrid1.Item(lRow, 5) = GsCurToString140(dIp1, 0)
-        DataGrid1.Item(lRow, 6) = GsCurToString140(dMc1, 0)
-        DataGrid1.Item(lRow, 7) = GsCurToString140(dBp1, 0)
-        DataGrid1.Item(lRow, 8) = GsCurToString140(dPs1, 0)
-        DataGrid1.Item(lRow, 9) = GsCurToString140(dGm1, 0)
-        DataGrid1.Item(lRow, 11) = GsCurToString140(dBr1, 0)
-        DataGrid1.Item(lRow, 12) = GsCurToString140(dZt1, 0)
-        DataGrid1.Item(lRow, 13) = GsCurToString140(dCi1, 0)
-        DataGrid1.Item(lRow, 14) = GsCurToString140(dIk1, 0)
-        DataGrid1.Item(lRow, 15) = GsCurToString140(dCy1, 0)
-        DataGrid1.Item(lRow, 16) = GsCurToString140(dVm1, 0)
-        DataGrid1.Item(lRow, 17) = GsCurToString140(dCy2, 0)
-        DataGrid1.Item(lRow, 18) = GsCurToString140(dVm2, 0)
+        DataGrid1.Item(lRow, 6) = GsCurToString140(dDc1, 0)
+        DataGrid1.Item(lRow, 7) = GsCurToString140(dJikup1, 0)
+        DataGrid1.Item(lRow, 8) = GsCurToString140(dOesang1, 0)
+        DataGrid1.Item(lRow, 9) = GsCurToString140(dNowJan1, 0)
+        DataGrid1.Item(lRow, 11) = GsCurToString140(dGyohwan1, 0)
+        DataGrid1.Item(lRow, 12) = GsCurToString140(dBanpum1, 0)
+        DataGrid1.Item(lRow, 13) = GsCurToString140(dTaxMeip1, 0)
+        DataGrid1.Item(lRow, 14) = GsCurToString140(dGum1, 0)
+        DataGrid1.Item(lRow, 15) = GsCurToString140(dBuga1, 0)
+        DataGrid1.Item(lRow, 16) = GsCurToString140(dNtx1, 0)
+        DataGrid1.Item(lRow, 17) = GsCurToString140(dZtax1, 0)
+        DataGrid1.Item(lRow, 18) = GsCurToString140(dMeip1, 0)
         DataGrid1.Item(lRow, 19) = GsCurToString140(dYi1, 0)
-        DataGrid1.Item(lRow, 22) = GsCurToString140(dYs1, 0)
-        DataGrid1.Item(lRow, 23) = GsCurToString140(dEu1, 0)
+        DataGrid1.Item(lRow, 22) = GsCurToString140(dSm1, 0)
+        DataGrid1.Item(lRow, 23) = GsCurToString140(dSi1, 0)
 
         ' Ratio totals are computed from the summed amounts, not averaged over rows. Columns 20
         ' and 21 get GcWiik1 and GcWiik2, and 24 and 25 get GcPiik1 and GcPiik2.
-        DataGrid1.Item(lRow, 20) = GsCurToString122(CDec(GcWiik1(Val(dYi1), Val(dVm2))), 0)
-        DataGrid1.Item(lRow, 21) = GsCurToString122(CDec(GcWiik2(Val(dYi1), Val(dVm2))), 0)
-        DataGrid1.Item(lRow, 24) = GsCurToString122(GcPiik1(Val(dEu1), Val(dYs1)), 0)
-        DataGrid1.Item(lRow, 25) = GsCurToString122(GcPiik2(Val(dEu1), Val(dYs1)), 0)
+        DataGrid1.Item(lRow, 20) = GsCurToString122(CDec(GcWiik1(Val(dYi1), Val(dMeip1))), 0)
+        DataGrid1.Item(lRow, 21) = GsCurToString122(CDec(GcWiik2(Val(dYi1), Val(dMeip1))), 0)
+        DataGrid1.Item(lRow, 24) = GsCurToString122(GcPiik1(Val(dSi1), Val(dSm1)), 0)
+        DataGrid1.Item(lRow, 25) = GsCurToString122(GcPiik2(Val(dSi1), Val(dSm1)), 0)
 
         ChtTotGum1Lbl.Text = GsCurToString140(dPy1, 0)
         ChtTotGum2Lbl.Text = GsCurToString140(dIp1, 0)
-        ChtTotGum3Lbl.Text = GsCurToString140(dMc1, 0)
-        ChtTotGum4Lbl.Text = GsCurToString140(dBp1, 0)
-        ChtTotGum5Lbl.Text = GsCurToString140(dPs1, 0)
-        ChtTotGum6Lbl.Text = GsCurToString140(dGm1, 0)
+        ChtTotGum3Lbl.Text = GsCurToString140(dDc1, 0)
+        ChtTotGum4Lbl.Text = GsCurToString140(dJikup1, 0)
+        ChtTotGum5Lbl.Text = GsCurToString140(dOesang1, 0)
+        ChtTotGum6Lbl.Text = GsCurToString140(dNowJan1, 0)
 
 
     End Sub
