@@ -12,8 +12,7 @@ Partial Public Class MipChitFrm
         Dim iNo0 As Integer
         Dim iNo1 As Integer
         Dim iNo2 As Integer
-        Dim cvSk As Decimal
-        Dim cvGs As Decimal
+        Dim cvGdsNo As Decimal
 
         iNo0 = GiStrToInteger3(ChtGdsNo0Txt.Text)   '--2007-11-16 SS-1
         iNo1 = GiStrToInteger3(ChtGdsNo1Txt.Text)   '--2007-11-16 SS-1 => 재고량이 4자리로 변경되면 No2의 길이도 2자리로 변경할 것.
@@ -22,16 +21,16 @@ Partial Public Class MipChitFrm
         ' 0-12-34 is looked up as 1-12-34.
         If iNo0 = 0 And iNo1 <> 0 And iNo2 <> 0 Then iNo0 = 1
 
-        cvGs = Val(GsNos3t(iNo0, iNo1, iNo2, 0))
+        cvGdsNo = Val(GsNos3t(iNo0, iNo1, iNo2, 0))
 
         ' Any zero part means no product: the key becomes 0 and every product field is cleared
         ' below.
         If iNo0 = 0 Or iNo1 = 0 Or iNo2 = 0 Then
             fcMcgGdsKey = 0
         Else
-            fcMcgGdsKey = GcGSnoToGSkey(cvGs)
+            fcMcgGdsKey = GcGSnoToGSkey(cvGdsNo)
         End If
-        fcGcdNo = cvGs
+        fcGcdNo = cvGdsNo
 
         If fcMcgGdsKey = 0 Then
             fsGcdName = "" '상품명 클리어.
