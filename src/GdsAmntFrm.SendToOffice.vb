@@ -86,23 +86,23 @@ Partial Public Class GdsAmntFrm
         ChtSendMsgLbl.Text = "~ 데이타기록중 ~"
         GtDoEvents()
 
-        Dim looplnj As Long
-        For looplnj = 1 To fiLastRow
+        Dim lRow As Long
+        For lRow = 1 To fiLastRow
             foHanNo = foHanNo + 1
             ' Clearing each row keeps values from the previous row out of the insert. Columns the
             ' grid does not fill, such as HscBarcdchk and the prices, go in as "" or 0.
             ftClearHanVar()
 
-            ' Grid rows are zero-based, hence looplnj - 1. Columns 1 to 8 are read, and column 0
+            ' Grid rows are zero-based, hence lRow - 1. Columns 1 to 8 are read, and column 0
             ' is not.
-            fsHanBarcode = Trim(DataGrid1.Item(looplnj - 1, 1).ToString)             '바코드
-            fcHanSu = GcStrToCurrency(Trim(DataGrid1.Item(looplnj - 1, 2).ToString)) '수량
-            fsHanGdsName = Trim(DataGrid1.Item(looplnj - 1, 3).ToString)             '상품명
-            fsHanGdsKyg = Trim(DataGrid1.Item(looplnj - 1, 4).ToString)              '규격
-            foHanBoxsu = GcStrToCurrency(Trim(DataGrid1.Item(looplnj - 1, 5).ToString)) '입수
-            foHanBox = GcStrToCurrency(Trim(DataGrid1.Item(looplnj - 1, 6).ToString)) '박스
-            foHanEa = GcStrToCurrency(Trim(DataGrid1.Item(looplnj - 1, 7).ToString)) '낱개
-            fcHanGdsNo = GcStrToCurrency(Trim(DataGrid1.Item(looplnj - 1, 8).ToString))  '상품번호
+            fsHanBarcode = Trim(DataGrid1.Item(lRow - 1, 1).ToString)             '바코드
+            fcHanSu = GcStrToCurrency(Trim(DataGrid1.Item(lRow - 1, 2).ToString)) '수량
+            fsHanGdsName = Trim(DataGrid1.Item(lRow - 1, 3).ToString)             '상품명
+            fsHanGdsKyg = Trim(DataGrid1.Item(lRow - 1, 4).ToString)              '규격
+            foHanBoxsu = GcStrToCurrency(Trim(DataGrid1.Item(lRow - 1, 5).ToString)) '입수
+            foHanBox = GcStrToCurrency(Trim(DataGrid1.Item(lRow - 1, 6).ToString)) '박스
+            foHanEa = GcStrToCurrency(Trim(DataGrid1.Item(lRow - 1, 7).ToString)) '낱개
+            fcHanGdsNo = GcStrToCurrency(Trim(DataGrid1.Item(lRow - 1, 8).ToString))  '상품번호
             ' The goods key is derived from the goods number, not read from the grid.
             fcHanGdsKey = GcGSnoToGSkey(fcHanGdsNo)
 
@@ -125,7 +125,7 @@ Partial Public Class GdsAmntFrm
             SAdoCmd.Parameters.Add(New SqlParameter("@HscGdsKyg", fsHanGdsKyg))
             MiRecCnt = SAdoCmd.ExecuteNonQuery()
             SAdoCmd.Parameters.Clear()
-        Next looplnj
+        Next lRow
 
         ChtSendMsgLbl.Text = "~ 데이타기록완료 ~"
         GtDoEvents()

@@ -572,12 +572,12 @@ Public Class GdsSeltFrm
     ''' leaving a stale name.
     ''' </summary>
     Private Sub ftDisplayTrsName()
-        Dim HKey As Decimal
+        Dim lcTrsKey As Decimal
         Dim lcValue As Decimal
         lcValue = GoStrToInteger6(SetMipNoTxt.Text)                             ' Trs No
-        HKey = basDbFunction.GcTSnoToTSkey(lcValue)                          ' Trs Key
+        lcTrsKey = basDbFunction.GcTSnoToTSkey(lcValue)                          ' Trs Key
         ' Key 0 means no match, and that includes an empty box.
-        If HKey <> 0 Then
+        If lcTrsKey <> 0 Then
             SetMipNoTxt.Text = GsCstr(lcValue, 1)                               ' No Format
             ' GsCdeName is read straight after the lookup; keep the two calls together.
             SetMipNameTxt.Text = basDbFunction.GsCdeName                        ' Name
