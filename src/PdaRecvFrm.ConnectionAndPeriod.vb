@@ -113,13 +113,13 @@ Partial Public Class PdaRecvFrm
         Do While sAdoDr.Read
             AdoCount += 1
 
-            Dim ld As Integer = sAdoDr.GetOrdinal("ComName")
+            Dim iOrd As Integer = sAdoDr.GetOrdinal("ComName")
             Dim colNull As Boolean
 
-            colNull = sAdoDr.IsDBNull(ld)
+            colNull = sAdoDr.IsDBNull(iOrd)
 
             If colNull.ToString = "False" Then
-                ComNameLbl.Text = Trim(sAdoDr.GetString(ld))
+                ComNameLbl.Text = Trim(sAdoDr.GetString(iOrd))
             Else
                 ComNameLbl.Text = ""
             End If
@@ -138,13 +138,13 @@ Partial Public Class PdaRecvFrm
         Do While sAdoDr.Read
             AdoCount += 1
 
-            Dim ld As Integer = sAdoDr.GetOrdinal("RegInt")
+            Dim iOrd As Integer = sAdoDr.GetOrdinal("RegInt")
             Dim colNull As Boolean
 
-            colNull = sAdoDr.IsDBNull(ld)
+            colNull = sAdoDr.IsDBNull(iOrd)
 
             If colNull.ToString = "False" Then
-                fiWelderixMultiTable = CInt(sAdoDr.GetValue(ld))
+                fiWelderixMultiTable = CInt(sAdoDr.GetValue(iOrd))
             Else
                 fiWelderixMultiTable = 0
             End If

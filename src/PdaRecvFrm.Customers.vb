@@ -18,8 +18,8 @@ Partial Public Class PdaRecvFrm
 
         GtDoEvents()
         Dim TrsCodeRd As SqlClient.SqlDataReader
-        Dim GAdoRds As Long
-        Dim LongTemp As Long
+        Dim lRowCount As Long
+        Dim lInsRows As Long
         Dim i As Integer
 
         ' The declared types decide each conversion in the loop. Decimal fields go through CDec,
@@ -79,14 +79,14 @@ Partial Public Class PdaRecvFrm
         ' the local rows are still there. If the loop fails, the delete and the copied rows are
         ' rolled back together.
         GAdoCmd.CommandText = " Delete from TrsCode "
-        GAdoRds = GAdoCmd.ExecuteNonQuery
-        ' GAdoRds first receives the delete count, which is then discarded. From here it counts
+        lRowCount = GAdoCmd.ExecuteNonQuery
+        ' lRowCount first receives the delete count, which is then discarded. From here it counts
         ' the rows read, so at the end it equals the number of server rows copied.
-        GAdoRds = 0
+        lRowCount = 0
         ' If the server table is empty, the loop never runs, the local table is left empty and
-        ' GAdoRds stays 0.
+        ' lRowCount stays 0.
         Do While TrsCodeRd.Read
-            GAdoRds = GAdoRds + 1
+            lRowCount = lRowCount + 1
             i = TrsCodeRd.GetOrdinal("TcdKey")
             ' IsDBNull returns a Boolean, and its ToString is "False" or "True", so this is a
             ' not-null test. A NULL number is stored locally as 0 and a NULL string as "". After
@@ -296,9 +296,9 @@ Partial Public Class PdaRecvFrm
                  "          " & TcdSss1 & ", " & TcdSss2 & ", " & TcdSss3 & ", " & TcdSss4 & ", " & TcdSss5 & ", " & _
                  "          " & TcdSss6 & ", " & TcdSss7 & ", " & TcdSss8 & ", " & TcdSss9 & ", " & TcdSss10 & " " & _
                  "         ) "
-            ' Each row is written as soon as it is read, with one Insert per row. LongTemp
+            ' Each row is written as soon as it is read, with one Insert per row. lInsRows
             ' receives the affected-row count.
-            LongTemp = GAdoCmd.ExecuteNonQuery
+            lInsRows = GAdoCmd.ExecuteNonQuery
         Loop
 
         GTrn.Commit()

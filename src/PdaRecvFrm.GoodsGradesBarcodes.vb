@@ -5,7 +5,7 @@ Partial Public Class PdaRecvFrm
     ''' Replaces the whole local GdsAbcd table with the server rows, read in GabKey order.
     ''' </summary>
     Private Sub ftRecvGdsAbcd()
-        Dim RdrX As SqlClient.SqlDataReader
+        Dim SRdr As SqlClient.SqlDataReader
         '------------------------------------------------------------------------------------------------------
         ' 상품코드를 받아들인다.
         '------------------------------------------------------------------------------------------------------
@@ -28,7 +28,7 @@ Partial Public Class PdaRecvFrm
         '     (2) Order By사용시엔 Primary Key 순서를 따르면 됨. ( 조회속도가 월등히 빨라            
         '         지기 때문 )
         ' ---------------------------------------------------------------------------------------------------
-        RdrX = SAdoCmd.ExecuteReader()
+        SRdr = SAdoCmd.ExecuteReader()
         Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
         GAdoCmd.Transaction = GTrn
         Try
@@ -40,81 +40,81 @@ Partial Public Class PdaRecvFrm
 
         ' iCount held the number of deleted rows. From here on it counts the server rows read.
         iCount = 0
-        While RdrX.Read()
+        While SRdr.Read()
             iCount = iCount + 1
 
             ' Each NULL column is stored as 0, or as an empty string for GabDegree, so this copy
             ' never writes NULL into the local table.
-            iRowIndex = RdrX.GetOrdinal("GabKey")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                dGabKey = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabKey")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                dGabKey = SRdr.GetValue(iRowIndex)
             Else
                 dGabKey = 0
             End If
-            iRowIndex = RdrX.GetOrdinal("GabDegree")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
+            iRowIndex = SRdr.GetOrdinal("GabDegree")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
                 ' Leading and trailing spaces are removed before the degree is stored.
-                sGabDegree = Trim(RdrX.GetString(iRowIndex))
+                sGabDegree = Trim(SRdr.GetString(iRowIndex))
             Else
                 sGabDegree = ""
             End If
-            iRowIndex = RdrX.GetOrdinal("GabOdr1")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                dGabOdr1 = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabOdr1")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                dGabOdr1 = SRdr.GetValue(iRowIndex)
             Else
                 dGabOdr1 = 0
             End If
-            iRowIndex = RdrX.GetOrdinal("GabOdr2")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                dGabOdr2 = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabOdr2")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                dGabOdr2 = SRdr.GetValue(iRowIndex)
             Else
                 dGabOdr2 = 0
             End If
-            iRowIndex = RdrX.GetOrdinal("GabPsu")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                dGabPsu = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabPsu")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                dGabPsu = SRdr.GetValue(iRowIndex)
             Else
                 dGabPsu = 0
             End If
-            iRowIndex = RdrX.GetOrdinal("GabPgum")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                dGabPgum = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabPgum")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                dGabPgum = SRdr.GetValue(iRowIndex)
             Else
                 dGabPgum = 0
             End If
-            iRowIndex = RdrX.GetOrdinal("GabPiik")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                dGabPiik = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabPiik")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                dGabPiik = SRdr.GetValue(iRowIndex)
             Else
                 dGabPiik = 0
             End If
-            iRowIndex = RdrX.GetOrdinal("GabSss1")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                iGabSss1 = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabSss1")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                iGabSss1 = SRdr.GetValue(iRowIndex)
             Else
                 iGabSss1 = 0
             End If
-            iRowIndex = RdrX.GetOrdinal("GabSss2")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                iGabSss2 = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabSss2")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                iGabSss2 = SRdr.GetValue(iRowIndex)
             Else
                 iGabSss2 = 0
             End If
-            iRowIndex = RdrX.GetOrdinal("GabSss3")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                iGabSss3 = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabSss3")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                iGabSss3 = SRdr.GetValue(iRowIndex)
             Else
                 iGabSss3 = 0
             End If
-            iRowIndex = RdrX.GetOrdinal("GabSss4")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                iGabSss4 = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabSss4")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                iGabSss4 = SRdr.GetValue(iRowIndex)
             Else
                 iGabSss4 = 0
             End If
-            iRowIndex = RdrX.GetOrdinal("GabSss5")
-            If (RdrX.IsDBNull(iRowIndex) = False) Then
-                iGabSss5 = RdrX.GetValue(iRowIndex)
+            iRowIndex = SRdr.GetOrdinal("GabSss5")
+            If (SRdr.IsDBNull(iRowIndex) = False) Then
+                iGabSss5 = SRdr.GetValue(iRowIndex)
             Else
                 iGabSss5 = 0
             End If
@@ -141,7 +141,7 @@ Partial Public Class PdaRecvFrm
             Throw
         Finally
             GAdoCmd.Transaction = Nothing
-        RdrX.Close()
+        SRdr.Close()
         End Try
 
     End Sub
@@ -151,7 +151,7 @@ Partial Public Class PdaRecvFrm
     ''' server GdsCode row.
     ''' </summary>
     Private Sub ftRecvGdsBarcode()
-        Dim RdrX As SqlClient.SqlDataReader
+        Dim SRdr As SqlClient.SqlDataReader
         '------------------------------------------------------------------------------------------------------
         ' 상품코드를 받아들인다.
         '------------------------------------------------------------------------------------------------------
@@ -180,7 +180,7 @@ Partial Public Class PdaRecvFrm
                               " from    GdsCode " & _
                               " Where   (GcdBboxBarcode is Not Null) And (GcdBboxBarcode<>'') " & _
                               " Order By GcdBarcode, GcdKey, GcdNo "
-        RdrX = SAdoCmd.ExecuteReader()
+        SRdr = SAdoCmd.ExecuteReader()
         Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
         GAdoCmd.Transaction = GTrn
         Try
@@ -191,16 +191,16 @@ Partial Public Class PdaRecvFrm
         iCount = GAdoCmd.ExecuteNonQuery()
 
         iCount = 0
-        While RdrX.Read()
+        While SRdr.Read()
             iCount = iCount + 1
 
             ' The barcode passes through GsGetNumeric before it is stored, so the stored text can
             ' differ from the server value.
-            sGbrBarcode = GsGetNullStringC(RdrX, "GcdBarcode")
+            sGbrBarcode = GsGetNullStringC(SRdr, "GcdBarcode")
             sGbrBarcode = GsGetNumeric(sGbrBarcode, 0)
-            iBox = GcGetNullValueC(RdrX, "Box")
-            dGcdKey = GcGetNullValueC(RdrX, "GcdKey")
-            dGcdNo = GcGetNullValueC(RdrX, "GcdNo")
+            iBox = GcGetNullValueC(SRdr, "Box")
+            dGcdKey = GcGetNullValueC(SRdr, "GcdKey")
+            dGcdNo = GcGetNullValueC(SRdr, "GcdNo")
 
             ' Doubling single quotes keeps a quote in the barcode from ending the string literal.
             GAdoCmd.CommandText = " Insert  into GdsBarcode " & _
@@ -221,7 +221,7 @@ Partial Public Class PdaRecvFrm
             Throw
         Finally
             GAdoCmd.Transaction = Nothing
-        RdrX.Close()
+        SRdr.Close()
         End Try
 
     End Sub

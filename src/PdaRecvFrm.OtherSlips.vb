@@ -54,7 +54,7 @@ Partial Public Class PdaRecvFrm
         Do While SreadMipGods.Read
             iCnt = iCnt + 1
 
-            Dim Siryear As Long
+            Dim lInsRows As Long
             Dim OrdNum As Integer, IsDBNullCheck As Boolean
             Dim iRMcgYear As Integer, iRMcgMon As Integer, iRMcgIO As Integer, iRMcgDay As Integer
             Dim sRMcgDate As String, iRMcgChtNo As Long, iRMcgSeq As Integer
@@ -179,7 +179,7 @@ Partial Public Class PdaRecvFrm
             ' insert.
             GAdoCmd.Parameters.Clear()
             GAdoCmd.Parameters.AddWithValue("@McgDate", sRMcgDate)
-            Siryear = GAdoCmd.ExecuteNonQuery
+            lInsRows = GAdoCmd.ExecuteNonQuery
             ' Cleared again so the next command run on GAdoCmd does not carry this row's
             ' parameter.
             GAdoCmd.Parameters.Clear()

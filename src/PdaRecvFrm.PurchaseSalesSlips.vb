@@ -64,8 +64,8 @@ Partial Public Class PdaRecvFrm
         ' them back.
         GAdoCmd.CommandText = " Delete from MipChit Where MctYear=" & iYear & " And MctMon=" & iMon & " " _
                               & IIf(iSel = 1, " And MctIO=1 ", " And MctIO=2 ")
-        Dim DlN As Long
-        DlN = GAdoCmd.ExecuteNonQuery
+        Dim lRowsAffected As Long
+        lRowsAffected = GAdoCmd.ExecuteNonQuery
 
         Dim LCnt As Long
         LCnt = 0
@@ -289,7 +289,7 @@ Partial Public Class PdaRecvFrm
             GAdoCmd.Parameters.AddWithValue("@MctBigo2", LsBigo2)
             GAdoCmd.Parameters.AddWithValue("@MctWrtDate", LsWrtDate)
             GAdoCmd.Parameters.AddWithValue("@MctWrtTime", LsWrtTime)
-            DlN = GAdoCmd.ExecuteNonQuery
+            lRowsAffected = GAdoCmd.ExecuteNonQuery
             ' Cleared again so the next statement on the shared command starts with no parameters.
             GAdoCmd.Parameters.Clear()
         End While

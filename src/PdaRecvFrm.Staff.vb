@@ -38,7 +38,7 @@ Partial Public Class PdaRecvFrm
                               " Order by PcdKey "
         ' The server query runs before the local delete. If this call throws, the local table is
         ' still untouched and keeps its previous contents.
-        Dim SAdoDataReader1 As SqlClient.SqlDataReader = SAdoCmd.ExecuteReader()
+        Dim SRdr As SqlClient.SqlDataReader = SAdoCmd.ExecuteReader()
         Dim GTrn As SqlServerCe.SqlCeTransaction = GAdoCmd.Connection.BeginTransaction()
         GAdoCmd.Transaction = GTrn
         Try
@@ -51,7 +51,7 @@ Partial Public Class PdaRecvFrm
 
         ' RowCount is reused from here as the number of server rows read.
         RowCount = 0
-        Do While SAdoDataReader1.Read()
+        Do While SRdr.Read()
             RowCount += 1
             ' All per-row variables are declared inside the loop. Each one is assigned on both the
             ' null and non-null branch below, so no value can carry over from the previous row.
@@ -76,417 +76,417 @@ Partial Public Class PdaRecvFrm
             ' Same pattern for every column: a NULL numeric column becomes 0 and a NULL text
             ' column becomes an empty string. The local copy therefore never receives NULL, and a
             ' NULL cannot be told apart from a real 0 or a blank value afterwards.
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdKey")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdKey")
+            IsNull = SRdr.IsDBNull(Ordinal)
             ' The string comparison is equivalent to Not IsNull.
             If IsNull.ToString = "False" Then
                 ' CType converts whatever numeric type the server column returns into Decimal. A
                 ' value that cannot convert throws and ends the copy partway.
-                PcdKey = CType(SAdoDataReader1.GetValue(Ordinal), Decimal)
+                PcdKey = CType(SRdr.GetValue(Ordinal), Decimal)
             Else : PcdKey = 0D
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdNo")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdNo")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdNo = CType(SAdoDataReader1.GetValue(Ordinal), Decimal)
+                PcdNo = CType(SRdr.GetValue(Ordinal), Decimal)
             Else : PcdNo = 0D
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdName")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdName")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
                 ' GetString requires the server column to hold text and throws on any other type.
                 ' Trim strips leading and trailing spaces, so a padded value such as "Kim   " is
                 ' stored as "Kim", and an all-space value becomes "".
-                PcdName = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdName = Trim(SRdr.GetString(Ordinal))
             Else : PcdName = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdHanja")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdHanja")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdHanja = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdHanja = Trim(SRdr.GetString(Ordinal))
             Else : PcdHanja = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdJumin")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdJumin")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdJumin = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdJumin = Trim(SRdr.GetString(Ordinal))
             Else : PcdJumin = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdEmail")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdEmail")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdEmail = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdEmail = Trim(SRdr.GetString(Ordinal))
             Else : PcdEmail = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBirthSel")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBirthSel")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBirthSel = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdBirthSel = Trim(SRdr.GetString(Ordinal))
             Else : PcdBirthSel = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBirth")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBirth")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBirth = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdBirth = Trim(SRdr.GetString(Ordinal))
             Else : PcdBirth = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdWife")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdWife")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdWife = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdWife = Trim(SRdr.GetString(Ordinal))
             Else : PcdWife = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdWifeBirthSel")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdWifeBirthSel")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdWifeBirthSel = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdWifeBirthSel = Trim(SRdr.GetString(Ordinal))
             Else : PcdWifeBirthSel = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdWifeBirth")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdWifeBirth")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdWifeBirth = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdWifeBirth = Trim(SRdr.GetString(Ordinal))
             Else : PcdWifeBirth = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdMarryDate")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdMarryDate")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdMarryDate = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdMarryDate = Trim(SRdr.GetString(Ordinal))
             Else : PcdMarryDate = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBuseo")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBuseo")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBuseo = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdBuseo = Trim(SRdr.GetString(Ordinal))
             Else : PcdBuseo = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdJickcheck")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdJickcheck")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdJickcheck = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdJickcheck = Trim(SRdr.GetString(Ordinal))
             Else : PcdJickcheck = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdPost")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdPost")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdPost = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdPost = Trim(SRdr.GetString(Ordinal))
             Else : PcdPost = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdJuso")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdJuso")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdJuso = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdJuso = Trim(SRdr.GetString(Ordinal))
             Else : PcdJuso = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdOrgJuso")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdOrgJuso")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdOrgJuso = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdOrgJuso = Trim(SRdr.GetString(Ordinal))
             Else : PcdOrgJuso = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdTele1")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdTele1")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdTele1 = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdTele1 = Trim(SRdr.GetString(Ordinal))
             Else : PcdTele1 = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdTele2")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdTele2")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdTele2 = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdTele2 = Trim(SRdr.GetString(Ordinal))
             Else : PcdTele2 = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdMbTele")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdMbTele")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdMbTele = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdMbTele = Trim(SRdr.GetString(Ordinal))
             Else : PcdMbTele = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdYcomp")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdYcomp")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdYcomp = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdYcomp = Trim(SRdr.GetString(Ordinal))
             Else : PcdYcomp = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdHakryuk")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdHakryuk")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdHakryuk = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdHakryuk = Trim(SRdr.GetString(Ordinal))
             Else : PcdHakryuk = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdJungong")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdJungong")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdJungong = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdJungong = Trim(SRdr.GetString(Ordinal))
             Else : PcdJungong = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdMyonho")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdMyonho")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdMyonho = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdMyonho = Trim(SRdr.GetString(Ordinal))
             Else : PcdMyonho = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBlood")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBlood")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBlood = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdBlood = Trim(SRdr.GetString(Ordinal))
             Else : PcdBlood = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdLive")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdLive")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdLive = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdLive = Trim(SRdr.GetString(Ordinal))
             Else : PcdLive = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdFamily")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdFamily")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
                 ' Conversion to Long throws if the server value is fractional beyond rounding,
                 ' outside the Long range, or not numeric.
-                PcdFamily = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdFamily = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdFamily = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdCarNumber")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdCarNumber")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdCarNumber = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdCarNumber = Trim(SRdr.GetString(Ordinal))
             Else : PcdCarNumber = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSangcha")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSangcha")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSangcha = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSangcha = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSangcha = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBank")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBank")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBank = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdBank = Trim(SRdr.GetString(Ordinal))
             Else : PcdBank = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBankNo")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBankNo")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBankNo = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdBankNo = Trim(SRdr.GetString(Ordinal))
             Else : PcdBankNo = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBankPsn")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBankPsn")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBankPsn = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdBankPsn = Trim(SRdr.GetString(Ordinal))
             Else : PcdBankPsn = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSel1")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSel1")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSel1 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSel1 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSel1 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSel2")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSel2")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSel2 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSel2 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSel2 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSel3")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSel3")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSel3 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSel3 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSel3 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdGrubKey")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdGrubKey")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdGrubKey = CType(SAdoDataReader1.GetValue(Ordinal), Decimal)
+                PcdGrubKey = CType(SRdr.GetValue(Ordinal), Decimal)
             Else : PcdGrubKey = 0D
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBuru1Key")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBuru1Key")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBuru1Key = CType(SAdoDataReader1.GetValue(Ordinal), Decimal)
+                PcdBuru1Key = CType(SRdr.GetValue(Ordinal), Decimal)
             Else : PcdBuru1Key = 0D
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBuru2Key")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBuru2Key")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBuru2Key = CType(SAdoDataReader1.GetValue(Ordinal), Decimal)
+                PcdBuru2Key = CType(SRdr.GetValue(Ordinal), Decimal)
             Else : PcdBuru2Key = 0D
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBuru3Key")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBuru3Key")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBuru3Key = CType(SAdoDataReader1.GetValue(Ordinal), Decimal)
+                PcdBuru3Key = CType(SRdr.GetValue(Ordinal), Decimal)
             Else : PcdBuru3Key = 0D
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdStDate")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdStDate")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdStDate = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdStDate = Trim(SRdr.GetString(Ordinal))
             Else : PcdStDate = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdEdDate")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdEdDate")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdEdDate = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdEdDate = Trim(SRdr.GetString(Ordinal))
             Else : PcdEdDate = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdOutBigo")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdOutBigo")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdOutBigo = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdOutBigo = Trim(SRdr.GetString(Ordinal))
             Else : PcdOutBigo = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdInDate")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdInDate")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdInDate = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdInDate = Trim(SRdr.GetString(Ordinal))
             Else : PcdInDate = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdUpDate")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdUpDate")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdUpDate = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdUpDate = Trim(SRdr.GetString(Ordinal))
             Else : PcdUpDate = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBigo1")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBigo1")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBigo1 = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdBigo1 = Trim(SRdr.GetString(Ordinal))
             Else : PcdBigo1 = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdBigo2")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdBigo2")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdBigo2 = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdBigo2 = Trim(SRdr.GetString(Ordinal))
             Else : PcdBigo2 = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdWrtDate")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdWrtDate")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdWrtDate = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdWrtDate = Trim(SRdr.GetString(Ordinal))
             Else : PcdWrtDate = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdWrtTime")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdWrtTime")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdWrtTime = Trim(SAdoDataReader1.GetString(Ordinal))
+                PcdWrtTime = Trim(SRdr.GetString(Ordinal))
             Else : PcdWrtTime = ""
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSss1")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSss1")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSss1 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSss1 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSss1 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSss2")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSss2")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSss2 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSss2 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSss2 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSss3")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSss3")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSss3 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSss3 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSss3 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSss4")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSss4")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSss4 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSss4 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSss4 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSss5")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSss5")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSss5 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSss5 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSss5 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSss6")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSss6")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSss6 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSss6 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSss6 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSss7")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSss7")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSss7 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSss7 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSss7 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSss8")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSss8")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSss8 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSss8 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSss8 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSss9")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSss9")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSss9 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSss9 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSss9 = 0
             End If
 
-            Ordinal = SAdoDataReader1.GetOrdinal("PcdSss10")
-            IsNull = SAdoDataReader1.IsDBNull(Ordinal)
+            Ordinal = SRdr.GetOrdinal("PcdSss10")
+            IsNull = SRdr.IsDBNull(Ordinal)
             If IsNull.ToString = "False" Then
-                PcdSss10 = CType(SAdoDataReader1.GetValue(Ordinal), Long)
+                PcdSss10 = CType(SRdr.GetValue(Ordinal), Long)
             Else : PcdSss10 = 0
             End If
 
@@ -548,7 +548,7 @@ Partial Public Class PdaRecvFrm
         ' Closing the reader frees SAdoCmd's connection. SqlClient allows only one open reader per
         ' connection by default, so the next query on that connection would fail while this reader
         ' is still open.
-        SAdoDataReader1.Close()
+        SRdr.Close()
         End Try
 
     End Sub

@@ -160,8 +160,8 @@ RtrySameLoop:
         Try
 
         '       Pda 에 쓰기
-        Dim iRowEaf As Integer
-        Dim lvOdn, iExecRows As Long
+        Dim iOrd As Integer
+        Dim lRowCnt, iExecRows As Long
         Dim liRtnVal, liRst As Integer
         Dim iTmsYear As Integer
         Dim iTmsMon As Integer
@@ -199,7 +199,7 @@ RtrySameLoop:
         Dim dcTmsMcUnban As Decimal
         Dim dcTmsMcSangha As Decimal
 
-        lvOdn = 0
+        lRowCnt = 0
         ' The local month is deleted only after the server query has opened without error, so a
         ' failing server query leaves the existing local rows in place. If the server month has no
         ' rows, the local month is left empty.
@@ -208,52 +208,52 @@ RtrySameLoop:
         GAdoCmd.CommandText = " Delete from TrsMast Where TmsYear=" & iYear & " And TmsMon=" & iMon & " "
         iExecRows = GAdoCmd.ExecuteNonQuery()
 
-        lvOdn = 0
+        lRowCnt = 0
 RtrySameLoop:
         ' Each server row becomes one local insert, in the key order given by the Order by. A NULL
         ' numeric column is written as 0 and a NULL TmsDate as an empty string, so the local row
         ' never receives NULL.
         Do While GDtRd.Read
-            lvOdn = lvOdn + 1
-            iRowEaf = GDtRd.GetOrdinal("TmsYear") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then iTmsYear = CInt(GDtRd.GetValue(iRowEaf)) Else iTmsYear = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMon") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then iTmsMon = CInt(GDtRd.GetValue(iRowEaf)) Else iTmsMon = 0
+            lRowCnt = lRowCnt + 1
+            iOrd = GDtRd.GetOrdinal("TmsYear") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then iTmsYear = CInt(GDtRd.GetValue(iOrd)) Else iTmsYear = 0
+            iOrd = GDtRd.GetOrdinal("TmsMon") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then iTmsMon = CInt(GDtRd.GetValue(iOrd)) Else iTmsMon = 0
             ' Keys are carried as Decimal so that wide server keys are copied without narrowing to
             ' Integer.
-            iRowEaf = GDtRd.GetOrdinal("TmsTrsKey") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsTrsKey = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsTrsKey = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsDay") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then iTmsDay = CInt(GDtRd.GetValue(iRowEaf)) Else iTmsDay = 0
+            iOrd = GDtRd.GetOrdinal("TmsTrsKey") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsTrsKey = CDec(GDtRd.GetValue(iOrd)) Else dcTmsTrsKey = 0
+            iOrd = GDtRd.GetOrdinal("TmsDay") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then iTmsDay = CInt(GDtRd.GetValue(iOrd)) Else iTmsDay = 0
             ' TmsDate is read with GetString, so the server column must be a character type.
             ' Surrounding spaces are trimmed before the value is stored.
-            iRowEaf = GDtRd.GetOrdinal("TmsDate") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then sTmsDate = Trim(GDtRd.GetString(iRowEaf)) Else sTmsDate = ""
-            iRowEaf = GDtRd.GetOrdinal("TmsMeip") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMeip = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMeip = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiGum") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiGum = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiGum = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiBuga") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiBuga = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiBuga = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiNtx") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiNtx = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiNtx = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiZtax") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiZtax = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiZtax = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiDc") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiDc = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiDc = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiJikup") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiJikup = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiJikup = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiMiji") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiMiji = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiMiji = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiBanpum") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiBanpum = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiBanpum = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiPason") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiPason = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiPason = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiIik") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiIik = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiIik = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiChaek") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiChaek = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiChaek = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiAvIik") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiAvIik = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiAvIik = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiUnban") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiUnban = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiUnban = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMiSangha") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMiSangha = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMiSangha = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMech") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMech = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMech = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcGum") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcGum = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcGum = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcBuga") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcBuga = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcBuga = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcNtx") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcNtx = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcNtx = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcZtax") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcZtax = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcZtax = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcDc") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcDc = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcDc = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcSugum") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcSugum = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcSugum = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcMisu") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcMisu = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcMisu = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcBanpum") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcBanpum = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcBanpum = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcPason") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcPason = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcPason = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcIik") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcIik = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcIik = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcChaek") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcChaek = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcChaek = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcAvIik") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcAvIik = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcAvIik = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcUnban") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcUnban = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcUnban = 0
-            iRowEaf = GDtRd.GetOrdinal("TmsMcSangha") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcTmsMcSangha = CDec(GDtRd.GetValue(iRowEaf)) Else dcTmsMcSangha = 0
+            iOrd = GDtRd.GetOrdinal("TmsDate") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then sTmsDate = Trim(GDtRd.GetString(iOrd)) Else sTmsDate = ""
+            iOrd = GDtRd.GetOrdinal("TmsMeip") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMeip = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMeip = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiGum") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiGum = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiGum = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiBuga") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiBuga = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiBuga = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiNtx") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiNtx = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiNtx = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiZtax") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiZtax = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiZtax = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiDc") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiDc = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiDc = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiJikup") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiJikup = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiJikup = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiMiji") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiMiji = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiMiji = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiBanpum") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiBanpum = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiBanpum = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiPason") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiPason = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiPason = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiIik") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiIik = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiIik = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiChaek") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiChaek = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiChaek = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiAvIik") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiAvIik = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiAvIik = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiUnban") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiUnban = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiUnban = 0
+            iOrd = GDtRd.GetOrdinal("TmsMiSangha") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMiSangha = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMiSangha = 0
+            iOrd = GDtRd.GetOrdinal("TmsMech") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMech = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMech = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcGum") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcGum = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcGum = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcBuga") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcBuga = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcBuga = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcNtx") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcNtx = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcNtx = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcZtax") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcZtax = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcZtax = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcDc") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcDc = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcDc = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcSugum") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcSugum = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcSugum = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcMisu") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcMisu = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcMisu = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcBanpum") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcBanpum = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcBanpum = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcPason") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcPason = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcPason = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcIik") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcIik = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcIik = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcChaek") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcChaek = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcChaek = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcAvIik") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcAvIik = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcAvIik = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcUnban") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcUnban = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcUnban = 0
+            iOrd = GDtRd.GetOrdinal("TmsMcSangha") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcTmsMcSangha = CDec(GDtRd.GetValue(iOrd)) Else dcTmsMcSangha = 0
             GAdoCmd.CommandText = " Insert  into TrsMast " & _
                      "         (  " & _
                      "          TmsYear, TmsMon, TmsTrsKey, TmsDay, TmsDate, " & _
@@ -332,8 +332,8 @@ RtrySameLoop:
         Dim GTrn As SqlCeTransaction = Nothing
         Try
         '       Pda 에 쓰기
-        Dim iRowEaf As Integer
-        Dim lvOdn, iExecRows As Long
+        Dim iOrd As Integer
+        Dim lRowCnt, iExecRows As Long
         Dim liRtnVal, liRst As Integer
         Dim iCmsYear As Integer
         Dim iCmsMon As Integer
@@ -346,7 +346,7 @@ RtrySameLoop:
         Dim dcCmsSaSu As Decimal
         Dim dcCmsHaSu As Decimal
 
-        lvOdn = 0
+        lRowCnt = 0
         ' As with TrsMast, the delete runs only after the server reader has opened. An empty
         ' server month therefore clears the local month.
         GTrn = GAdoCmd.Connection.BeginTransaction()
@@ -354,24 +354,24 @@ RtrySameLoop:
         GAdoCmd.CommandText = " Delete from CarMast Where CmsYear=" & iYear & " And CmsMon=" & iMon & " "
         iExecRows = GAdoCmd.ExecuteNonQuery()
 
-        lvOdn = 0
+        lRowCnt = 0
 RtrySameLoop:
         Do While GDtRd.Read
-            lvOdn = lvOdn + 1
-            iRowEaf = GDtRd.GetOrdinal("CmsYear") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then iCmsYear = CInt(GDtRd.GetValue(iRowEaf)) Else iCmsYear = 0
-            iRowEaf = GDtRd.GetOrdinal("CmsMon") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then iCmsMon = CInt(GDtRd.GetValue(iRowEaf)) Else iCmsMon = 0
+            lRowCnt = lRowCnt + 1
+            iOrd = GDtRd.GetOrdinal("CmsYear") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then iCmsYear = CInt(GDtRd.GetValue(iOrd)) Else iCmsYear = 0
+            iOrd = GDtRd.GetOrdinal("CmsMon") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then iCmsMon = CInt(GDtRd.GetValue(iOrd)) Else iCmsMon = 0
             ' Person and goods keys are read as Decimal. A NULL key is stored as 0, so several
             ' NULL-keyed rows can share the same key values locally.
-            iRowEaf = GDtRd.GetOrdinal("CmsPsnKey") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcCmsPsnKey = CDec(GDtRd.GetValue(iRowEaf)) Else dcCmsPsnKey = 0
-            iRowEaf = GDtRd.GetOrdinal("CmsGdsKey") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcCmsGdsKey = CDec(GDtRd.GetValue(iRowEaf)) Else dcCmsGdsKey = 0
-            iRowEaf = GDtRd.GetOrdinal("CmsDay") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then iCmsDay = CInt(GDtRd.GetValue(iRowEaf)) Else iCmsDay = 0
+            iOrd = GDtRd.GetOrdinal("CmsPsnKey") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcCmsPsnKey = CDec(GDtRd.GetValue(iOrd)) Else dcCmsPsnKey = 0
+            iOrd = GDtRd.GetOrdinal("CmsGdsKey") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcCmsGdsKey = CDec(GDtRd.GetValue(iOrd)) Else dcCmsGdsKey = 0
+            iOrd = GDtRd.GetOrdinal("CmsDay") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then iCmsDay = CInt(GDtRd.GetValue(iOrd)) Else iCmsDay = 0
             ' CmsDate must be a character column on the server. It is trimmed, and NULL becomes an
             ' empty string.
-            iRowEaf = GDtRd.GetOrdinal("CmsDate") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then sCmsDate = Trim(GDtRd.GetString(iRowEaf)) Else sCmsDate = ""
-            iRowEaf = GDtRd.GetOrdinal("CmsMiSu") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcCmsMiSu = CDec(GDtRd.GetValue(iRowEaf)) Else dcCmsMiSu = 0
-            iRowEaf = GDtRd.GetOrdinal("CmsMcSu") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcCmsMcSu = CDec(GDtRd.GetValue(iRowEaf)) Else dcCmsMcSu = 0
-            iRowEaf = GDtRd.GetOrdinal("CmsSaSu") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcCmsSaSu = CDec(GDtRd.GetValue(iRowEaf)) Else dcCmsSaSu = 0
-            iRowEaf = GDtRd.GetOrdinal("CmsHaSu") : If GDtRd.IsDBNull(iRowEaf).ToString = "False" Then dcCmsHaSu = CDec(GDtRd.GetValue(iRowEaf)) Else dcCmsHaSu = 0
+            iOrd = GDtRd.GetOrdinal("CmsDate") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then sCmsDate = Trim(GDtRd.GetString(iOrd)) Else sCmsDate = ""
+            iOrd = GDtRd.GetOrdinal("CmsMiSu") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcCmsMiSu = CDec(GDtRd.GetValue(iOrd)) Else dcCmsMiSu = 0
+            iOrd = GDtRd.GetOrdinal("CmsMcSu") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcCmsMcSu = CDec(GDtRd.GetValue(iOrd)) Else dcCmsMcSu = 0
+            iOrd = GDtRd.GetOrdinal("CmsSaSu") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcCmsSaSu = CDec(GDtRd.GetValue(iOrd)) Else dcCmsSaSu = 0
+            iOrd = GDtRd.GetOrdinal("CmsHaSu") : If GDtRd.IsDBNull(iOrd).ToString = "False" Then dcCmsHaSu = CDec(GDtRd.GetValue(iOrd)) Else dcCmsHaSu = 0
             GAdoCmd.CommandText = " Insert  into CarMast " & _
                      "         (  " & _
                      "          CmsYear, CmsMon, CmsPsnKey, " & _
