@@ -15,22 +15,22 @@ Partial Public Class PdaRecvFrm
     (ByVal iYear As Integer, ByVal iMon As Integer)
         ' Both flags are form fields, so they must be reset before each month's merge.
         fiPcRead = 0 : fiPdaRead = 0
-        Dim dPcBmsBiSu, dPcBmsBoSu, dPcBmsHaSu, dPcBmsCibSu, dPcBmsCiwSu As Decimal
-        Dim dPcBmsDybSu, dPcBmsDywSu, dPcBmsBpbSu, dPcBmsBpwSu As Decimal
-        Dim dPcBmsBankKey, dPcBmsGdsKey, dPcBmsMiSu, dPcBmsMcSu, dPcBmsSaSu, dPcBmsMsbSu, dPcBmsMswSu As Decimal
-        Dim dPcBmsMcbSu, dPcBmsMcwSu, dPcBmsPsbSu, dPcBmsPswSu, dPcBmsSsbSu, dPcBmsSswSu As Decimal
-        Dim sPcBmsDate As String
-        Dim iPcBmsYear, iPcBmsMon As Integer
-        Dim iPcBmsDay As Integer
         Dim dPdaBmsBiSu, dPdaBmsBoSu, dPdaBmsHaSu, dPdaBmsCibSu, dPdaBmsCiwSu As Decimal
         Dim dPdaBmsDybSu, dPdaBmsDywSu, dPdaBmsBpbSu, dPdaBmsBpwSu As Decimal
         Dim dPdaBmsBankKey, dPdaBmsGdsKey, dPdaBmsMiSu, dPdaBmsMcSu, dPdaBmsSaSu, dPdaBmsMsbSu, dPdaBmsMswSu As Decimal
         Dim dPdaBmsMcbSu, dPdaBmsMcwSu, dPdaBmsPsbSu, dPdaBmsPswSu, dPdaBmsSsbSu, dPdaBmsSswSu As Decimal
-        Dim sPdaBmsDate As String = ""
+        Dim sPdaBmsDate As String
         Dim iPdaBmsYear, iPdaBmsMon As Integer
         Dim iPdaBmsDay As Integer
+        Dim dPcBmsBiSu, dPcBmsBoSu, dPcBmsHaSu, dPcBmsCibSu, dPcBmsCiwSu As Decimal
+        Dim dPcBmsDybSu, dPcBmsDywSu, dPcBmsBpbSu, dPcBmsBpwSu As Decimal
+        Dim dPcBmsBankKey, dPcBmsGdsKey, dPcBmsMiSu, dPcBmsMcSu, dPcBmsSaSu, dPcBmsMsbSu, dPcBmsMswSu As Decimal
+        Dim dPcBmsMcbSu, dPcBmsMcwSu, dPcBmsPsbSu, dPcBmsPswSu, dPcBmsSsbSu, dPcBmsSswSu As Decimal
+        Dim sPcBmsDate As String = ""
+        Dim iPcBmsYear, iPcBmsMon As Integer
+        Dim iPcBmsDay As Integer
 
-        sPcBmsDate = ""
+        sPdaBmsDate = ""
         Dim DReader As SqlDataReader
         '-----------------------------------------------------------------------------------------
         ' 2006.01.30. Cursor추가. Dmon엔 없는 자료이므로 CE.Reader로 이읽기.
@@ -72,34 +72,34 @@ Partial Public Class PdaRecvFrm
             If fiPcRead = 0 Or fiPcRead = 2 Then
                 If fiPcRead = 0 Then
                     If DReader.Read() Then
-                        ' The server row is loaded into the dPda/iPda/sPda variables. All insert
+                        ' The server row is loaded into the dPc/iPc/sPc variables. All insert
                         ' and update values come from these.
-                        iPdaBmsYear = GcGetNullValueC(DReader, "BmsYear")
-                        iPdaBmsMon = GcGetNullValueC(DReader, "BmsMon")
-                        dPdaBmsBankKey = GcGetNullValueC(DReader, "BmsBankKey")
-                        dPdaBmsGdsKey = GcGetNullValueC(DReader, "BmsGdsKey")
-                        iPdaBmsDay = GcGetNullValueC(DReader, "BmsDay")
-                        sPdaBmsDate = GsGetNullStringC(DReader, "BmsDate")
-                        dPdaBmsMiSu = GcGetNullValueC(DReader, "BmsMiSu")
-                        dPdaBmsMcSu = GcGetNullValueC(DReader, "BmsMcSu")
-                        dPdaBmsBiSu = GcGetNullValueC(DReader, "BmsBiSu")
-                        dPdaBmsBoSu = GcGetNullValueC(DReader, "BmsBoSu")
-                        dPdaBmsSaSu = GcGetNullValueC(DReader, "BmsSaSu")
-                        dPdaBmsHaSu = GcGetNullValueC(DReader, "BmsHaSu")
-                        dPdaBmsMsbSu = GcGetNullValueC(DReader, "BmsMsbSu")
-                        dPdaBmsMswSu = GcGetNullValueC(DReader, "BmsMswSu")
-                        dPdaBmsMcbSu = GcGetNullValueC(DReader, "BmsMcbSu")
-                        dPdaBmsMcwSu = GcGetNullValueC(DReader, "BmsMcwSu")
-                        dPdaBmsCibSu = GcGetNullValueC(DReader, "BmsCibSu")
-                        dPdaBmsCiwSu = GcGetNullValueC(DReader, "BmsCiwSu")
-                        dPdaBmsDybSu = GcGetNullValueC(DReader, "BmsDybSu")
-                        dPdaBmsDywSu = GcGetNullValueC(DReader, "BmsDywSu")
-                        dPdaBmsBpbSu = GcGetNullValueC(DReader, "BmsBpbSu")
-                        dPdaBmsBpwSu = GcGetNullValueC(DReader, "BmsBpwSu")
-                        dPdaBmsPsbSu = GcGetNullValueC(DReader, "BmsPsbSu")
-                        dPdaBmsPswSu = GcGetNullValueC(DReader, "BmsPswSu")
-                        dPdaBmsSsbSu = GcGetNullValueC(DReader, "BmsSsbSu")
-                        dPdaBmsSswSu = GcGetNullValueC(DReader, "BmsSswSu")
+                        iPcBmsYear = GcGetNullValueC(DReader, "BmsYear")
+                        iPcBmsMon = GcGetNullValueC(DReader, "BmsMon")
+                        dPcBmsBankKey = GcGetNullValueC(DReader, "BmsBankKey")
+                        dPcBmsGdsKey = GcGetNullValueC(DReader, "BmsGdsKey")
+                        iPcBmsDay = GcGetNullValueC(DReader, "BmsDay")
+                        sPcBmsDate = GsGetNullStringC(DReader, "BmsDate")
+                        dPcBmsMiSu = GcGetNullValueC(DReader, "BmsMiSu")
+                        dPcBmsMcSu = GcGetNullValueC(DReader, "BmsMcSu")
+                        dPcBmsBiSu = GcGetNullValueC(DReader, "BmsBiSu")
+                        dPcBmsBoSu = GcGetNullValueC(DReader, "BmsBoSu")
+                        dPcBmsSaSu = GcGetNullValueC(DReader, "BmsSaSu")
+                        dPcBmsHaSu = GcGetNullValueC(DReader, "BmsHaSu")
+                        dPcBmsMsbSu = GcGetNullValueC(DReader, "BmsMsbSu")
+                        dPcBmsMswSu = GcGetNullValueC(DReader, "BmsMswSu")
+                        dPcBmsMcbSu = GcGetNullValueC(DReader, "BmsMcbSu")
+                        dPcBmsMcwSu = GcGetNullValueC(DReader, "BmsMcwSu")
+                        dPcBmsCibSu = GcGetNullValueC(DReader, "BmsCibSu")
+                        dPcBmsCiwSu = GcGetNullValueC(DReader, "BmsCiwSu")
+                        dPcBmsDybSu = GcGetNullValueC(DReader, "BmsDybSu")
+                        dPcBmsDywSu = GcGetNullValueC(DReader, "BmsDywSu")
+                        dPcBmsBpbSu = GcGetNullValueC(DReader, "BmsBpbSu")
+                        dPcBmsBpwSu = GcGetNullValueC(DReader, "BmsBpwSu")
+                        dPcBmsPsbSu = GcGetNullValueC(DReader, "BmsPsbSu")
+                        dPcBmsPswSu = GcGetNullValueC(DReader, "BmsPswSu")
+                        dPcBmsSsbSu = GcGetNullValueC(DReader, "BmsSsbSu")
+                        dPcBmsSswSu = GcGetNullValueC(DReader, "BmsSswSu")
 
                     Else
                         fiPcRead = 1
@@ -112,34 +112,34 @@ Partial Public Class PdaRecvFrm
             If fiPdaRead = 0 Or fiPdaRead = 2 Then
                 If fiPdaRead = 0 Then
                     If DRdr.Read() Then
-                        ' The device row is loaded into the dPc/iPc/sPc variables. All update and
+                        ' The device row is loaded into the dPda/iPda/sPda variables. All update and
                         ' delete WHERE clauses use this key.
-                        iPcBmsYear = GcGetNullValue(DRdr, "BmsYear")
-                        iPcBmsMon = GcGetNullValue(DRdr, "BmsMon")
-                        dPcBmsBankKey = GcGetNullValue(DRdr, "BmsBankKey")
-                        dPcBmsGdsKey = GcGetNullValue(DRdr, "BmsGdsKey")
-                        iPcBmsDay = GcGetNullValue(DRdr, "BmsDay")
-                        sPcBmsDate = GsGetNullString(DRdr, "BmsDate")
-                        dPcBmsMiSu = GcGetNullValue(DRdr, "BmsMiSu")
-                        dPcBmsMcSu = GcGetNullValue(DRdr, "BmsMcSu")
-                        dPcBmsBiSu = GcGetNullValue(DRdr, "BmsBiSu")
-                        dPcBmsBoSu = GcGetNullValue(DRdr, "BmsBoSu")
-                        dPcBmsSaSu = GcGetNullValue(DRdr, "BmsSaSu")
-                        dPcBmsHaSu = GcGetNullValue(DRdr, "BmsHaSu")
-                        dPcBmsMsbSu = GcGetNullValue(DRdr, "BmsMsbSu")
-                        dPcBmsMswSu = GcGetNullValue(DRdr, "BmsMswSu")
-                        dPcBmsMcbSu = GcGetNullValue(DRdr, "BmsMcbSu")
-                        dPcBmsMcwSu = GcGetNullValue(DRdr, "BmsMcwSu")
-                        dPcBmsCibSu = GcGetNullValue(DRdr, "BmsCibSu")
-                        dPcBmsCiwSu = GcGetNullValue(DRdr, "BmsCiwSu")
-                        dPcBmsDybSu = GcGetNullValue(DRdr, "BmsDybSu")
-                        dPcBmsDywSu = GcGetNullValue(DRdr, "BmsDywSu")
-                        dPcBmsBpbSu = GcGetNullValue(DRdr, "BmsBpbSu")
-                        dPcBmsBpwSu = GcGetNullValue(DRdr, "BmsBpwSu")
-                        dPcBmsPsbSu = GcGetNullValue(DRdr, "BmsPsbSu")
-                        dPcBmsPswSu = GcGetNullValue(DRdr, "BmsPswSu")
-                        dPcBmsSsbSu = GcGetNullValue(DRdr, "BmsSsbSu")
-                        dPcBmsSswSu = GcGetNullValue(DRdr, "BmsSswSu")
+                        iPdaBmsYear = GcGetNullValue(DRdr, "BmsYear")
+                        iPdaBmsMon = GcGetNullValue(DRdr, "BmsMon")
+                        dPdaBmsBankKey = GcGetNullValue(DRdr, "BmsBankKey")
+                        dPdaBmsGdsKey = GcGetNullValue(DRdr, "BmsGdsKey")
+                        iPdaBmsDay = GcGetNullValue(DRdr, "BmsDay")
+                        sPdaBmsDate = GsGetNullString(DRdr, "BmsDate")
+                        dPdaBmsMiSu = GcGetNullValue(DRdr, "BmsMiSu")
+                        dPdaBmsMcSu = GcGetNullValue(DRdr, "BmsMcSu")
+                        dPdaBmsBiSu = GcGetNullValue(DRdr, "BmsBiSu")
+                        dPdaBmsBoSu = GcGetNullValue(DRdr, "BmsBoSu")
+                        dPdaBmsSaSu = GcGetNullValue(DRdr, "BmsSaSu")
+                        dPdaBmsHaSu = GcGetNullValue(DRdr, "BmsHaSu")
+                        dPdaBmsMsbSu = GcGetNullValue(DRdr, "BmsMsbSu")
+                        dPdaBmsMswSu = GcGetNullValue(DRdr, "BmsMswSu")
+                        dPdaBmsMcbSu = GcGetNullValue(DRdr, "BmsMcbSu")
+                        dPdaBmsMcwSu = GcGetNullValue(DRdr, "BmsMcwSu")
+                        dPdaBmsCibSu = GcGetNullValue(DRdr, "BmsCibSu")
+                        dPdaBmsCiwSu = GcGetNullValue(DRdr, "BmsCiwSu")
+                        dPdaBmsDybSu = GcGetNullValue(DRdr, "BmsDybSu")
+                        dPdaBmsDywSu = GcGetNullValue(DRdr, "BmsDywSu")
+                        dPdaBmsBpbSu = GcGetNullValue(DRdr, "BmsBpbSu")
+                        dPdaBmsBpwSu = GcGetNullValue(DRdr, "BmsBpwSu")
+                        dPdaBmsPsbSu = GcGetNullValue(DRdr, "BmsPsbSu")
+                        dPdaBmsPswSu = GcGetNullValue(DRdr, "BmsPswSu")
+                        dPdaBmsSsbSu = GcGetNullValue(DRdr, "BmsSsbSu")
+                        dPdaBmsSswSu = GcGetNullValue(DRdr, "BmsSswSu")
                     Else
                         fiPdaRead = 1
                     End If
@@ -166,42 +166,42 @@ Partial Public Class PdaRecvFrm
                     & "         ) " _
                     & " Values " _
                     & " ( " _
-                    & "           " & iPdaBmsYear & ", " & iPdaBmsMon & ", " & dPdaBmsBankKey & ", " _
-                    & "           " & dPdaBmsGdsKey & ", " & iPdaBmsDay & ", '" & Replace(sPdaBmsDate, "'", "''") & "', " _
-                    & "           " & dPdaBmsMiSu & ", " & dPdaBmsMcSu & ", " & dPdaBmsBiSu & ", " & dPdaBmsBoSu & ", " _
-                    & "           " & dPdaBmsSaSu & ", " & dPdaBmsHaSu & ", " & dPdaBmsMsbSu & ", " & dPdaBmsMswSu & ", " _
-                    & "           " & dPdaBmsMcbSu & ", " & dPdaBmsMcwSu & ", " & dPdaBmsCibSu & ", " & dPdaBmsCiwSu & ", " _
-                    & "           " & dPdaBmsDybSu & ", " & dPdaBmsDywSu & ", " & dPdaBmsBpbSu & ", " & dPdaBmsBpwSu & ", " _
-                    & "           " & dPdaBmsPsbSu & ", " & dPdaBmsPswSu & ", " & dPdaBmsSsbSu & ", " & dPdaBmsSswSu & " " _
+                    & "           " & iPcBmsYear & ", " & iPcBmsMon & ", " & dPcBmsBankKey & ", " _
+                    & "           " & dPcBmsGdsKey & ", " & iPcBmsDay & ", '" & Replace(sPcBmsDate, "'", "''") & "', " _
+                    & "           " & dPcBmsMiSu & ", " & dPcBmsMcSu & ", " & dPcBmsBiSu & ", " & dPcBmsBoSu & ", " _
+                    & "           " & dPcBmsSaSu & ", " & dPcBmsHaSu & ", " & dPcBmsMsbSu & ", " & dPcBmsMswSu & ", " _
+                    & "           " & dPcBmsMcbSu & ", " & dPcBmsMcwSu & ", " & dPcBmsCibSu & ", " & dPcBmsCiwSu & ", " _
+                    & "           " & dPcBmsDybSu & ", " & dPcBmsDywSu & ", " & dPcBmsBpbSu & ", " & dPcBmsBpwSu & ", " _
+                    & "           " & dPcBmsPsbSu & ", " & dPcBmsPswSu & ", " & dPcBmsSsbSu & ", " & dPcBmsSswSu & " " _
                     & "         ) "
 
             fsPcUpdate = _
                      " Update  BnkMast " _
-                     & " Set     BmsYear=" & iPdaBmsYear & ", BmsMon=" & iPdaBmsMon & ", BmsBankKey=" & dPdaBmsBankKey & ", " _
-                     & "         BmsGdsKey=" & dPdaBmsGdsKey & ", BmsDay=" & iPdaBmsDay & ", BmsDate='" & Replace(sPdaBmsDate, "'", "''") & "', " _
-                     & "         BmsMiSu=" & dPdaBmsMiSu & ", BmsMcSu=" & dPdaBmsMcSu & ", BmsBiSu=" & dPdaBmsBiSu & ", BmsBoSu=" & dPdaBmsBoSu & ", " _
-                     & "         BmsSaSu=" & dPdaBmsSaSu & ", BmsHaSu=" & dPdaBmsHaSu & ", BmsMsbSu=" & dPdaBmsMsbSu & ", BmsMswSu=" & dPdaBmsMswSu & ", " _
-                     & "         BmsMcbSu=" & dPdaBmsMcbSu & ", BmsMcwSu=" & dPdaBmsMcwSu & ", BmsCibSu=" & dPdaBmsCibSu & ", BmsCiwSu=" & dPdaBmsCiwSu & ", " _
-                     & "         BmsDybSu=" & dPdaBmsDybSu & ", BmsDywSu=" & dPdaBmsDywSu & ", BmsBpbSu=" & dPdaBmsBpbSu & ", BmsBpwSu=" & dPdaBmsBpwSu & ", " _
-                     & "         BmsPsbSu=" & dPdaBmsPsbSu & ", BmsPswSu=" & dPdaBmsPswSu & ", BmsSsbSu=" & dPdaBmsSsbSu & ", BmsSswSu=" & dPdaBmsSswSu & " " _
-                     & " Where   BmsYear=" & iPcBmsYear & " And BmsMon=" & iPcBmsMon & " And BmsBankKey=" & dPcBmsBankKey & " And BmsGdsKey=" & dPcBmsGdsKey & " And BmsDay=" & iPcBmsDay & " "
+                     & " Set     BmsYear=" & iPcBmsYear & ", BmsMon=" & iPcBmsMon & ", BmsBankKey=" & dPcBmsBankKey & ", " _
+                     & "         BmsGdsKey=" & dPcBmsGdsKey & ", BmsDay=" & iPcBmsDay & ", BmsDate='" & Replace(sPcBmsDate, "'", "''") & "', " _
+                     & "         BmsMiSu=" & dPcBmsMiSu & ", BmsMcSu=" & dPcBmsMcSu & ", BmsBiSu=" & dPcBmsBiSu & ", BmsBoSu=" & dPcBmsBoSu & ", " _
+                     & "         BmsSaSu=" & dPcBmsSaSu & ", BmsHaSu=" & dPcBmsHaSu & ", BmsMsbSu=" & dPcBmsMsbSu & ", BmsMswSu=" & dPcBmsMswSu & ", " _
+                     & "         BmsMcbSu=" & dPcBmsMcbSu & ", BmsMcwSu=" & dPcBmsMcwSu & ", BmsCibSu=" & dPcBmsCibSu & ", BmsCiwSu=" & dPcBmsCiwSu & ", " _
+                     & "         BmsDybSu=" & dPcBmsDybSu & ", BmsDywSu=" & dPcBmsDywSu & ", BmsBpbSu=" & dPcBmsBpbSu & ", BmsBpwSu=" & dPcBmsBpwSu & ", " _
+                     & "         BmsPsbSu=" & dPcBmsPsbSu & ", BmsPswSu=" & dPcBmsPswSu & ", BmsSsbSu=" & dPcBmsSsbSu & ", BmsSswSu=" & dPcBmsSswSu & " " _
+                     & " Where   BmsYear=" & iPdaBmsYear & " And BmsMon=" & iPdaBmsMon & " And BmsBankKey=" & dPdaBmsBankKey & " And BmsGdsKey=" & dPdaBmsGdsKey & " And BmsDay=" & iPdaBmsDay & " "
 
             fsPcDelete = _
                     " Delete  from    BnkMast " _
-                    & " Where   BmsYear=" & iPcBmsYear & " And BmsMon=" & iPcBmsMon & " And BmsBankKey=" & dPcBmsBankKey & " And BmsGdsKey=" & dPcBmsGdsKey & " And BmsDay=" & iPcBmsDay & " "
+                    & " Where   BmsYear=" & iPdaBmsYear & " And BmsMon=" & iPdaBmsMon & " And BmsBankKey=" & dPdaBmsBankKey & " And BmsGdsKey=" & dPdaBmsGdsKey & " And BmsDay=" & iPdaBmsDay & " "
 
             fsPcNextDelt = _
                      " Delete  from    BnkMast " _
-                     & " Where   BmsYear=" & iPcBmsYear & " And BmsMon=" & iPcBmsMon & " And ( " _
-                     & "          (BmsYear>" & iPcBmsYear & ") " _
+                     & " Where   BmsYear=" & iPdaBmsYear & " And BmsMon=" & iPdaBmsMon & " And ( " _
+                     & "          (BmsYear>" & iPdaBmsYear & ") " _
                      & "Or " _
-                     & "          (BmsYear=" & iPcBmsYear & " And BmsMon>" & iPcBmsMon & ") " _
+                     & "          (BmsYear=" & iPdaBmsYear & " And BmsMon>" & iPdaBmsMon & ") " _
                      & "Or " _
-                     & "          (BmsYear=" & iPcBmsYear & " And BmsMon=" & iPcBmsMon & " And BmsBankKey>" & dPcBmsBankKey & ") " _
+                     & "          (BmsYear=" & iPdaBmsYear & " And BmsMon=" & iPdaBmsMon & " And BmsBankKey>" & dPdaBmsBankKey & ") " _
                      & "Or " _
-                     & "          (BmsYear=" & iPcBmsYear & " And BmsMon=" & iPcBmsMon & " And BmsBankKey=" & dPcBmsBankKey & " And BmsGdsKey>" & dPcBmsGdsKey & ") " _
+                     & "          (BmsYear=" & iPdaBmsYear & " And BmsMon=" & iPdaBmsMon & " And BmsBankKey=" & dPdaBmsBankKey & " And BmsGdsKey>" & dPdaBmsGdsKey & ") " _
                      & "Or " _
-                     & "          (BmsYear=" & iPcBmsYear & " And BmsMon=" & iPcBmsMon & " And BmsBankKey=" & dPcBmsBankKey & " And BmsGdsKey=" & dPcBmsGdsKey & " And BmsDay>=" & iPcBmsDay & ")" _
+                     & "          (BmsYear=" & iPdaBmsYear & " And BmsMon=" & iPdaBmsMon & " And BmsBankKey=" & dPdaBmsBankKey & " And BmsGdsKey=" & dPdaBmsGdsKey & " And BmsDay>=" & iPdaBmsDay & ")" _
                      & "         ) "
             ' Only the server has rows left, so each one is inserted as it is read.
             If fiPcRead = 0 And fiPdaRead = 1 Then
@@ -215,34 +215,34 @@ Partial Public Class PdaRecvFrm
                 ' Rows are matched by string comparison of the concatenated key parts. This only
                 ' follows the SQL Order by if every GsNos piece has a fixed width for all key
                 ' values in use. Otherwise the two readers fall out of step.
-                If GsNos4(iPdaBmsYear, 0) & GsNos2(iPdaBmsMon, 0) _
-                        & GsNos10(dPdaBmsBankKey, 0) & GsNos10(dPdaBmsGdsKey, 0) & GsNos2(iPdaBmsDay, 0) _
+                If GsNos4(iPcBmsYear, 0) & GsNos2(iPcBmsMon, 0) _
+                        & GsNos10(dPcBmsBankKey, 0) & GsNos10(dPcBmsGdsKey, 0) & GsNos2(iPcBmsDay, 0) _
                         = _
-                   GsNos4(iPcBmsYear, 0) & GsNos2(iPcBmsMon, 0) _
-                        & GsNos10(dPcBmsBankKey, 0) & GsNos10(dPcBmsGdsKey, 0) & GsNos2(iPcBmsDay, 0) Then
+                   GsNos4(iPdaBmsYear, 0) & GsNos2(iPdaBmsMon, 0) _
+                        & GsNos10(dPdaBmsBankKey, 0) & GsNos10(dPdaBmsGdsKey, 0) & GsNos2(iPdaBmsDay, 0) Then
                     ' BmsDate and the twenty quantity columns are compared, and equal rows are
                     ' left untouched.
-                    If Not (sPdaBmsDate = sPcBmsDate) _
-                    Or Not (dPdaBmsMiSu = dPcBmsMiSu) _
-                    Or Not (dPdaBmsMcSu = dPcBmsMcSu) _
-                    Or Not (dPdaBmsBiSu = dPcBmsBiSu) _
-                    Or Not (dPdaBmsBoSu = dPcBmsBoSu) _
-                    Or Not (dPdaBmsSaSu = dPcBmsSaSu) _
-                    Or Not (dPdaBmsHaSu = dPcBmsHaSu) _
-                    Or Not (dPdaBmsMsbSu = dPcBmsMsbSu) _
-                    Or Not (dPdaBmsMswSu = dPcBmsMswSu) _
-                    Or Not (dPdaBmsMcbSu = dPcBmsMcbSu) _
-                    Or Not (dPdaBmsMcwSu = dPcBmsMcwSu) _
-                    Or Not (dPdaBmsCibSu = dPcBmsCibSu) _
-                    Or Not (dPdaBmsCiwSu = dPcBmsCiwSu) _
-                    Or Not (dPdaBmsDybSu = dPcBmsDybSu) _
-                    Or Not (dPdaBmsDywSu = dPcBmsDywSu) _
-                    Or Not (dPdaBmsBpbSu = dPcBmsBpbSu) _
-                    Or Not (dPdaBmsBpwSu = dPcBmsBpwSu) _
-                    Or Not (dPdaBmsPsbSu = dPcBmsPsbSu) _
-                    Or Not (dPdaBmsPswSu = dPcBmsPswSu) _
-                    Or Not (dPdaBmsSsbSu = dPcBmsSsbSu) _
-                    Or Not (dPdaBmsSswSu = dPcBmsSswSu) Then
+                    If Not (sPcBmsDate = sPdaBmsDate) _
+                    Or Not (dPcBmsMiSu = dPdaBmsMiSu) _
+                    Or Not (dPcBmsMcSu = dPdaBmsMcSu) _
+                    Or Not (dPcBmsBiSu = dPdaBmsBiSu) _
+                    Or Not (dPcBmsBoSu = dPdaBmsBoSu) _
+                    Or Not (dPcBmsSaSu = dPdaBmsSaSu) _
+                    Or Not (dPcBmsHaSu = dPdaBmsHaSu) _
+                    Or Not (dPcBmsMsbSu = dPdaBmsMsbSu) _
+                    Or Not (dPcBmsMswSu = dPdaBmsMswSu) _
+                    Or Not (dPcBmsMcbSu = dPdaBmsMcbSu) _
+                    Or Not (dPcBmsMcwSu = dPdaBmsMcwSu) _
+                    Or Not (dPcBmsCibSu = dPdaBmsCibSu) _
+                    Or Not (dPcBmsCiwSu = dPdaBmsCiwSu) _
+                    Or Not (dPcBmsDybSu = dPdaBmsDybSu) _
+                    Or Not (dPcBmsDywSu = dPdaBmsDywSu) _
+                    Or Not (dPcBmsBpbSu = dPdaBmsBpbSu) _
+                    Or Not (dPcBmsBpwSu = dPdaBmsBpwSu) _
+                    Or Not (dPcBmsPsbSu = dPdaBmsPsbSu) _
+                    Or Not (dPcBmsPswSu = dPdaBmsPswSu) _
+                    Or Not (dPcBmsSsbSu = dPdaBmsSsbSu) _
+                    Or Not (dPcBmsSswSu = dPdaBmsSswSu) Then
                         GAdoCmd.CommandText = fsPcUpdate
                         fiRecCnt = GAdoCmd.ExecuteNonQuery()
                     End If
@@ -250,11 +250,11 @@ Partial Public Class PdaRecvFrm
                     ' The server key is greater, so the device row has no server match. It is
                     ' deleted, and the server row is held (fiPcRead = 2) to be compared with the
                     ' next device row.
-                    If GsNos4(iPdaBmsYear, 0) & GsNos2(iPdaBmsMon, 0) _
-                                & GsNos10(dPdaBmsBankKey, 0) & GsNos10(dPdaBmsGdsKey, 0) & GsNos2(iPdaBmsDay, 0) _
+                    If GsNos4(iPcBmsYear, 0) & GsNos2(iPcBmsMon, 0) _
+                                & GsNos10(dPcBmsBankKey, 0) & GsNos10(dPcBmsGdsKey, 0) & GsNos2(iPcBmsDay, 0) _
                                 > _
-                    GsNos4(iPcBmsYear, 0) & GsNos2(iPcBmsMon, 0) _
-                                & GsNos10(dPcBmsBankKey, 0) & GsNos10(dPcBmsGdsKey, 0) & GsNos2(iPcBmsDay, 0) Then
+                    GsNos4(iPdaBmsYear, 0) & GsNos2(iPdaBmsMon, 0) _
+                                & GsNos10(dPdaBmsBankKey, 0) & GsNos10(dPdaBmsGdsKey, 0) & GsNos2(iPdaBmsDay, 0) Then
                         GAdoCmd.CommandText = fsPcDelete
                         fiRecCnt = GAdoCmd.ExecuteNonQuery()
                         fiPcRead = 2
@@ -262,11 +262,11 @@ Partial Public Class PdaRecvFrm
                         ' The server key is smaller, so the server row is missing on the device.
                         ' It is inserted, and the device row is held (fiPdaRead = 2) for the next
                         ' comparison.
-                        If GsNos4(iPdaBmsYear, 0) & GsNos2(iPdaBmsMon, 0) _
-                                & GsNos10(dPdaBmsBankKey, 0) & GsNos10(dPdaBmsGdsKey, 0) & GsNos2(iPdaBmsDay, 0) _
+                        If GsNos4(iPcBmsYear, 0) & GsNos2(iPcBmsMon, 0) _
+                                & GsNos10(dPcBmsBankKey, 0) & GsNos10(dPcBmsGdsKey, 0) & GsNos2(iPcBmsDay, 0) _
                                 < _
-                        GsNos4(iPcBmsYear, 0) & GsNos2(iPcBmsMon, 0) _
-                                & GsNos10(dPcBmsBankKey, 0) & GsNos10(dPcBmsGdsKey, 0) & GsNos2(iPcBmsDay, 0) Then
+                        GsNos4(iPdaBmsYear, 0) & GsNos2(iPdaBmsMon, 0) _
+                                & GsNos10(dPdaBmsBankKey, 0) & GsNos10(dPdaBmsGdsKey, 0) & GsNos2(iPdaBmsDay, 0) Then
                             GAdoCmd.CommandText = fsPcInsert
                             fiRecCnt = GAdoCmd.ExecuteNonQuery()
                             fiPdaRead = 2
