@@ -19,7 +19,7 @@ Partial Module basChitWrite
         ' found, 0 if not. BadChk is the return value: 1 on completion or skip, 0 on the first
         ' failed write.
         Dim BadChk As Integer, LiBadChk As Integer
-        Dim TcgMcg As SqlCeDataReader, TcgMcgR As SqlCeDataReader
+        Dim rdMcgSum As SqlCeDataReader, rdMast As SqlCeDataReader
         Dim nMcgcnt As Long, ncount As Long
         '*****************************************************************************
         BadChk = 0
@@ -60,26 +60,26 @@ Partial Module basChitWrite
         ' right after executing, so no value is carried into the next command.
         GAdoCmd.Parameters.Clear()
         GAdoCmd.Parameters.AddWithValue("@McgDate", Mct.GsMctDate)
-        TcgMcg = GAdoCmd.ExecuteReader
+        rdMcgSum = GAdoCmd.ExecuteReader
         Try
         GAdoCmd.Parameters.Clear()
 
         nMcgcnt = 0
-        Do While TcgMcg.Read
+        Do While rdMcgSum.Read
             nMcgcnt = nMcgcnt + 1
             ' Each row is one item's totals for this slip. All three summaries below are posted
             ' for it before the next row is read.
-            fcMcgGdsKey = GcGetNullValue(TcgMcg, "McgGdsKey") : fcMcgSu = GcGetNullValue(TcgMcg, "McgSu")
-            fcMcgSuBanpum = GcGetNullValue(TcgMcg, "McgSuBanpum") : fcMcgSuPason = GcGetNullValue(TcgMcg, "McgSuPason")
+            fcMcgGdsKey = GcGetNullValue(rdMcgSum, "McgGdsKey") : fcMcgSu = GcGetNullValue(rdMcgSum, "McgSu")
+            fcMcgSuBanpum = GcGetNullValue(rdMcgSum, "McgSuBanpum") : fcMcgSuPason = GcGetNullValue(rdMcgSum, "McgSuPason")
 
-            fcMcgSu2 = GcGetNullValue(TcgMcg, "McgSu2")
-            fcMcgSu2Banpum = GcGetNullValue(TcgMcg, "McgSu2Banpum") : fcMcgSu2Pason = GcGetNullValue(TcgMcg, "McgSu2Pason")
+            fcMcgSu2 = GcGetNullValue(rdMcgSum, "McgSu2")
+            fcMcgSu2Banpum = GcGetNullValue(rdMcgSum, "McgSu2Banpum") : fcMcgSu2Pason = GcGetNullValue(rdMcgSum, "McgSu2Pason")
 
-            fcMcgHab = GcGetNullValue(TcgMcg, "McgHab")
-            fcMcgGum = GcGetNullValue(TcgMcg, "McgGum") : fcMcgBuga = GcGetNullValue(TcgMcg, "McgBuga") : fcMcgNtx = GcGetNullValue(TcgMcg, "McgNtx") : fcMcgZtax = GcGetNullValue(TcgMcg, "McgZtax")
+            fcMcgHab = GcGetNullValue(rdMcgSum, "McgHab")
+            fcMcgGum = GcGetNullValue(rdMcgSum, "McgGum") : fcMcgBuga = GcGetNullValue(rdMcgSum, "McgBuga") : fcMcgNtx = GcGetNullValue(rdMcgSum, "McgNtx") : fcMcgZtax = GcGetNullValue(rdMcgSum, "McgZtax")
 
-            fcMcgIik = GcGetNullValue(TcgMcg, "McgIik") : fcMcgChaek = GcGetNullValue(TcgMcg, "McgChaek")
-            fcMcgBanpum = GcGetNullValue(TcgMcg, "McgBanpum") : fcMcgPason = GcGetNullValue(TcgMcg, "McgPason")
+            fcMcgIik = GcGetNullValue(rdMcgSum, "McgIik") : fcMcgChaek = GcGetNullValue(rdMcgSum, "McgChaek")
+            fcMcgBanpum = GcGetNullValue(rdMcgSum, "McgBanpum") : fcMcgPason = GcGetNullValue(rdMcgSum, "McgPason")
 
 
             '3-1.GdsMast Get Chk
@@ -101,18 +101,18 @@ Partial Module basChitWrite
 
             GAdoCmd.Parameters.Clear()
             GAdoCmd.Parameters.AddWithValue("@GmsDate", Mct.GsMctDate)
-            TcgMcgR = GAdoCmd.ExecuteReader
+            rdMast = GAdoCmd.ExecuteReader
             GAdoCmd.Parameters.Clear()
 
             ncount = 0
-            Do While TcgMcgR.Read
+            Do While rdMast.Read
                 ncount = ncount + 1
                 ' A found row means update. If more than one row matches, Gms ends up holding the
                 ' last one read.
                 LiBadChk = 1
-                Call GsGdsMastRget(TcgMcgR)
+                Call GsGdsMastRget(rdMast)
             Loop
-            TcgMcgR.Close()
+            rdMast.Close()
 
             ' There is no summary row yet for this item and day. A blank record is started with
             ' the slip's key values so the write below inserts it.
@@ -129,7 +129,7 @@ Partial Module basChitWrite
 
             '3-2.GdsMast Edit
             If GiGdsMastWrite(LiBadChk, 1) <> 1 Then _
-                 TcgMcg.Close() : GoTo Record_Chk_1
+                 rdMcgSum.Close() : GoTo Record_Chk_1
 
             '4-1.CarMast Get Chk
             GAdoCmd.CommandText = " Select  CmsYear,CmsMon,CmsDay,CmsDate,CmsPsnKey,CmsGdsKey," _
@@ -145,16 +145,16 @@ Partial Module basChitWrite
 
             GAdoCmd.Parameters.Clear()
             GAdoCmd.Parameters.AddWithValue("@CmsDate", Mct.GsMctDate)
-            TcgMcgR = GAdoCmd.ExecuteReader
+            rdMast = GAdoCmd.ExecuteReader
             GAdoCmd.Parameters.Clear()
 
             ncount = 0
-            Do While TcgMcgR.Read
+            Do While rdMast.Read
                 ncount = ncount + 1
                 LiBadChk = 1
-                Call GsCarMastRget(TcgMcgR)
+                Call GsCarMastRget(rdMast)
             Loop
-            TcgMcgR.Close()
+            rdMast.Close()
 
             If ncount = 0 Then
                 ' CarMast rows are keyed by partner and item as well as by day, so a new row
@@ -171,7 +171,7 @@ Partial Module basChitWrite
             End If
 
             '4-2.CarMast Edit
-            If GiCarMastWrite(LiBadChk, 1) <> 1 Then TcgMcg.Close() : GoTo Record_Chk_1
+            If GiCarMastWrite(LiBadChk, 1) <> 1 Then rdMcgSum.Close() : GoTo Record_Chk_1
 
             '5-1.BnkMast Get Chk
             GAdoCmd.CommandText = " Select  BmsYear,BmsMon,BmsDay,BmsDate,BmsBankKey,BmsGdsKey," _
@@ -195,16 +195,16 @@ Partial Module basChitWrite
 
             GAdoCmd.Parameters.Clear()
             GAdoCmd.Parameters.AddWithValue("@BmsDate", Mct.GsMctDate)
-            TcgMcgR = GAdoCmd.ExecuteReader
+            rdMast = GAdoCmd.ExecuteReader
             GAdoCmd.Parameters.Clear()
 
             ncount = 0
-            Do While TcgMcgR.Read
+            Do While rdMast.Read
                 ncount = ncount + 1
                 LiBadChk = 1
-                Call GsBnkMastRget(TcgMcgR)
+                Call GsBnkMastRget(rdMast)
             Loop
-            TcgMcgR.Close()
+            rdMast.Close()
 
             If ncount = 0 Then
                 ' BnkMast rows are keyed by bank and item as well as by day, so a new row starts
@@ -221,12 +221,12 @@ Partial Module basChitWrite
             End If
 
             '5-2.BnkMast Edit
-            If GiBnkMastWrite(LiBadChk, 1) <> 1 Then TcgMcg.Close() : GoTo Record_Chk_1
+            If GiBnkMastWrite(LiBadChk, 1) <> 1 Then rdMcgSum.Close() : GoTo Record_Chk_1
         Loop
-        TcgMcg.Close()
+        rdMcgSum.Close()
         Finally
-            If TcgMcgR IsNot Nothing Then TcgMcgR.Close()
-            TcgMcg.Close()
+            If rdMast IsNot Nothing Then rdMast.Close()
+            rdMcgSum.Close()
         End Try
 
 
@@ -250,7 +250,7 @@ Record_End:
     '*****************************************************************************
     Public Function GiMipMastSubtract() As Integer
         Dim BadChk As Integer, LiBadChk As Integer
-        Dim TcgMcg As SqlCeDataReader, TcgMcgR As SqlCeDataReader
+        Dim rdMcgSum As SqlCeDataReader, rdMast As SqlCeDataReader
         Dim nMcgcnt As Long, ncount As Long
 
         '*****************************************************************************
@@ -291,24 +291,24 @@ Record_End:
              & "  Group By McgGdsKey "
         GAdoCmd.Parameters.Clear()
         GAdoCmd.Parameters.AddWithValue("@McgDate", Mct.GsMctDate)
-        TcgMcg = GAdoCmd.ExecuteReader
+        rdMcgSum = GAdoCmd.ExecuteReader
         Try
         GAdoCmd.Parameters.Clear()
 
         nMcgcnt = 0
-        Do While TcgMcg.Read
+        Do While rdMcgSum.Read
             nMcgcnt = nMcgcnt + 1
-            fcMcgGdsKey = GcGetNullValue(TcgMcg, "McgGdsKey") : fcMcgSu = GcGetNullValue(TcgMcg, "McgSu")
-            fcMcgSuBanpum = GcGetNullValue(TcgMcg, "McgSuBanpum") : fcMcgSuPason = GcGetNullValue(TcgMcg, "McgSuPason")
+            fcMcgGdsKey = GcGetNullValue(rdMcgSum, "McgGdsKey") : fcMcgSu = GcGetNullValue(rdMcgSum, "McgSu")
+            fcMcgSuBanpum = GcGetNullValue(rdMcgSum, "McgSuBanpum") : fcMcgSuPason = GcGetNullValue(rdMcgSum, "McgSuPason")
 
-            fcMcgSu2 = GcGetNullValue(TcgMcg, "McgSu2")
-            fcMcgSu2Banpum = GcGetNullValue(TcgMcg, "McgSu2Banpum") : fcMcgSu2Pason = GcGetNullValue(TcgMcg, "McgSu2Pason")
+            fcMcgSu2 = GcGetNullValue(rdMcgSum, "McgSu2")
+            fcMcgSu2Banpum = GcGetNullValue(rdMcgSum, "McgSu2Banpum") : fcMcgSu2Pason = GcGetNullValue(rdMcgSum, "McgSu2Pason")
 
-            fcMcgHab = GcGetNullValue(TcgMcg, "McgHab")
-            fcMcgGum = GcGetNullValue(TcgMcg, "McgGum") : fcMcgBuga = GcGetNullValue(TcgMcg, "McgBuga") : fcMcgNtx = GcGetNullValue(TcgMcg, "McgNtx") : fcMcgZtax = GcGetNullValue(TcgMcg, "McgZtax")
+            fcMcgHab = GcGetNullValue(rdMcgSum, "McgHab")
+            fcMcgGum = GcGetNullValue(rdMcgSum, "McgGum") : fcMcgBuga = GcGetNullValue(rdMcgSum, "McgBuga") : fcMcgNtx = GcGetNullValue(rdMcgSum, "McgNtx") : fcMcgZtax = GcGetNullValue(rdMcgSum, "McgZtax")
 
-            fcMcgIik = GcGetNullValue(TcgMcg, "McgIik") : fcMcgChaek = GcGetNullValue(TcgMcg, "McgChaek")
-            fcMcgBanpum = GcGetNullValue(TcgMcg, "McgBanpum") : fcMcgPason = GcGetNullValue(TcgMcg, "McgPason")
+            fcMcgIik = GcGetNullValue(rdMcgSum, "McgIik") : fcMcgChaek = GcGetNullValue(rdMcgSum, "McgChaek")
+            fcMcgBanpum = GcGetNullValue(rdMcgSum, "McgBanpum") : fcMcgPason = GcGetNullValue(rdMcgSum, "McgPason")
 
 
             '3-1.GdsMast Get Chk
@@ -330,16 +330,16 @@ Record_End:
 
             GAdoCmd.Parameters.Clear()
             GAdoCmd.Parameters.AddWithValue("@GmsDate", Mct.GsMctDate)
-            TcgMcgR = GAdoCmd.ExecuteReader
+            rdMast = GAdoCmd.ExecuteReader
             GAdoCmd.Parameters.Clear()
 
             ncount = 0
-            Do While TcgMcgR.Read
+            Do While rdMast.Read
                 ncount = ncount + 1
                 LiBadChk = 1
-                Call GsGdsMastRget(TcgMcgR)
+                Call GsGdsMastRget(rdMast)
             Loop
-            TcgMcgR.Close()
+            rdMast.Close()
 
             If ncount = 0 Then
                 LiBadChk = 0
@@ -354,7 +354,7 @@ Record_End:
 
             '3-2.GdsMast Edit
             If GiGdsMastWrite(LiBadChk, 2) <> 1 Then _
-                 TcgMcg.Close() : GoTo Record_Chk_1s
+                 rdMcgSum.Close() : GoTo Record_Chk_1s
 
             '4-1.CarMast Get Chk
             GAdoCmd.CommandText = " Select  CmsYear,CmsMon,CmsDay,CmsDate,CmsPsnKey,CmsGdsKey," _
@@ -370,16 +370,16 @@ Record_End:
 
             GAdoCmd.Parameters.Clear()
             GAdoCmd.Parameters.AddWithValue("@CmsDate", Mct.GsMctDate)
-            TcgMcgR = GAdoCmd.ExecuteReader
+            rdMast = GAdoCmd.ExecuteReader
             GAdoCmd.Parameters.Clear()
 
             ncount = 0
-            Do While TcgMcgR.Read
+            Do While rdMast.Read
                 ncount = ncount + 1
                 LiBadChk = 1
-                Call GsCarMastRget(TcgMcgR)
+                Call GsCarMastRget(rdMast)
             Loop
-            TcgMcgR.Close()
+            rdMast.Close()
 
             If ncount = 0 Then
                 LiBadChk = 0
@@ -394,7 +394,7 @@ Record_End:
             End If
 
             '4-2.CarMast Edit
-            If GiCarMastWrite(LiBadChk, 2) <> 1 Then TcgMcg.Close() : GoTo Record_Chk_1s
+            If GiCarMastWrite(LiBadChk, 2) <> 1 Then rdMcgSum.Close() : GoTo Record_Chk_1s
 
             '5-1.BnkMast Get Chk
             GAdoCmd.CommandText = " Select  BmsYear,BmsMon,BmsDay,BmsDate,BmsBankKey,BmsGdsKey," _
@@ -418,16 +418,16 @@ Record_End:
 
             GAdoCmd.Parameters.Clear()
             GAdoCmd.Parameters.AddWithValue("@BmsDate", Mct.GsMctDate)
-            TcgMcgR = GAdoCmd.ExecuteReader
+            rdMast = GAdoCmd.ExecuteReader
             GAdoCmd.Parameters.Clear()
 
             ncount = 0
-            Do While TcgMcgR.Read
+            Do While rdMast.Read
                 ncount = ncount + 1
                 LiBadChk = 1
-                Call GsBnkMastRget(TcgMcgR)
+                Call GsBnkMastRget(rdMast)
             Loop
-            TcgMcgR.Close()
+            rdMast.Close()
 
             If ncount = 0 Then
                 LiBadChk = 0
@@ -442,12 +442,12 @@ Record_End:
             End If
 
             '5-2.BnkMast Edit
-            If GiBnkMastWrite(LiBadChk, 2) <> 1 Then TcgMcg.Close() : GoTo Record_Chk_1s
+            If GiBnkMastWrite(LiBadChk, 2) <> 1 Then rdMcgSum.Close() : GoTo Record_Chk_1s
         Loop
-        TcgMcg.Close()
+        rdMcgSum.Close()
         Finally
-            If TcgMcgR IsNot Nothing Then TcgMcgR.Close()
-            TcgMcg.Close()
+            If rdMast IsNot Nothing Then rdMast.Close()
+            rdMcgSum.Close()
         End Try
 
 

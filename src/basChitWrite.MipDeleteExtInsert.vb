@@ -3,21 +3,21 @@ Imports bbPDAapi
 Partial Module basChitWrite
 	'----------------------------------------------------------------------------------------------
 	Public Function GtMipChitDelete() As String
-		Dim GrdtReadMct As SqlCeDataReader = Nothing
+		Dim rdMipChit As SqlCeDataReader = Nothing
 		Dim GlRowCount As Long
 		Dim iGoods As Integer
-		Dim GsSqlError As String
-		Dim GtdaTrans As SqlCeTransaction
+		Dim sRes As String
+		Dim Tran As SqlCeTransaction
 		'----------------------------------------------------------------------------------------------
-		GtdaTrans = basCommon.GAdoCon.BeginTransaction()
-		GsSqlError = "?"
+		Tran = basCommon.GAdoCon.BeginTransaction()
+		sRes = "?"
 		GsWrtChtErr = ""
 		' After a delete, 0 here tells the caller that no new slip number was written.
 		GoWrtChtNo = 0									' 전표번호 클리어	
 		Call GtMoveMctToBack()
 		Call GtMoveMcgToBack()
 		'-------------------------------------------------------------------------- MipChit 자료잇는지 검사
-		basCommon.GAdoCmd.Transaction = GtdaTrans
+		basCommon.GAdoCmd.Transaction = Tran
 		basCommon.GAdoCmd.CommandText = " Select " & _
 			" * " & _
 			" From " & _
@@ -31,18 +31,18 @@ Partial Module basChitWrite
 			"    And   MctChtNo=" & Mct.GoMctChtNo & _
 			" "
 		Try
-		GrdtReadMct = basCommon.GAdoCmd.ExecuteReader()
+		rdMipChit = basCommon.GAdoCmd.ExecuteReader()
 		' The key values are already joined into the command text, so clearing Mct here does not
 		' change the query.
 		Call GtMipChitClear()
 		Call GtMipGodsClear()
 		'----------------------------------------------------------------------------------------------
 		GlRowCount = 0
-		Do Until Not GrdtReadMct.Read
+		Do Until Not rdMipChit.Read
 			GlRowCount = GlRowCount + 1
-			Call GsMipChitRget(GrdtReadMct)
+			Call GsMipChitRget(rdMipChit)
 		Loop
-		GrdtReadMct.Close()
+		rdMipChit.Close()
 		If GlRowCount <> 0 Then													' MipChit 자료 있음
 			Call GtComputePtsList(Mct.GcMctHab, Mct.GcMctDc, Mct.GcMctJikup)
 			'-------------------------------------------------------------------- MipGdos 자료잇는지 검사
@@ -57,16 +57,16 @@ Partial Module basChitWrite
 				"   And   McgDay=" & Mct.GiMctDay & " " & _
 				"   And   McgDate='" & Replace(Mct.GsMctDate, "'", "''") & "' " & _
 				"   And   McgChtNo=" & Mct.GoMctChtNo & " "
-			GrdtReadMct = basCommon.GAdoCmd.ExecuteReader()
+			rdMipChit = basCommon.GAdoCmd.ExecuteReader()
 			'----------------------------------------------------------------------------------------------
 			GlRowCount = 0
-			Do Until Not GrdtReadMct.Read
+			Do Until Not rdMipChit.Read
 				GlRowCount = GlRowCount + 1
 				' Rows fill Mcg from index 1 in read order. The log loop below skips entries whose
 				' goods key is 0.
-				Call GsMipGodsRget(GrdtReadMct, GlRowCount)
+				Call GsMipGodsRget(rdMipChit, GlRowCount)
 			Loop
-			GrdtReadMct.Close()
+			rdMipChit.Close()
 			'------------------------------------------------- MipMast 갱신 대상이 아니거나 갱신이 성공하면
 			If Not (Mct.GiMctIO = 1 Or (Mct.GiMctIO = 2 And Mct.GiMctSss10 = 0)) _
 			OrElse GiMipMastSubtract() = 1 Then
@@ -144,25 +144,25 @@ Partial Module basChitWrite
 				If GsDeleteChtLogs(Mct.GiMctYear, Mct.GiMctMon, Mct.GiMctDay, _
 								   iClgChit, iClgSel, Mct.GoMctChtNo, sClgText) = "" _
 				Then
-					GsSqlError = ""
-					GtdaTrans.Commit()
-					GtdaTrans.Dispose()
-					GtMipChitDelete = GsSqlError
+					sRes = ""
+					Tran.Commit()
+					Tran.Dispose()
+					GtMipChitDelete = sRes
 					Exit Function
 				End If
 			End If
-			GsSqlError = Trim(Str(Err.Number)) & " : " & Err.Description
+			sRes = Trim(Str(Err.Number)) & " : " & Err.Description
 			GsWrtChtErr = GsWrtChtErr + "[GsMipChitDelete]"
 		End If
 		Catch ex As Exception
-			If GrdtReadMct IsNot Nothing Then GrdtReadMct.Close()
-			GsSqlError = ex.Message
+			If rdMipChit IsNot Nothing Then rdMipChit.Close()
+			sRes = ex.Message
 			GsWrtChtErr = GsWrtChtErr + "[GsMipChitDelete]"
 		End Try
 		' Also reached when no MipChit row matches, in which case the result stays "?".
-		GtdaTrans.Rollback()
-		GtdaTrans.Dispose()
-		GtMipChitDelete = GsSqlError
+		Tran.Rollback()
+		Tran.Dispose()
+		GtMipChitDelete = sRes
 	End Function
 	'----------------------------------------------------------------------------------------------
 	Public Sub GtComputePtsList(ByVal cMech As Decimal, ByVal cDc As Decimal, ByVal cSugum As Decimal)
@@ -202,21 +202,21 @@ Partial Module basChitWrite
 	End Sub
 	'----------------------------------------------------------------------------------------------
 	Public Function GtExtChitInsert() As String
-		Dim GrdtReadExt As SqlCeDataReader
+		Dim rdExtChit As SqlCeDataReader
 		Dim GlRowCount As Long
 		Dim iGoods As Integer
-		Dim GsSqlError As String
-		Dim GtdaTrans As SqlCeTransaction
+		Dim sRes As String
+		Dim Tran As SqlCeTransaction
 		'----------------------------------------------------------------------------------------------
-		GtdaTrans = basCommon.GAdoCon.BeginTransaction()
-		GsSqlError = "?"
+		Tran = basCommon.GAdoCon.BeginTransaction()
+		sRes = "?"
 		GsWrtChtErr = ""
 		GoWrtChtNo = Ect.GoEctChtNo										' 전표번호 저장	
 		foBackChtNo = Ect.GoEctChtNo										' 전표번호 Backup	
 		Call GtMoveEctToBack()
 		Call GtMoveEcgToBack()
 		'-------------------------------------------------------------------------- ExtChit 자료잇는지 검사
-		basCommon.GAdoCmd.Transaction = GtdaTrans
+		basCommon.GAdoCmd.Transaction = Tran
 		' Repeats until no ExtChit row has this key. Each time the number is taken,
 		' foExtFindLastNo supplies a new one and it is checked again.
 		Do
@@ -232,12 +232,12 @@ Partial Module basChitWrite
 				"    And   EctDate='" & Replace(Ect.GsEctDate, "'", "''") & "'" & _
 				"    And   EctChtNo=" & Ect.GoEctChtNo & _
 				" "
-			GrdtReadExt = basCommon.GAdoCmd.ExecuteReader()
+			rdExtChit = basCommon.GAdoCmd.ExecuteReader()
 			GlRowCount = 0
-			Do Until Not GrdtReadExt.Read
+			Do Until Not rdExtChit.Read
 				GlRowCount = GlRowCount + 1
 			Loop
-			GrdtReadExt.Close()
+			rdExtChit.Close()
 			If GlRowCount <= 0 Then
 				Exit Do
 			Else
@@ -292,24 +292,24 @@ Partial Module basChitWrite
 			' GoWrtChtNo stays nonzero only when the requested slip number was taken and a free
 			' one was stored instead, so callers can tell that the number changed.
 			If GoWrtChtNo = foBackChtNo Then GoWrtChtNo = 0
-			GsSqlError = ""
-			GtdaTrans.Commit()
+			sRes = ""
+			Tran.Commit()
 		Else
 			GoWrtChtNo = 0
-			GsSqlError = Trim(Str(Err.Number)) & " : " & Err.Description
+			sRes = Trim(Str(Err.Number)) & " : " & Err.Description
 			GsWrtChtErr = GsWrtChtErr + "[GsExtChitInsert]"
-			GtdaTrans.Rollback()
+			Tran.Rollback()
 		End If
 		Catch ex As Exception
 			GoWrtChtNo = 0
-			GsSqlError = ex.Message
+			sRes = ex.Message
 			GsWrtChtErr = GsWrtChtErr + "[GsExtChitInsert]"
-			GtdaTrans.Rollback()
+			Tran.Rollback()
 		End Try
-		GtdaTrans.Dispose()
+		Tran.Dispose()
 		' Ect keeps the number the caller asked for, even after a commit. The number actually
 		' stored is reported only through GoWrtChtNo.
 		Ect.GoEctChtNo = foBackChtNo
-		GtExtChitInsert = GsSqlError
+		GtExtChitInsert = sRes
 	End Function
 End Module

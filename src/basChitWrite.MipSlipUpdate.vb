@@ -10,7 +10,7 @@ Partial Module basChitWrite
     Public Function GtMipChitUpdate() As String
 
         Dim AdoTran As SqlCeTransaction
-        Dim AdoRsT As SqlCeDataReader = Nothing
+        Dim oRd As SqlCeDataReader = Nothing
         Dim totRd As Long, i As Integer
         Dim sChtLogErr As String = ""
 
@@ -38,16 +38,16 @@ Partial Module basChitWrite
         ' ones from reaching the next statement.
         GAdoCmd.Parameters.Clear()
         GAdoCmd.Parameters.Add(New SqlCeParameter("@MctDate", Mct.GsMctDate))
-        AdoRsT = GAdoCmd.ExecuteReader
+        oRd = GAdoCmd.ExecuteReader
         GAdoCmd.Parameters.Clear()
         Call GtMipChitClear()
         Call GtMipGodsClear()
         totRd = 0
-        While AdoRsT.Read
+        While oRd.Read
             totRd += 1
-            Call GsMipChitRget(AdoRsT)
+            Call GsMipChitRget(oRd)
         End While
-        AdoRsT.Close()
+        oRd.Close()
 
         ' Zero rows means the voucher is gone. The result stays "?" and everything rolls back.
         If totRd <> 0 Then
@@ -65,16 +65,16 @@ Partial Module basChitWrite
                                & ""
             GAdoCmd.Parameters.Clear()
             GAdoCmd.Parameters.Add(New SqlCeParameter("@McgDate", Mct.GsMctDate))
-            AdoRsT = GAdoCmd.ExecuteReader
+            oRd = GAdoCmd.ExecuteReader
             GAdoCmd.Parameters.Clear()
             totRd = 0
-            While AdoRsT.Read
+            While oRd.Read
                 totRd += 1
                 ' The running count is the slot number, so lines fill Mcg from slot 1 in the order
                 ' the reader returns them.
-                Call GsMipGodsRget(AdoRsT, totRd)
+                Call GsMipGodsRget(oRd, totRd)
             End While
-            AdoRsT.Close()
+            oRd.Close()
             '_delete sql
             If (Mct.GiMctIO = 1 Or Mct.GiMctIO = 2 And Mct.GiMctSss10 = 0) AndAlso GiMipMastSubtract() <> 1 Then
             Else
@@ -330,7 +330,7 @@ Partial Module basChitWrite
             GsWrtChtErr = GsWrtChtErr & "[GsMipChitUpdate]"
         End If
         Catch ex As Exception
-            If AdoRsT IsNot Nothing Then AdoRsT.Close()
+            If oRd IsNot Nothing Then oRd.Close()
             GAdoCmd.Parameters.Clear()
             GtMipChitUpdate = Trim(Str(Err.Number)) & " : " & ex.Message
             GsWrtChtErr = GsWrtChtErr & "[GsMipChitUpdate]"
