@@ -46,9 +46,9 @@ Public Class LogOnFrm
             LogEnterCmd.Enabled = False
             GtDoEvents()
 
-            Dim GAdoReader As System.Data.SqlServerCe.SqlCeDataReader = Nothing
-            Dim GoCount As Long
-            Dim GiDbCol As Integer
+            Dim oRd As System.Data.SqlServerCe.SqlCeDataReader = Nothing
+            Dim lCnt As Long
+            Dim iCol As Integer
             Dim sLogPwd As String = ""
             Dim sLgsPwd As String
 
@@ -75,17 +75,17 @@ Public Class LogOnFrm
             '* Sql Read Start
             '****************************************************************
             GAdoCmd.CommandText = " Select * From LogOn "
-            GAdoReader = GAdoCmd.ExecuteReader()
-            GoCount = 0
-            Do While GAdoReader.Read()
-                GoCount = GoCount + 1
+            oRd = GAdoCmd.ExecuteReader()
+            lCnt = 0
+            Do While oRd.Read()
+                lCnt = lCnt + 1
             Loop
-            GAdoReader.Close()
+            oRd.Close()
 
-            If GoCount = 0 Then
+            If lCnt = 0 Then
                 GAdoCmd.CommandText = " Insert Into LogOn(LogID, LogPwd, LogPsnKey, LogBigo, LogSel10, LogSel9, LogSel8, LogSel7) " & _
                                                 " Values('Admin','Admin','0','초기작업','0','0','0','0') "
-                GoCount = GAdoCmd.ExecuteNonQuery()
+                lCnt = GAdoCmd.ExecuteNonQuery()
             End If
 
             GAdoCmd.CommandText = " Select  A.LogID, A.LogPwd, A.LogPsnKey, B.PcdNo, B.PcdName, C.LgsPwd, " & _
@@ -95,32 +95,32 @@ Public Class LogOnFrm
                                 " Where   A.LogID=@LogID "
             GAdoCmd.Parameters.Clear()
             GAdoCmd.Parameters.AddWithValue("@LogID", GsLogID)
-            GAdoReader = GAdoCmd.ExecuteReader()
-            GoCount = 0
-            Do While GAdoReader.Read()
-                GoCount = GoCount + 1
+            oRd = GAdoCmd.ExecuteReader()
+            lCnt = 0
+            Do While oRd.Read()
+                lCnt = lCnt + 1
 
-                GiDbCol = GAdoReader.GetOrdinal("LogID")        '사용자 ID
-                If GAdoReader.IsDBNull(GiDbCol).ToString = "False" Then GsUserID = Trim(GAdoReader.GetString(GiDbCol)) Else GsUserID = ""
-                GiDbCol = GAdoReader.GetOrdinal("LogPwd")       '비밀번호 (입력)
-                If GAdoReader.IsDBNull(GiDbCol).ToString = "False" Then sLogPwd = Trim(GAdoReader.GetString(GiDbCol)) Else sLogPwd = ""
-                GiDbCol = GAdoReader.GetOrdinal("LogPsnKey")    ' LogOn Key
-                If GAdoReader.IsDBNull(GiDbCol).ToString = "False" Then GcUserKey = GAdoReader.GetDecimal(GiDbCol) Else GcUserKey = 0
-                GiDbCol = GAdoReader.GetOrdinal("PcdName")      '직원 성명
-                If GAdoReader.IsDBNull(GiDbCol).ToString = "False" Then GsUserName = Trim(GAdoReader.GetString(GiDbCol)) Else GsUserName = ""
-                GiDbCol = GAdoReader.GetOrdinal("LgsPwd")       '암호화된 비밀번호
-                If GAdoReader.IsDBNull(GiDbCol).ToString = "False" Then sLgsPwd = Trim(GAdoReader.GetString(GiDbCol)) Else sLgsPwd = ""
-                GiDbCol = GAdoReader.GetOrdinal("PcdNo")        '사원 검색용
-                If GAdoReader.IsDBNull(GiDbCol).ToString = "False" Then GoUserNo = CLng(GAdoReader.GetDecimal(GiDbCol)) Else GoUserNo = 0
+                iCol = oRd.GetOrdinal("LogID")        '사용자 ID
+                If oRd.IsDBNull(iCol).ToString = "False" Then GsUserID = Trim(oRd.GetString(iCol)) Else GsUserID = ""
+                iCol = oRd.GetOrdinal("LogPwd")       '비밀번호 (입력)
+                If oRd.IsDBNull(iCol).ToString = "False" Then sLogPwd = Trim(oRd.GetString(iCol)) Else sLogPwd = ""
+                iCol = oRd.GetOrdinal("LogPsnKey")    ' LogOn Key
+                If oRd.IsDBNull(iCol).ToString = "False" Then GcUserKey = oRd.GetDecimal(iCol) Else GcUserKey = 0
+                iCol = oRd.GetOrdinal("PcdName")      '직원 성명
+                If oRd.IsDBNull(iCol).ToString = "False" Then GsUserName = Trim(oRd.GetString(iCol)) Else GsUserName = ""
+                iCol = oRd.GetOrdinal("LgsPwd")       '암호화된 비밀번호
+                If oRd.IsDBNull(iCol).ToString = "False" Then sLgsPwd = Trim(oRd.GetString(iCol)) Else sLgsPwd = ""
+                iCol = oRd.GetOrdinal("PcdNo")        '사원 검색용
+                If oRd.IsDBNull(iCol).ToString = "False" Then GoUserNo = CLng(oRd.GetDecimal(iCol)) Else GoUserNo = 0
 
-                GiDbCol = GAdoReader.GetOrdinal("LogSel10")     'Sel10
-                If GAdoReader.IsDBNull(GiDbCol).ToString = "False" Then GiLogEnc = CInt(Val(Trim(GAdoReader.GetString(GiDbCol)))) Else GiLogEnc = 0
-                GiDbCol = GAdoReader.GetOrdinal("LogSel9")      'Sel9
-                If GAdoReader.IsDBNull(GiDbCol).ToString = "False" Then GsUserTsView = CInt(Val(Trim(GAdoReader.GetString(GiDbCol)))) Else GsUserTsView = 0
-                GiDbCol = GAdoReader.GetOrdinal("LogSel8")      'Sel8
-                If GAdoReader.IsDBNull(GiDbCol).ToString = "False" Then GsUserDanChg = CInt(Val(Trim(GAdoReader.GetString(GiDbCol)))) Else GsUserDanChg = 0
-                GiDbCol = GAdoReader.GetOrdinal("LogSel7")      'Sel7
-                If GAdoReader.IsDBNull(GiDbCol).ToString = "False" Then GsUserJumChg = CInt(Val(Trim(GAdoReader.GetString(GiDbCol)))) Else GsUserJumChg = 0
+                iCol = oRd.GetOrdinal("LogSel10")     'Sel10
+                If oRd.IsDBNull(iCol).ToString = "False" Then GiLogEnc = CInt(Val(Trim(oRd.GetString(iCol)))) Else GiLogEnc = 0
+                iCol = oRd.GetOrdinal("LogSel9")      'Sel9
+                If oRd.IsDBNull(iCol).ToString = "False" Then GsUserTsView = CInt(Val(Trim(oRd.GetString(iCol)))) Else GsUserTsView = 0
+                iCol = oRd.GetOrdinal("LogSel8")      'Sel8
+                If oRd.IsDBNull(iCol).ToString = "False" Then GsUserDanChg = CInt(Val(Trim(oRd.GetString(iCol)))) Else GsUserDanChg = 0
+                iCol = oRd.GetOrdinal("LogSel7")      'Sel7
+                If oRd.IsDBNull(iCol).ToString = "False" Then GsUserJumChg = CInt(Val(Trim(oRd.GetString(iCol)))) Else GsUserJumChg = 0
 
                 '****************************************************************
                 '* Encoding Check
@@ -129,11 +129,11 @@ Public Class LogOnFrm
                 If sLgsPwd <> "" Then sLogPwd = GsStringDecoding(sLgsPwd)
 
             Loop
-            GAdoReader.Close()
+            oRd.Close()
             GAdoCmd.Parameters.Clear()
 
             Catch ex As Exception
-                If GAdoReader IsNot Nothing Then GAdoReader.Close()
+                If oRd IsNot Nothing Then oRd.Close()
                 GAdoCmd.Parameters.Clear()
                 LogEnterCmd.Enabled = True
                 GtMouseWait(0)
@@ -150,7 +150,7 @@ Public Class LogOnFrm
             '****************************************************************
             '* MSG
             '****************************************************************
-            If GoCount = 1 Then
+            If lCnt = 1 Then
                 If sLogPwd <> "" Then
                     If GsUpperToLow(GsLogPass) = GsUpperToLow(sLogPwd) Then
                         GoTo LogDbChgFr

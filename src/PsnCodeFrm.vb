@@ -27,7 +27,7 @@ Public Class PsnCodeFrm
     ''' </summary>
     Private Sub ftDisplayPsnCode()
 
-        Dim GAdoReader As SqlCeDataReader
+        Dim oRd As SqlCeDataReader
         Dim iFldNo As Integer
         Dim lRecCnt As Long
         Dim cPcdBank, cPcdBankNo, cPcdBankPsn, cPcdBigo1, cPcdBigo2 As String
@@ -95,428 +95,428 @@ Public Class PsnCodeFrm
         ' Only rows whose PcdNo equals GcPsnCodeNos are read, and the value is passed as a
         ' parameter rather than pasted into the SQL text.
         GAdoCmd.Parameters.AddWithValue("@PcdNo", GcPsnCodeNos)
-        GAdoReader = GAdoCmd.ExecuteReader()
+        oRd = GAdoCmd.ExecuteReader()
         lRecCnt = 0
         ' Every row overwrites the same variables, so if several rows share PcdNo, the last row
         ' read is the one displayed. lRecCnt counts the rows only so the display step can tell "no
         ' match" from "found".
-        Do While GAdoReader.Read
+        Do While oRd.Read
             lRecCnt = lRecCnt + 1
-            iFldNo = GAdoReader.GetOrdinal("PcdKey")
+            iFldNo = oRd.GetOrdinal("PcdKey")
             ' IsDBNull returns a Boolean whose ToString is "False" or "True", so this test means
             ' "not null". A null column leaves 0 for numbers and "" for strings, never Nothing,
             ' and every field below follows the same rule.
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
                 ' GetValue returns the column in its stored numeric type, and CDec converts it to
                 ' Decimal. A value that Decimal cannot hold throws here.
-                nPcdKey = CDec(GAdoReader.GetValue(iFldNo))
+                nPcdKey = CDec(oRd.GetValue(iFldNo))
             Else
                 nPcdKey = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdNo")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdNo = CDec(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdNo")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdNo = CDec(oRd.GetValue(iFldNo))
             Else
                 nPcdNo = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdName")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
+            iFldNo = oRd.GetOrdinal("PcdName")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
                 ' Trim removes leading and trailing spaces, e.g. a padded "ABC   " is stored as
                 ' "ABC". Every string column below is trimmed the same way.
-                cPcdName = Trim(GAdoReader.GetString(iFldNo))
+                cPcdName = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdName = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdHanja")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdHanja = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdHanja")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdHanja = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdHanja = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdJumin")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdJumin = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdJumin")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdJumin = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdJumin = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdEmail")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdEmail = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdEmail")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdEmail = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdEmail = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBirthSel")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdBirthSel = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBirthSel")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdBirthSel = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdBirthSel = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBirth")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdBirth = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBirth")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdBirth = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdBirth = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdWife")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdWife = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdWife")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdWife = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdWife = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdWifeBirthSel")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdWifeBirthSel = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdWifeBirthSel")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdWifeBirthSel = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdWifeBirthSel = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdWifeBirth")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdWifeBirth = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdWifeBirth")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdWifeBirth = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdWifeBirth = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdMarryDate")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdMarryDate = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdMarryDate")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdMarryDate = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdMarryDate = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBuseo")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdBuseo = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBuseo")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdBuseo = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdBuseo = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdJickcheck")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdJickcheck = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdJickcheck")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdJickcheck = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdJickcheck = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdPost")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPost = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdPost")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPost = Trim(oRd.GetString(iFldNo))
             Else
                 cPost = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdJuso")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdJuso = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdJuso")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdJuso = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdJuso = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdOrgJuso")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cOrgJuso = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdOrgJuso")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cOrgJuso = Trim(oRd.GetString(iFldNo))
             Else
                 cOrgJuso = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdTele1")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cTele1 = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdTele1")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cTele1 = Trim(oRd.GetString(iFldNo))
             Else
                 cTele1 = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdTele2")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cTele2 = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdTele2")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cTele2 = Trim(oRd.GetString(iFldNo))
             Else
                 cTele2 = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdMbTele")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdMbTele = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdMbTele")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdMbTele = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdMbTele = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdYcomp")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdYcomp = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdYcomp")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdYcomp = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdYcomp = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdHakryuk")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdHakryuk = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdHakryuk")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdHakryuk = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdHakryuk = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdJungong")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdJungong = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdJungong")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdJungong = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdJungong = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdMyonho")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdMyonho = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdMyonho")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdMyonho = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdMyonho = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBlood")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdBlood = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBlood")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdBlood = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdBlood = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdLive")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdLive = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdLive")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdLive = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdLive = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdFamily")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
+            iFldNo = oRd.GetOrdinal("PcdFamily")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
                 ' CLng rounds a fractional value to the nearest even integer, e.g. 2.5 becomes 2
                 ' and 3.5 becomes 4. A value beyond the Long range throws an OverflowException.
-                lPcdFamily = CLng(GAdoReader.GetValue(iFldNo))
+                lPcdFamily = CLng(oRd.GetValue(iFldNo))
             Else
                 lPcdFamily = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdCarNumber")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdCarNumber = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdCarNumber")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdCarNumber = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdCarNumber = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSangcha")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
+            iFldNo = oRd.GetOrdinal("PcdSangcha")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
                 ' Only a stored value of exactly 1 shows "자동" in PsnSangHaLbl. Every other value,
                 ' including null read as 0, shows nothing.
-                lPcdSangcha = CLng(GAdoReader.GetValue(iFldNo))
+                lPcdSangcha = CLng(oRd.GetValue(iFldNo))
             Else
                 lPcdSangcha = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBank")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdBank = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBank")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdBank = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdBank = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBankNo")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdBankNo = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBankNo")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdBankNo = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdBankNo = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBankPsn")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdBankPsn = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBankPsn")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdBankPsn = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdBankPsn = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSel1")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSel1 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSel1")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSel1 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSel1 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSel2")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSel2 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSel2")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSel2 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSel2 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSel3")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSel3 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSel3")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSel3 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSel3 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdGrubKey")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdGrubKey = CDec(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdGrubKey")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdGrubKey = CDec(oRd.GetValue(iFldNo))
             Else
                 nPcdGrubKey = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBuru1Key")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdBuru1Key = CDec(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBuru1Key")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdBuru1Key = CDec(oRd.GetValue(iFldNo))
             Else
                 nPcdBuru1Key = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBuru2Key")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdBuru2Key = CDec(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBuru2Key")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdBuru2Key = CDec(oRd.GetValue(iFldNo))
             Else
                 nPcdBuru2Key = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBuru3Key")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdBuru3Key = CDec(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBuru3Key")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdBuru3Key = CDec(oRd.GetValue(iFldNo))
             Else
                 nPcdBuru3Key = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdStDate")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdStDate = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdStDate")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdStDate = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdStDate = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdEdDate")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdEdDate = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdEdDate")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdEdDate = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdEdDate = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdOutBigo")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdOutBigo = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdOutBigo")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdOutBigo = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdOutBigo = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdInDate")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdInDate = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdInDate")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdInDate = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdInDate = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdUpDate")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdUpDate = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdUpDate")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdUpDate = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdUpDate = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBigo1")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdBigo1 = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBigo1")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdBigo1 = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdBigo1 = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdBigo2")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdBigo2 = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdBigo2")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdBigo2 = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdBigo2 = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdWrtDate")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdWrtDate = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdWrtDate")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdWrtDate = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdWrtDate = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdWrtTime")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                cPcdWrtTime = Trim(GAdoReader.GetString(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdWrtTime")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                cPcdWrtTime = Trim(oRd.GetString(iFldNo))
             Else
                 cPcdWrtTime = ""
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSss1")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSss1 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSss1")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSss1 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSss1 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSss2")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSss2 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSss2")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSss2 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSss2 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSss3")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSss3 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSss3")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSss3 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSss3 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSss4")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
+            iFldNo = oRd.GetOrdinal("PcdSss4")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
                 ' Only a stored value of exactly 1 shows "퇴사" in PsnSeltLbl. Null is read as 0 and
                 ' shows nothing.
-                nPcdSss4 = CLng(GAdoReader.GetValue(iFldNo))
+                nPcdSss4 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSss4 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSss5")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSss5 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSss5")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSss5 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSss5 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSss6")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSss6 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSss6")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSss6 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSss6 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSss7")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSss7 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSss7")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSss7 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSss7 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSss8")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSss8 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSss8")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSss8 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSss8 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSss9")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSss9 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSss9")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSss9 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSss9 = 0
             End If
 
-            iFldNo = GAdoReader.GetOrdinal("PcdSss10")
-            If GAdoReader.IsDBNull(iFldNo).ToString = "False" Then
-                nPcdSss10 = CLng(GAdoReader.GetValue(iFldNo))
+            iFldNo = oRd.GetOrdinal("PcdSss10")
+            If oRd.IsDBNull(iFldNo).ToString = "False" Then
+                nPcdSss10 = CLng(oRd.GetValue(iFldNo))
             Else
                 nPcdSss10 = 0
             End If
@@ -524,7 +524,7 @@ Public Class PsnCodeFrm
         Loop
         ' The reader is closed before the labels are filled, and the parameters are cleared, so
         ' the next user of GAdoCmd starts without this query's reader or @PcdNo.
-        GAdoReader.Close()
+        oRd.Close()
         GAdoCmd.Parameters.Clear()
 
         ' When no row matched, no label is touched and each keeps the text it already has, which
