@@ -1,7 +1,6 @@
 Imports System.Data.SqlServerCe
 Public Class BnkDjgoFrm
     Dim fiSw As Integer
-    Dim fsCc As String
 
     Dim fsSeltSQL As String
     Dim foMaxRow, foMaxCol As Long
@@ -326,7 +325,6 @@ Public Class BnkDjgoFrm
 
     Private Sub ChtBnkNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtBnkNoTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
         ' The first digit or sign key after focus clears the field, so typing replaces the old
         ' value instead of appending to it. The key code is tested, so the number pad's keys count
         ' too. fiSw is shared by all fields and reset on each GotFocus.
@@ -464,7 +462,6 @@ Public Class BnkDjgoFrm
     End Sub
 
     Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
                 Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
@@ -521,7 +518,6 @@ Public Class BnkDjgoFrm
     End Sub
 
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
                 Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
@@ -578,7 +574,6 @@ Public Class BnkDjgoFrm
     End Sub
 
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
                 Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _

@@ -9,7 +9,6 @@ Imports System.Data.SqlServerCe
 ''' </summary>
 Public Class BnkJegoFrm
     Dim fiSw As Integer
-    Dim fsCc As String
     Dim fsSeltSQL As String
     Dim foMaxRow, foMaxCol As Long
     Dim fiStYear, fiStMon, fiStDay As Integer
@@ -309,7 +308,6 @@ Public Class BnkJegoFrm
     End Sub
 
     Private Sub ChtBnkNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtBnkNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         ' fiSw is reset on GotFocus, so only the first key after focus can clear the box. When
         ' that key passes the digit/sign test, typing replaces the old number instead of appending
         ' to it.

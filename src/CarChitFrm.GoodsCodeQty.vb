@@ -107,7 +107,6 @@ EndChtGdsNo1Cmd_Click:
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
         ' The first key after focus clears the field when it is a digit, point or sign, so typing
         ' replaces the value instead of appending to it.
-        fsCc = Chr(eventArgs.KeyCode)
 
         If fiSw = 0 Then
             If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) Or (eventArgs.KeyCode = Keys.OemPeriod) Or (eventArgs.KeyCode = Keys.Decimal) Or (eventArgs.KeyCode = Keys.Oemplus) Or (eventArgs.KeyCode = Keys.Add) Or (eventArgs.KeyCode = Keys.OemMinus) Or (eventArgs.KeyCode = Keys.Subtract) Then ChtGdsNo1Txt.Text = ""
@@ -320,7 +319,6 @@ EndChtGdsNo2Cmd_Click:
     End Sub
 
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
-        fsCc = Chr(eventArgs.KeyCode)
 
         If fiSw = 0 Then
             If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) Or (eventArgs.KeyCode = Keys.OemPeriod) Or (eventArgs.KeyCode = Keys.Decimal) Or (eventArgs.KeyCode = Keys.Oemplus) Or (eventArgs.KeyCode = Keys.Add) Or (eventArgs.KeyCode = Keys.OemMinus) Or (eventArgs.KeyCode = Keys.Subtract) Then ChtGdsNo2Txt.Text = ""
@@ -473,7 +471,6 @@ EndChtGdsNo2Txt_LostFocus:
     End Sub
 
     Private Sub ChtGdsSuTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsSuTxt.KeyDown
-        fsCc = Chr(eventArgs.KeyCode)
 
         If fiSw = 0 Then
             If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) Or (eventArgs.KeyCode = Keys.OemPeriod) Or (eventArgs.KeyCode = Keys.Decimal) Or (eventArgs.KeyCode = Keys.Oemplus) Or (eventArgs.KeyCode = Keys.Add) Or (eventArgs.KeyCode = Keys.OemMinus) Or (eventArgs.KeyCode = Keys.Subtract) Then
@@ -598,7 +595,6 @@ EndChtGdsNo2Txt_LostFocus:
     End Sub
 
     Private Sub ChtGdsBoxTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsBoxTxt.KeyDown
-        fsCc = Chr(eventArgs.KeyCode)
 
         If fiSw = 0 Then
             If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) Or (eventArgs.KeyCode = Keys.OemPeriod) Or (eventArgs.KeyCode = Keys.Decimal) Or (eventArgs.KeyCode = Keys.Oemplus) Or (eventArgs.KeyCode = Keys.Add) Or (eventArgs.KeyCode = Keys.OemMinus) Or (eventArgs.KeyCode = Keys.Subtract) Then

@@ -57,7 +57,6 @@ Partial Public Class CarChitFrm
     End Sub
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
         ' The first key after focus that maps to a digit or sign clears the field, so typing
         ' replaces the shown number rather than appending to it. Later keys edit normally.
         If fiSw = 0 Then
@@ -214,7 +213,6 @@ Partial Public Class CarChitFrm
     End Sub
 
     Private Sub ChtBnkNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtBnkNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Windows.Forms.Keys.D0 And e.KeyCode <= Windows.Forms.Keys.D9) Or (e.KeyCode >= Windows.Forms.Keys.NumPad0 And e.KeyCode <= Windows.Forms.Keys.NumPad9) _
                 Or e.KeyCode = Windows.Forms.Keys.OemPeriod Or e.KeyCode = Windows.Forms.Keys.Decimal Or (e.KeyCode = Windows.Forms.Keys.Oemplus And e.Shift) _

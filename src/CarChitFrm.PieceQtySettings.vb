@@ -31,7 +31,6 @@ Partial Public Class CarChitFrm
     End Sub
 
     Private Sub ChtGdsEaTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsEaTxt.KeyDown
-        fsCc = Chr(eventArgs.KeyCode)
         ' On the first key after focus, a digit, ".", "+" or "-" clears the box so typing replaces
         ' the old quantity. Other keys leave it as is. GotFocus resets fiSw.
         If fiSw = 0 Then

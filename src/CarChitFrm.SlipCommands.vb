@@ -292,7 +292,6 @@ Partial Public Class CarChitFrm
 
         ' The first key after focus clears the field if it is a digit, point or sign, so typing
         ' replaces the old value instead of appending. fiSw is reset on every GotFocus.
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
@@ -379,7 +378,6 @@ Partial Public Class CarChitFrm
 
     Private Sub ChtSetBnkNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtSetBnkNoTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _

@@ -41,7 +41,6 @@ Partial Public Class CarChitFrm
     '==============================================================================
     '=============================================================[ Class Variable ]
     Private fiSw As Integer                                     '------ fiSw ---------
-    Private fsCc As String
     ''' <summary>
     ''' Only the last name is written with As Integer, but all three variables are Integer.
     ''' </summary>

@@ -10,7 +10,6 @@ Public Class CarClstFrm
     ''' This is reset to 0 on every focus and set to 1 by the first key press.
     ''' </summary>
     Private fiSw As Integer                             ' 0=PsnNo 클릭, 1=PsnNo Key Input
-    Private fsCc As String                              ' Control Charactor 문자 임시변수
 
     Dim fsSeltSQL As String                             ' 조건-SQL저장
     Dim foMaxRow As Long                                ' MaxRows
@@ -561,7 +560,6 @@ Public Class CarClstFrm
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
         ' Only the first key after gaining focus can clear the box. A digit, '.', '+' or '-'
         ' empties it so the typed number replaces the old one instead of appending.
-        fsCc = Chr(e.KeyCode())
         If fiSw = 0 Then
             If (e.KeyCode() >= Keys.D0 And e.KeyCode() <= Keys.D9) Or (e.KeyCode() >= Keys.NumPad0 And e.KeyCode() <= Keys.NumPad9) _
                 Or e.KeyCode() = Keys.OemPeriod Or e.KeyCode() = Keys.Decimal Or (e.KeyCode() = Keys.Oemplus And e.Shift) _

@@ -3,7 +3,6 @@ Imports System.Data.SqlServerCe
 
 Public Class CarDjgoFrm
     Dim fiSw               As Integer
-    Dim fsCc               As String
     Dim fsSeltSQL          As String
     Dim foMaxRow           As Long
     Dim foMaxCol           As Long
@@ -353,7 +352,6 @@ Public Class CarDjgoFrm
     End Sub
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             ' The first digit, '.', '+' or '-' typed after focus clears the field, so typing
             ' replaces the old value instead of appending to it. fiSw is shared by every input
@@ -528,7 +526,6 @@ Public Class CarDjgoFrm
     End Sub
     Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo0Txt.Text = ""
@@ -604,7 +601,6 @@ Public Class CarDjgoFrm
     End Sub
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo1Txt.Text = ""
@@ -679,7 +675,6 @@ Public Class CarDjgoFrm
     End Sub
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo2Txt.Text = ""

@@ -15,11 +15,6 @@ Imports Bluebird.BIP.Printer
 Public Class CarGlstFrm
     '----------------------------------------------------------------------------------------
     Dim fiSw As Integer
-    ''' <summary>
-    ''' Key typed into the employee-number box. Used with fiSw so the first digit typed after focus
-    ''' replaces the old text.
-    ''' </summary>
-    Dim fsCc As String
     '----------------------------------------------------------------------------------------
     Dim fsSeltSQL As String
     '----------------------------------------------------------------------------------------
@@ -653,7 +648,6 @@ Public Class CarGlstFrm
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, _
                                     ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
         '
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             ' Only the first key after focus is checked. A digit, point or sign clears the old
             ' number so typing replaces it. Other keys leave the text in place.

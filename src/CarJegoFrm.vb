@@ -2,7 +2,6 @@ Imports System.Data.SqlServerCe
 
 Public Class CarJegoFrm
     Dim fiSw As Integer
-    Dim fsCc As String
     Dim fsSeltSQL As String
     Dim foMaxRow As Long
     Dim foMaxCol As Long
@@ -334,7 +333,6 @@ Public Class CarJegoFrm
     End Sub
 
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         ' fiSw is reset on GotFocus. The first digit or sign key after focus clears the box, so
         ' typing replaces the old number instead of appending to it.

@@ -8,7 +8,6 @@ Imports System.Data.SqlServerCe
 ''' </summary>
 Public Class ChtPrisFrm
 	Dim fiSw As Integer
-	Dim fsCc As String
 	Dim fsSeltSQL As String
 	Dim foMaxRow As Long
 	Dim foMaxCol As Long
@@ -425,7 +424,6 @@ Public Class ChtPrisFrm
 	Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
 		' The key code is tested, so digit, point and sign keys count from both the main row and
 		' the number pad.
-		fsCc = Chr(e.KeyCode)
 		If fiSw = 0 Then
 			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
 				Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
@@ -531,7 +529,6 @@ Public Class ChtPrisFrm
 		ChtGdsNo0Txt.BackColor = Color.Yellow
 	End Sub
 	Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
-		fsCc = Chr(e.KeyCode)
 		If fiSw = 0 Then
 			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
 				Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
@@ -592,7 +589,6 @@ Public Class ChtPrisFrm
 		ChtGdsNo1Txt.BackColor = Color.Yellow
 	End Sub
 	Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
-		fsCc = Chr(e.KeyCode)
 		If fiSw = 0 Then
 			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
 				Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _
@@ -653,7 +649,6 @@ Public Class ChtPrisFrm
 		ChtGdsNo2Txt.BackColor = Color.Yellow
 	End Sub
 	Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
-		fsCc = Chr(e.KeyCode)
 		If fiSw = 0 Then
 			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
 				Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or (e.KeyCode = Keys.Oemplus And e.Shift) _

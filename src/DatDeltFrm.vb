@@ -15,11 +15,6 @@ Public Class DatDeltFrm
     Private fiSw As Integer
 
     ''' <summary>
-    ''' Character of the last key pressed in any of the four boxes.
-    ''' </summary>
-    Private fsCc As String
-
-    ''' <summary>
     ''' Parsed start year and month. A zero in any of the four range fields skips monthly deletion.
     ''' </summary>
     Private fiStYear As Integer
@@ -139,7 +134,6 @@ Public Class DatDeltFrm
     End Sub
     Private Sub StYearTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles StYearTxt.KeyDown
         ' The first-key test below checks the key code, so main-row and keypad keys both count.
-        fsCc = Chr(e.KeyCode)
 
         ' A first key that is a digit, '.', '+' or '-' clears the box, so typing replaces the old
         ' value. Any first key sets fiSw, so later keys add to the text.
@@ -206,7 +200,6 @@ Public Class DatDeltFrm
         StMonTxt.BackColor = System.Drawing.Color.Yellow
     End Sub
     Private Sub StMonTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles StMonTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
@@ -272,7 +265,6 @@ Public Class DatDeltFrm
         EdYearTxt.BackColor = System.Drawing.Color.Yellow
     End Sub
     Private Sub EdYearTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles EdYearTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
@@ -338,7 +330,6 @@ Public Class DatDeltFrm
         EdMonTxt.BackColor = System.Drawing.Color.Yellow
     End Sub
     Private Sub EdMonTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles EdMonTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then

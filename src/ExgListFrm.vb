@@ -1,6 +1,5 @@
 Public Class ExgListFrm
     Dim fiSw As Integer
-    Dim fsCc As String
     Dim fsSeltSQL As String
     Dim foMaxRow, foMaxCol As Long
     Dim fiStYear, fiStMon, fiStDay, fiEdYear, fiEdMon, fiEdDay As Integer
@@ -44,15 +43,12 @@ Public Class ExgListFrm
     End Sub
 
     Private Sub ChtEnterCmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChtEnterCmd.Click
-        Dim oDat As String
 
-        oDat = DateTimePicker1.Value.ToShortDateString
         ' The year, month and day are taken from the picker values, so the system short-date
         ' layout does not affect them.
         fiStYear = DateTimePicker1.Value.Year
         fiStMon = DateTimePicker1.Value.Month
         fiStDay = DateTimePicker1.Value.Day
-        oDat = DateTimePicker2.Value.ToShortDateString
         fiEdYear = DateTimePicker2.Value.Year
         fiEdMon = DateTimePicker2.Value.Month
         fiEdDay = DateTimePicker2.Value.Day
@@ -285,9 +281,8 @@ Public Class ExgListFrm
     End Sub
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
         ' fiSw is reset on every GotFocus, so only the first key after focus is checked here. If
-        ' that key maps to a digit, ".", "+" or "-", the old number is cleared and typing replaces
-        ' it instead of appending. Chr(e.KeyCode) gives "0" to "9" for the top-row digit keys.
-        fsCc = Chr(e.KeyCode)
+        ' that key is a digit, ".", "+" or "-" key, the old number is cleared and typing replaces
+        ' it instead of appending.
         If fiSw = 0 Then
             If ftIsClearKey(e.KeyCode) Then
                 ChtPsnNoTxt.Text = ""
@@ -375,7 +370,6 @@ Public Class ExgListFrm
         ChtTrsNoTxt.BackColor = Color.Yellow
     End Sub
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If ftIsClearKey(e.KeyCode) Then
                 ChtTrsNoTxt.Text = ""

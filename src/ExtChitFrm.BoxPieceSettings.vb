@@ -73,7 +73,6 @@ Partial Public Class ExtChitFrm
         ChtGdsBoxTxt.BackColor = System.Drawing.Color.Yellow
     End Sub
     Private Sub ChtGdsBoxTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsBoxTxt.KeyDown
-        fsCc = Chr(eventArgs.KeyCode)
         ' Only the first key after focus is checked. If it starts a number, the old text is
         ' cleared so the typing replaces it. Navigation keys leave the text as it is.
         If fiSw = 0 Then
@@ -127,7 +126,6 @@ Partial Public Class ExtChitFrm
         ChtGdsEaTxt.BackColor = System.Drawing.Color.Yellow
     End Sub
     Private Sub ChtGdsEaTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsEaTxt.KeyDown
-        fsCc = Chr(eventArgs.KeyCode)
         If fiSw = 0 Then
             If (eventArgs.KeyCode >= System.Windows.Forms.Keys.D0 And eventArgs.KeyCode <= System.Windows.Forms.Keys.D9) Or (eventArgs.KeyCode >= System.Windows.Forms.Keys.NumPad0 And eventArgs.KeyCode <= System.Windows.Forms.Keys.NumPad9) _
                 Or eventArgs.KeyCode = System.Windows.Forms.Keys.OemPeriod Or eventArgs.KeyCode = System.Windows.Forms.Keys.Decimal Or (eventArgs.KeyCode = System.Windows.Forms.Keys.Oemplus And eventArgs.Shift) _

@@ -13,7 +13,6 @@ Partial Public Class ExtChitFrm
     Private Sub ChtBnkNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtBnkNoTxt.KeyDown
         ' The first-key check tests the key code, so digit, point and sign keys count from both the
         ' top row and the number pad.
-        fsCc = Chr(e.KeyCode)
         ' fiSw is 0 only for the first key after the box gains focus. A leading digit, '.', '+' or
         ' '-' empties the box so typing replaces the old number, and any first key sets fiSw to 1
         ' so later keys append.
@@ -126,7 +125,6 @@ A_10:
     End Sub
 
     Private Sub ChtBnkNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtBnkNo2Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         ' Same first-key rule as the first bank box; fiSw is reset in this box's GotFocus.
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _

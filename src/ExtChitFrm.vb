@@ -73,7 +73,6 @@ Partial Public Class ExtChitFrm
 
 #End Region
     Private fiSw As Integer
-    Private fsCc As String
     Private fiYear As Integer
     Private fiMon As Integer
     Private fiDay As Integer

@@ -11,7 +11,6 @@ Public Class ExtClstFrm
     '조회
     '-------------------------------------
     Private fiSw As Integer
-    Private fsCc As String
 
     Private fsSeltSQL As String
     Private foMaxRow As Long
@@ -590,7 +589,6 @@ Public Class ExtClstFrm
     '
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
         '
-        fsCc = Chr(e.KeyCode)
         '
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
@@ -690,7 +688,6 @@ Public Class ExtClstFrm
     '
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
         '
-        fsCc = Chr(e.KeyCode)
         '
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _

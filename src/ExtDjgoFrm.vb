@@ -2,7 +2,6 @@ Public Class ExtDjgoFrm
     '      기타 수정..
 
     Dim fiSw As Integer
-    Dim fsCc As String
 
     Dim fsSeltSQL As String
 
@@ -419,7 +418,6 @@ Public Class ExtDjgoFrm
     End Sub
 
     Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         ' fiSw is reset on GotFocus. So the first digit, point or sign typed after focusing clears
         ' the field, and the entry replaces the old value instead of appending.
@@ -481,7 +479,6 @@ Public Class ExtDjgoFrm
     End Sub
 
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
@@ -538,7 +535,6 @@ Public Class ExtDjgoFrm
     End Sub
 
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _

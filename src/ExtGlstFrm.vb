@@ -17,7 +17,6 @@ Imports bbpdaapi.bb8api
 Public Class ExtGlstFrm
 
     Private fiSw As Integer
-    Private fsCc As String
 
     Private fsSeltSQL As String
     Private foMaxRow As Long
@@ -693,7 +692,6 @@ Public Class ExtGlstFrm
 
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
 
         ' The first qualifying key after focus clears the box, so typing replaces the old number
         ' instead of appending to it. GotFocus resets fiSw.
@@ -796,7 +794,6 @@ Public Class ExtGlstFrm
 
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
 

@@ -169,7 +169,6 @@ Partial Public Class GdsAmntFrm
     End Sub
 
     Private Sub ChtGdsSuTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsSuTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         ' Only the first key after the field gains focus is checked. A digit, '.', '+' or '-'
         ' replaces the old value instead of appending to it. Any other key, arrows included, ends
         ' the check without clearing.
@@ -222,7 +221,6 @@ Partial Public Class GdsAmntFrm
     End Sub
 
     Private Sub ChtGdsBoxTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsBoxTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Oemplus Or e.KeyCode = Keys.Add _
@@ -270,7 +268,6 @@ Partial Public Class GdsAmntFrm
     End Sub
 
     Private Sub ChtGdsEaTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsEaTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Oemplus Or e.KeyCode = Keys.Add _

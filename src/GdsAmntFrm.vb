@@ -38,7 +38,6 @@ Partial Public Class GdsAmntFrm
     Friend WithEvents ChtSendMsgLbl As System.Windows.Forms.Label
 
     Dim fiSw As Integer
-    Dim fsCc As String
     Dim fsSeltSQL As String
     Dim foMaxRow As Long
     Dim foMaxCol As Long

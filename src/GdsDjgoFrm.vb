@@ -1,7 +1,6 @@
 Imports System.Data.SqlServerCe
 Public Class GdsDjgoFrm
     Dim fiSw As Integer
-    Dim fsCc As String
     Dim fsSeltSQL As String
     Dim foMaxRow As Int64, foMaxCol As Int64
     Dim fiStYear As Integer, fiStMon As Integer, fiStDay As Integer
@@ -306,7 +305,6 @@ Public Class GdsDjgoFrm
         ChtGdsNo0Txt.BackColor = Color.Yellow
     End Sub
     Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         ' On the first key after focus, a digit or sign clears the box, so typing replaces the old
         ' value instead of appending. fiSw is reset in GotFocus.
         If fiSw = 0 Then
@@ -359,7 +357,6 @@ Public Class GdsDjgoFrm
         ChtGdsNo1Txt.BackColor = Color.Yellow
     End Sub
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo1Txt.Text = ""
@@ -408,7 +405,6 @@ Public Class GdsDjgoFrm
         ChtGdsNo2Txt.BackColor = Color.Yellow
     End Sub
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtGdsNo2Txt.Text = ""

@@ -6,7 +6,6 @@
 Public Class GdsIlboFrm
 
     Dim fiSw As Integer
-    Dim fsCc As String
     Dim fsSeltSQL As String
 
     Dim foMaxRow As Long
@@ -355,7 +354,6 @@ Public Class GdsIlboFrm
     End Sub
 
     Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         ' The first key after focus clears the box if it is in the checked set, so typing replaces
         ' the old value. fiSw then stops later keys from clearing it.
         If fiSw = 0 Then
@@ -421,7 +419,6 @@ Public Class GdsIlboFrm
     End Sub
 
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 Me.ChtGdsNo1Txt.Text = ""
@@ -483,7 +480,6 @@ Public Class GdsIlboFrm
     End Sub
 
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 Me.ChtGdsNo2Txt.Text = ""

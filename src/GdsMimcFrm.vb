@@ -2,7 +2,6 @@ Imports System.Data.SqlServerCe
 
 Public Class GdsMimcFrm
     Dim fiSw As Integer
-    Dim fsCc As String
 
     Dim fsSeltSQL As String
     Dim foMaxRow As Long
@@ -425,7 +424,6 @@ Public Class GdsMimcFrm
     End Sub
 
     Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         ' The first digit or sign key after the box gets focus clears it, so typing replaces the
         ' old value instead of appending to it. Later keys append.
@@ -483,7 +481,6 @@ Public Class GdsMimcFrm
     End Sub
 
     Private Sub ChtGdsNo1Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo1Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtGdsNo1Txt.Text = ""
@@ -537,7 +534,6 @@ Public Class GdsMimcFrm
     End Sub
 
     Private Sub ChtGdsNo2Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo2Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtGdsNo2Txt.Text = ""

@@ -58,7 +58,6 @@ Partial Public Class GdsSeekFrm
     ''' fields and Nothing for the strings, until code assigns them.
     ''' </summary>
     Dim fiSw As Integer
-    Dim fsCc As String
     Dim fsSeltSQL As String
 
     ''' <summary>

@@ -28,7 +28,6 @@ Public Class LogSettingFrm
     ''' field.
     ''' </summary>
     Dim fiSw As Integer
-    Dim fsCc As String
 
     ''' <summary>
     ''' Working copies of the profile being edited. Load fills them from the globals, and
@@ -755,7 +754,6 @@ Public Class LogSettingFrm
         ' number instead of appending to it. For the top-row digit keys, the key code equals the
         ' code of the character '0' to '9'. fiSw is reset by GotFocus and set after the first key,
         ' so only that key can clear.
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
@@ -829,7 +827,6 @@ Public Class LogSettingFrm
 
         ' Same first-key clearing as the profile field, sharing fiSw. Both GotFocus handlers reset
         ' it, so one field's state does not carry into the other.
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then

@@ -11,7 +11,6 @@ Public Class MipGlstFrm
     '/*-------------------------------------------------*/
     Dim fiSw As Integer
 
-    Dim fsCc As String
 
     Dim fsSeltSQL As String
 
@@ -613,7 +612,6 @@ Public Class MipGlstFrm
     End Sub
 
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             ' The first digit typed after focus replaces the old text instead of appending. fiSw
             ' then blocks further clearing until focus returns.
@@ -708,7 +706,6 @@ Public Class MipGlstFrm
     End Sub
 
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _

@@ -3,7 +3,6 @@ Option Explicit On
 Public Class McgListFrm
 
     Dim fiSw As Integer
-    Dim fsCc As String
 
     Dim fsSeltSQL As String
     Dim foMaxRow As Long
@@ -391,7 +390,6 @@ Public Class McgListFrm
         ' The first qualifying key after the box gets focus empties it, so typing replaces the old
         ' number instead of appending to it. fiSw is shared by both number boxes and is reset in
         ' each GotFocus. Top-row and numpad digit keys both count.
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtPsnNoTxt.Text = ""
@@ -494,7 +492,6 @@ Public Class McgListFrm
     End Sub
 
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtTrsNoTxt.Text = ""

@@ -1,6 +1,5 @@
 Public Class MchClstFrm
     Private fiSw As Integer                     'Text Get/Lost 용 Switch
-    Private fsCc As String                      'Key Numeric Check 용
 
     Private fsSeltSQL As String
     Private foMaxRow As Long                    '총건수 (1~)
@@ -597,7 +596,6 @@ Public Class MchClstFrm
         ' The first digit, '.', '+' or '-' typed after focus clears the old text, so typing
         ' replaces the number instead of appending to it. fiSw then stays 1 until the box gets
         ' focus again.
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtPsnNoTxt.Text = ""
             fiSw = 1
@@ -697,7 +695,6 @@ Public Class MchClstFrm
     End Sub
 
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then ChtTrsNoTxt.Text = ""
             fiSw = 1

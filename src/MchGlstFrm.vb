@@ -8,10 +8,6 @@ Imports Bluebird.BIP
 Public Class MchGlstFrm
     '-[변수선언]----------------------------------------------------------
     Dim fiSw As Integer                                         '처리변수
-    ''' <summary>
-    ''' Holds the character of the last key pressed in the number boxes.
-    ''' </summary>
-    Dim fsCc As String                                          'KeyDown처리변수
 
     ''' <summary>
     ''' Extra WHERE text from the condition screen. It is pasted straight after "GcdNo&gt;0", so it
@@ -681,7 +677,6 @@ Public Class MchGlstFrm
         ChtPsnNoTxt.BackColor = System.Drawing.Color.Yellow               '노란색
     End Sub
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         ' The first digit, point, plus or minus typed after focus clears the old text, so typing
         ' replaces the value. Later keys edit normally.
         If (fiSw = 0) Then
@@ -779,7 +774,6 @@ Public Class MchGlstFrm
         ChtTrsNoTxt.BackColor = System.Drawing.Color.Yellow               '노란색
     End Sub
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If (fiSw = 0) Then
             If ((e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract)) Then
                 ChtTrsNoTxt.Text = ""

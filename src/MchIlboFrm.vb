@@ -48,7 +48,6 @@ Partial Public Class MchIlboFrm
 #End Region
 
     Private fiSw As Integer
-    Private fsCc As String '-- 사업장코드
 
     Private fsSeltSQL As String
     ''' <summary>

@@ -2,7 +2,6 @@ Imports System.Data.SqlServerCe
 
 Public Class MchMisuFrm
     Private fiSw As Integer
-    Private fsCc As String
     Private fsSeltSQL As String
     Private foMaxRow, foMaxCol As Long
     Private fiStYear, fiStMon, fiStDay As Integer
@@ -258,7 +257,6 @@ Public Class MchMisuFrm
     End Sub
 
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             ' Only the first key after focus is checked. fiSw then stays 1 until the next
             ' GotFocus.

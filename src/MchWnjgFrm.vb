@@ -666,7 +666,6 @@ End If
 	End Sub
 
 	Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
-		fsCc = Chr(e.KeyCode)
 		' Only the first key after focus can clear the box. After that the flag stays 1 until
 		' focus returns.
 		If fiSw = 0 Then
@@ -1113,7 +1112,6 @@ End If
 
 #Region  "프로젝트 변수 선언"
     Private fiSw As Integer
-    Private fsCc As String
 
     Private fsSeltSQL As String
     Private foMaxRow As Long, foMaxCol As Long

@@ -15,7 +15,6 @@ Imports System.Data.SqlServerCe
 Public Class MicIlboFrm
 
     Dim fiSw As Integer
-    Dim fsCc As String
 
     Dim fsSeltSQL As String
 
@@ -385,7 +384,6 @@ Public Class MicIlboFrm
 
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
         ' fiSw is reset on GotFocus. The first qualifying key after focus empties the box, so
         ' typing replaces the old number instead of appending to it.
         If fiSw = 0 Then
@@ -490,7 +488,6 @@ Public Class MicIlboFrm
 
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtTrsNoTxt.Text = ""

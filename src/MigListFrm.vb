@@ -1,6 +1,5 @@
 Public Class MigListFrm
     Private fiSw As Integer
-    Private fsCc As String
 
     Private fsSeltSQL As String
     Private foMaxRow As Long
@@ -382,7 +381,6 @@ Public Class MigListFrm
 
         ' The key code is compared, not the typed character, so the digit, point and sign keys
         ' match.
-        fsCc = Chr(e.KeyCode)
         ' fiSw is reset to 0 on GotFocus. The first matching key after entering the box clears the
         ' old number, so typing replaces it; later keys append.
         If fiSw = 0 Then
@@ -505,7 +503,6 @@ Public Class MigListFrm
         ByVal sender As Object, _
         ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtTrsNoTxt.Text = ""

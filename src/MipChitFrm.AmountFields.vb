@@ -265,7 +265,6 @@ Partial Public Class MipChitFrm
     Private Sub ChtGdsBoxTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsBoxTxt.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
 
-        fsCc = Chr(KeyCode)
         ' Only the first digit, point or sign after focus clears the field; later keys edit it
         ' normally.
         If fiSw = 0 Then
@@ -346,7 +345,6 @@ Partial Public Class MipChitFrm
     Private Sub ChtGdsEaTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsEaTxt.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
 
-        fsCc = Chr(KeyCode)
         If fiSw = 0 Then
             If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
                Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _
@@ -429,7 +427,6 @@ Partial Public Class MipChitFrm
     Private Sub ChtGdsDangaTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsDangaTxt.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
 
-        fsCc = Chr(KeyCode)
         If fiSw = 0 Then
             If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
                Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _
@@ -502,7 +499,6 @@ Partial Public Class MipChitFrm
     Private Sub ChtGdsHabTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsHabTxt.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
 
-        fsCc = Chr(KeyCode)
         If fiSw = 0 Then
             If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
                Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _
@@ -574,7 +570,6 @@ Partial Public Class MipChitFrm
     Private Sub ChtGdsGDangaTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsGDangaTxt.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
 
-        fsCc = Chr(KeyCode)
         If fiSw = 0 Then
             If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
                Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _
@@ -648,7 +643,6 @@ Partial Public Class MipChitFrm
     Private Sub ChtGdsGumTxt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChtGdsGumTxt.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
 
-        fsCc = Chr(KeyCode)
         If fiSw = 0 Then
             If (eventArgs.KeyCode >= Keys.D0 And eventArgs.KeyCode <= Keys.D9 And Not eventArgs.Shift) Or (eventArgs.KeyCode >= Keys.NumPad0 And eventArgs.KeyCode <= Keys.NumPad9) _
                Or eventArgs.KeyCode = Keys.OemPeriod Or eventArgs.KeyCode = Keys.Decimal Or eventArgs.KeyCode = Keys.Add Or (eventArgs.KeyCode = Keys.Oemplus And eventArgs.Shift) _

@@ -606,7 +606,6 @@ ExitLine:
     End Sub
 
     Private Sub ChtGdsNo0Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsNo0Txt.KeyDown
-        fsCc = Chr(e.KeyCode)
         ' Only the first key after gaining focus is checked. A digit, sign or dot then clears the
         ' box, so typing replaces the old code instead of adding to it.
         If fiSw = 0 Then

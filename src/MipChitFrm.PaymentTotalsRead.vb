@@ -9,7 +9,6 @@ Partial Public Class MipChitFrm
         ' Digit, point and sign keys count, main row or keypad. The first key of an entry (fiSw
         ' = 0) clears the box so the new amount replaces the formatted one instead of being
         ' appended to it. fiSw is set to 1 after any first key, so only that one key can clear.
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _

@@ -69,7 +69,6 @@ Partial Public Class MipChitFrm
 
     Private Sub ChtGdsBugaTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtGdsBugaTxt.KeyDown
 
-        fsCc = Chr(e.KeyCode)
 
         ' The first key after focus decides the edit mode. If it is a digit key or
         ' one of . + -, the old text is cleared so typing replaces it. KeyDown runs before the

@@ -225,7 +225,6 @@ Partial Public Class MipChitFrm
 		ChtSetPsnNoTxt.BackColor = System.Drawing.Color.Yellow
 	End Sub
 	Private Sub ChtSetPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtSetPsnNoTxt.KeyDown
-		fsCc = Chr(e.KeyCode)
 		' Only the first key after focus is checked: a digit, '.', '+' or '-' wipes the old value
 		' so typing replaces it. Later keys are added to the text.
 		If fiSw = 0 Then
@@ -299,7 +298,6 @@ Partial Public Class MipChitFrm
 		ChtSetBnkNoTxt.BackColor = System.Drawing.Color.Yellow
 	End Sub
 	Private Sub ChtSetBnkNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtSetBnkNoTxt.KeyDown
-		fsCc = Chr(e.KeyCode)
 		If fiSw = 0 Then
 			If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
 			   Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _

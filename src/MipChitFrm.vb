@@ -39,11 +39,6 @@ Partial Public Class MipChitFrm
     ''' </summary>
     Private fiSw As Integer
     ''' <summary>
-    ''' String fields start as Nothing. VB's = "" comparison treats Nothing as empty, but calling
-    ''' .Length or .Trim() on Nothing throws NullReferenceException.
-    ''' </summary>
-    Private fsCc As String
-    ''' <summary>
     ''' Year, month and day all start at 0, which is not a valid date part. Building a DateTime from
     ''' them before they are assigned throws ArgumentOutOfRangeException.
     ''' </summary>

@@ -1,6 +1,5 @@
 Public Class MipClstFrm
     Dim fiSw As Integer
-    Dim fsCc As String
     Dim fsSeltSQL As String                                 ' Select 문 만들기
     Dim foMaxRow As Long                                    ' Grid Max Row
     Dim foMaxCol As Long                                    ' Grid Max Col
@@ -523,8 +522,6 @@ Public Class MipClstFrm
     End Sub
 
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
-        ' Digit key codes equal the character codes of "0" to "9", so Chr gives the digit itself.
-        fsCc = Chr(e.KeyCode)                               ' Chr(Asc(".")) = "."
         ' Only the first key after the field gains focus can clear it. A digit or sign then
         ' replaces the old value, and any first key sets fiSw so later keys edit the text
         ' normally.
@@ -617,7 +614,6 @@ Public Class MipClstFrm
     End Sub
 
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)                               ' Chr(Asc(".")) = "."
         If fiSw = 0 Then
             ' KeyCode에 대한 아스키값 : 백스페이스-8, 엔터-13, ESC-27, Delete-46, 스페이스바-32
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then

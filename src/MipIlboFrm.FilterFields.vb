@@ -91,7 +91,6 @@ Partial Public Class MipIlboFrm
 
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
         '---Text에 Key Down
-        fsCc = Chr(e.KeyCode)
         ' fiSw is reset to 0 on GotFocus. The first key that maps to a digit, ".", "+" or "-"
         ' clears the field so the typed value replaces the old one. Every later key is added to
         ' the text.
@@ -200,7 +199,6 @@ Partial Public Class MipIlboFrm
 
     Private Sub ChtTrsNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtTrsNoTxt.KeyDown
         '---Text에 Key Down
-        fsCc = Chr(e.KeyCode)
         ' The first digit or sign typed after focus replaces the old text, the same as in the
         ' department field.
         If fiSw = 0 Then

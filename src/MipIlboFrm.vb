@@ -91,7 +91,6 @@ Partial Public Class MipIlboFrm
     Friend WithEvents ChtTotTitle1Lbl As System.Windows.Forms.Label
 
     Dim fiSw As Integer
-    Dim fsCc As String
     Dim fsSeltSQL As String
     Dim foMaxRow As Long
     Dim foMaxCol As Long

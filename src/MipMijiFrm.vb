@@ -1,7 +1,6 @@
 Public Class MipMijiFrm
 
     Dim fiSw As Integer
-    Dim fsCc As String
     Dim fsSeltSQL As String
     Dim foMaxRow As Long
     Dim foMaxCol As Long
@@ -385,7 +384,6 @@ Public Class MipMijiFrm
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
 
         '① KeyCode Check
-        fsCc = Chr(e.KeyCode)
 
         '② 입력값 처리
         If fiSw = 0 Then

@@ -10,7 +10,6 @@ Public Class MipWnjgFrm
     ' Description : 매입처원장
     '---------------------------------------------------------------------------------------
     Dim fiSw As Integer
-    Dim fsCc As String
 
     '조회용-------------------------------------------------------------------------------
     Dim fsSeltSQL As String
@@ -684,7 +683,6 @@ Public Class MipWnjgFrm
         ' The first digit, ".", "+" or "-" typed after focus arrives clears the box, so typing
         ' replaces the old number. Later keys append. The keys are matched by key code, main row
         ' or keypad.
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 And Not e.Shift) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) _
                Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Add Or (e.KeyCode = Keys.Oemplus And e.Shift) _

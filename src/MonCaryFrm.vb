@@ -4,7 +4,6 @@ Imports System.Data.SqlServerCe
 
 Public Class MonCaryFrm
     Private fiSw As Integer
-    Private fsCc As String
     '-----------------------------------
     Private fiFrYear As Integer
     Private fiFrMon As Integer
@@ -175,10 +174,6 @@ Public Class MonCaryFrm
     End Sub
 
     Private Sub FrYearTxt_KeyDown(sender As Object, e As KeyEventArgs) Handles FrYearTxt.KeyDown
-        ' This compares the key code, not a typed character. D0 to D9 have codes 48 to 57, which
-        ' Chr maps to "0" to "9".
-        fsCc = Chr(e.KeyCode)
-
         ' Only the first key after the box gains focus is tested. If it is one of these, the old
         ' text is cleared so typing replaces the value instead of appending to it. Any other first
         ' key still sets fiSw, so no clearing happens later in the same visit.
@@ -267,7 +262,6 @@ Public Class MonCaryFrm
     End Sub
 
     Private Sub FrMonTxt_KeyDown(sender As Object, e As KeyEventArgs) Handles FrMonTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then

@@ -221,7 +221,6 @@ ErrRtn:
     End Sub
 
     Private Sub ChtMonTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtMonTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         ' The first digit, sign or point typed after the box gets focus clears the old value, so
         ' typing replaces it instead of adding to it.
         If fiSw = 0 Then

@@ -69,7 +69,6 @@ Partial Public Class PdaRecvFrm
     ''' In VB.NET the trailing As Integer types every name in the list, so fiSw is an Integer too.
     ''' </summary>
     Dim fiWelderixDbConnect, fiSw As Integer
-    Dim fsCc As String
     Dim fiMon, fiStYear, fiStMon, fiEdYear, fiEdMon As Integer
     Dim fiPcRead, fiPdaRead As Integer
     ''' <summary>

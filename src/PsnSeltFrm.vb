@@ -10,12 +10,11 @@ Public Class PsnSeltFrm
     '//-- Document     : PsnSeltFrm.frm                                               --//
     '//-- --------------------------------------------------------------------------- --//
 
-    Dim fiSw As Integer
     ''' <summary>
     ''' fiSw is 0 right after a number box gains focus, so only the first key pressed there can
-    ''' clear the box; fsCc holds that key as a character.
+    ''' clear the box.
     ''' </summary>
-    Dim fsCc As String
+    Dim fiSw As Integer
 
     Private Sub PsnSeltFrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         GtMouseWait(0)
@@ -151,7 +150,6 @@ Public Class PsnSeltFrm
     End Sub
 
     Private Sub SetStNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetStNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             ' A digit or sign as the first key replaces the old number instead of being appended
@@ -200,7 +198,6 @@ Public Class PsnSeltFrm
     End Sub
 
     Private Sub SetEdNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetEdNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
 
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then

@@ -2,7 +2,6 @@ Imports System.Data.SqlServerCe
 Public Class TrsListFrm
     '---------------------------------------------------------------------------------------
     Dim fiSw As Int32
-    Dim fsCc As String
     '---------------------------------------------------------------------------------------
     Dim fsSeltSQL As String
     Dim foMaxRow As Int64
@@ -335,7 +334,6 @@ Public Class TrsListFrm
     Private Sub ChtPsnNoTxt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChtPsnNoTxt.KeyDown
         ' The first digit, dot or sign typed after focus replaces the old text instead of
         ' appending to it. fiSw is reset to 0 on each GotFocus.
-        fsCc = Chr(e.KeyCode)
         If fiSw = 0 Then
             If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract) Then
                 ChtPsnNoTxt.Text = ""

@@ -13,7 +13,6 @@ Public Class TrsSeltFrm
     ''' new value replaces the old one instead of being added to it.
     ''' </summary>
     Dim fiSw As Integer
-    Dim fsCc As String
     Private Sub TrsSeltFrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         GtMouseWait(0)
         Me.Left = 0 : Me.Top = 80
@@ -178,7 +177,6 @@ Public Class TrsSeltFrm
     Private Sub SetStNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetStNoTxt.KeyDown
         ' Only the first key after focus can clear the field, because fiSw is set to 1 right after
         ' it.
-        fsCc = Chr(e.KeyCode)
         If (fiSw = 0) Then
             If ((e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract)) Then
                 SetStNoTxt.Text = ""
@@ -224,7 +222,6 @@ Public Class TrsSeltFrm
         SetEdNoTxt.BackColor = Color.Yellow
     End Sub
     Private Sub SetEdNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetEdNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If (fiSw = 0) Then
             If ((e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract)) Then
                 SetEdNoTxt.Text = ""
@@ -312,7 +309,6 @@ Public Class TrsSeltFrm
         SetPsnNoTxt.BackColor = Color.Yellow
     End Sub
     Private Sub SetPsnNoTxt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SetPsnNoTxt.KeyDown
-        fsCc = Chr(e.KeyCode)
         If (fiSw = 0) Then
             If ((e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.OemPeriod) Or (e.KeyCode = Keys.Decimal) Or (e.KeyCode = Keys.Oemplus) Or (e.KeyCode = Keys.Add) Or (e.KeyCode = Keys.OemMinus) Or (e.KeyCode = Keys.Subtract)) Then
                 SetPsnNoTxt.Text = ""
