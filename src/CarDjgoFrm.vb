@@ -806,10 +806,12 @@ Public Class CarDjgoFrm
 
         ' Must equal the number of entries in the column list in ftInitColsRtn, which is 10.
         foMaxCol = 10
+        ' ftDisplayNotDisp runs even with no rows, so the totals panel does not keep the text
+        ' from the previous query.
         If foMaxRow > 0 Then
             Call ftInitColsRtn(1)
-            Call ftDisplayNotDisp()
         End If
+        Call ftDisplayNotDisp()
         DataGrid1.Visible = True
 
         Call ftGotoDataGrid(0)
@@ -864,8 +866,8 @@ Public Class CarDjgoFrm
             DataGrid1.Item(iRow, 8) = GsCurToString122(fcCarry, 0)
 
             ' The totals labels are rewritten on every row, so after the loop they hold the
-            ' figures for the last day. They are refreshed only when the query returned rows. An
-            ' empty result leaves the previous query's totals on the panel.
+            ' figures for the last day. With no rows only the opening stock is shown and the
+            ' other figures stay blank.
             ChtTotGum6Lbl.Text = GsCurToString122(fcCarry, 0) & " " & GsSuToBoxEa10(fcCarry, fcGdsBoxSu)
             ChtTotGum7Lbl.Text = GsCurToString140(GcMul(fcCarry, fcGdsDanga, 0), 0)
 

@@ -113,6 +113,22 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub CarDjgoOfARangeWithoutMovementShowsItsOwnTotals()
+        Seeded()
+        Row("CarMast", "CmsYear", 2024, "CmsMon", 3, "CmsDay", 0, "CmsDate", "20240300", "CmsPsnKey", 101, "CmsGdsKey", 301, "CmsMiSu", 30)
+        Row("CarMast", "CmsYear", 2024, "CmsMon", 3, "CmsDay", 12, "CmsDate", "20240312", "CmsPsnKey", 101, "CmsGdsKey", 301, "CmsMiSu", 5, "CmsMcSu", 2, "CmsSaSu", 6, "CmsHaSu", 3)
+        Dim f As CarDjgoFrm = CType(Open(Forms.mdiMain.MnuCarDjgo, Function() GxFrmCarDjgo), CarDjgoFrm)
+        f.ChtEditCmd.PerformClick()
+        Type("1", f.ChtPsnNoCmd)
+        Type("1", f.ChtGdsNo2Cmd)
+        Query(f, #3/1/2024#, #3/31/2024#)
+        Assert.Equal({"30.00", "5.00 2.00", "6.00 3.00"}, {f.ChtTotGum1Lbl.Text, f.ChtTotGum2Lbl.Text, f.ChtTotGum3Lbl.Text})
+        Query(f, #3/13/2024#, #3/31/2024#)        ' no movement after the 12th: the opening is the 12th's balance
+        Assert.Equal(0, Grid(f).Count)
+        Assert.Equal({"36.00", "", "", ""}, {f.ChtTotGum1Lbl.Text, f.ChtTotGum2Lbl.Text, f.ChtTotGum3Lbl.Text, f.ChtTotGum6Lbl.Text})
+    End Sub
+
+    <Fact>
     Public Sub CarJegoOfOneStaffAndItsDailyLedger()
         Seeded()
         Row("CarMast", "CmsYear", 2024, "CmsMon", 3, "CmsDay", 0, "CmsDate", "20240300", "CmsPsnKey", 101, "CmsGdsKey", 301, "CmsMiSu", 30)
