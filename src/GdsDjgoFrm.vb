@@ -515,11 +515,12 @@ Public Class GdsDjgoFrm
         ' This equals the eight columns selected by the query and listed in SNames.
         foMaxCol = 8
 
-        ' Styles and derived columns are only applied when the query returned rows.
+        ' Styles are only applied when the query returned rows. ftDisplayNotDisp runs even with
+        ' no rows, so the totals panel does not keep the text from the previous query.
         If foMaxRow > 0 Then
             Call ftInitColsRtn(1)
-            Call ftDisplayNotDisp()
         End If
+        Call ftDisplayNotDisp()
         DataGrid1.Visible = True
         Call ftGotoDataGrid(0)
     End Sub

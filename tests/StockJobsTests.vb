@@ -113,6 +113,21 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub GdsDjgoOfARangeWithoutMovementShowsItsOwnTotals()
+        Seeded()
+        Row("GdsMast", "GmsYear", 2024, "GmsMon", 3, "GmsDay", 0, "GmsDate", "20240300", "GmsGdsKey", 302, "GmsMiSu", 7)
+        Row("GdsMast", "GmsYear", 2024, "GmsMon", 3, "GmsDay", 20, "GmsDate", "20240320", "GmsGdsKey", 302, "GmsMcSu", 3)
+        Dim f As GdsDjgoFrm = CType(Open(Forms.mdiMain.MnuGdsDjgo, Function() GxFrmGdsDjgo), GdsDjgoFrm)
+        f.ChtEditCmd.PerformClick()
+        Type("2", f.ChtGdsNo2Cmd)
+        Query(f, #3/1/2024#, #3/31/2024#)
+        Assert.Equal({"7.00", "0.00 3.00"}, {f.ChtTotGum1Lbl.Text, f.ChtTotGum2Lbl.Text})
+        Query(f, #3/21/2024#, #3/31/2024#)        ' no movement after the 20th: the opening is the 20th's balance
+        Assert.Equal(0, Grid(f).Count)
+        Assert.Equal({"4.00", "", ""}, {f.ChtTotGum1Lbl.Text, f.ChtTotGum2Lbl.Text, f.ChtTotGum6Lbl.Text})
+    End Sub
+
+    <Fact>
     Public Sub CarDjgoOfARangeWithoutMovementShowsItsOwnTotals()
         Seeded()
         Row("CarMast", "CmsYear", 2024, "CmsMon", 3, "CmsDay", 0, "CmsDate", "20240300", "CmsPsnKey", 101, "CmsGdsKey", 301, "CmsMiSu", 30)
