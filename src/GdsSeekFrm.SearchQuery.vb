@@ -266,10 +266,12 @@ Partial Public Class GdsSeekFrm
 
         ' 25 matches the number of columns each SELECT block returns.
         foMaxCol = 25
+        ' ftDisplayNotDisp runs even with no rows, so the totals panel does not keep the sums of
+        ' the previous search.
         If foMaxRow > 0 Then
             Call ftInitColsRtn(1)        '초기화루틴
-            Call ftDisplayNotDisp()         '사라지는 COLUMN DISPLAY
         End If
+        Call ftDisplayNotDisp()         '사라지는 COLUMN DISPLAY
         DataGrid1.Visible = True
         ' Focus moves to the grid even when the search returned no rows.
         Call ftGotoDataGrid(0)       '그리드로 포커스 이동

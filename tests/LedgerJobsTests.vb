@@ -148,6 +148,20 @@ Public Class LedgerJobsTests
     End Sub
 
     <Fact>
+    Public Sub GoodsSeekWithoutLinesDoesNotKeepTheLastTotals()
+        Seed()
+        Run(Sub() Forms.mdiMain.MnuGdsSeek.PerformClick())
+        Dim f As GdsSeekFrm = CType(GxFrmGdsSeek, GdsSeekFrm)
+        f.DateTimePicker1.Value = New Date(2026, 3, 1)
+        Run(Sub() f.ChtEnterCmd.PerformClick())
+        Assert.Equal({"13.00", "3.00"}, {f.ChtTotGum1Lbl.Text, f.ChtTotGum3Lbl.Text})
+        f.DateTimePicker1.Value = New Date(2026, 3, 8)      ' no slip line after the 7th
+        Run(Sub() f.ChtEnterCmd.PerformClick())
+        Assert.Equal(0, Grid(f).Count)
+        Assert.Equal({"0.00", "0.00"}, {f.ChtTotGum1Lbl.Text, f.ChtTotGum3Lbl.Text})
+    End Sub
+
+    <Fact>
     Public Sub J31_GoodsDailyRunsStockOnFromTheCarry()
         Seed()
         Run(Sub() Forms.mdiMain.MnuGdsIlbo.PerformClick())
