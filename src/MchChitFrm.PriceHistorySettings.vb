@@ -361,7 +361,7 @@ Partial Public Class MchChitFrm
             fiSetAuto = 1
         End If
         fiDcIik = GiSetGdsDcDanIik
-        fiYsIik = GiSetGdsDcDanIik
+        fiYsIik = GiSetGdsYsIrtIik
         fiYsIik2 = GiSetPosCmakeIik2
         ' Any value other than 0 or 1 falls back to 0, so later code only ever sees 0 or 1 in
         ' these three fields.

@@ -252,6 +252,26 @@ Public Class SlipJobsTests
         Assert.Equal("2,000", f.ChtGdsDangaTxt.Text)
     End Sub
 
+    ' 사과 with 예상마진 15%, GdsYsIrtIik=0 (use it) and GdsDcDanIik=1 received: the sales line's 이익 is 15% of
+    ' 10,000, not 10,000 less the cost of 10 at 1,000 (0, shown blank).
+    <Fact>
+    Public Sub SalesProfitFollowsTheSimilarRateSetting()
+        Seed()
+        Sql("Update GdsCode Set GcdYsIrt=15 Where GcdKey=301")
+        Row("WelderixRegistry", "RegKey", "GdsDcDanIik", "RegInt", 1)
+        Row("WelderixRegistry", "RegKey", "GdsYsIrtIik", "RegInt", 0)
+        Start("kim", "1234")
+        Run(Sub() Forms.mdiMain.MnuMchChit.PerformClick())
+        Dim f As MchChitFrm = CType(GxFrmMchChit, MchChitFrm)
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtTrsNoCmd", "2")
+        Click(f, "ChtGdsEditCmd")
+        Click(f, "ChtEdtInputCmd")
+        Key(f, "ChtGdsNo0Cmd", "8801234567893")
+        Key(f, "ChtGdsSuCmd", "10")
+        Assert.Equal({"10,000", "1,500"}, {f.ChtGdsHabTxt.Text, f.ChtGdsIikTxt.Text})
+    End Sub
+
     ' 저장 without a partner, and (MipBankSet=1 received) a purchase without a warehouse, is refused with its message.
     <Fact>
     Public Sub SaveWithoutPartnerOrWarehouseIsRefused()
