@@ -395,7 +395,7 @@ Partial Public Class MipChitFrm
         End If
 
         fiDcIik = GiSetGdsDcDanIik
-        fiYsIik = GiSetGdsDcDanIik
+        fiYsIik = GiSetGdsYsIrtIik
         fiYsIik2 = GiSetPosCmakeIik2
 
 

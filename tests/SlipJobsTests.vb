@@ -272,6 +272,25 @@ Public Class SlipJobsTests
         Assert.Equal({"10,000", "1,500"}, {f.ChtGdsHabTxt.Text, f.ChtGdsIikTxt.Text})
     End Sub
 
+    ' The same settings on a purchase line: 이익 is 15% of 10,000, not (1,000 - 1,000) x 10 (0, shown blank).
+    <Fact>
+    Public Sub PurchaseProfitFollowsTheSimilarRateSetting()
+        Seed()
+        Sql("Update GdsCode Set GcdYsIrt=15 Where GcdKey=301")
+        Row("WelderixRegistry", "RegKey", "GdsDcDanIik", "RegInt", 1)
+        Row("WelderixRegistry", "RegKey", "GdsYsIrtIik", "RegInt", 0)
+        Start("kim", "1234")
+        Run(Sub() Forms.mdiMain.MnuMipChit.PerformClick())
+        Dim f As MipChitFrm = CType(GxFrmMipChit, MipChitFrm)
+        Click(f, "ChtInputCmd")
+        Key(f, "ChtTrsNoCmd", "1")
+        Click(f, "ChtGdsEditCmd")
+        Click(f, "ChtEdtInputCmd")
+        Key(f, "ChtGdsNo0Cmd", "8801234567893")
+        Key(f, "ChtGdsSuCmd", "10")
+        Assert.Equal({"10,000", "1,500"}, {f.ChtGdsHabTxt.Text, f.ChtGdsIikTxt.Text})
+    End Sub
+
     ' 저장 without a partner, and (MipBankSet=1 received) a purchase without a warehouse, is refused with its message.
     <Fact>
     Public Sub SaveWithoutPartnerOrWarehouseIsRefused()
