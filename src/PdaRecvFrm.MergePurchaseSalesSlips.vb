@@ -294,12 +294,12 @@ Partial Public Class PdaRecvFrm
                 ' unpadded, "5" would sort after "12".
                 If GsNos4(iPcYear, 0) & GsNos2(iPcMon, 0) & GsNos2(iPcIO, 0) & GsNos2(iPcDay, 0) & GsNos6(iPcChtNo, 0) = GsNos4(iPdaYear, 0) & GsNos2(iPdaMon, 0) & GsNos2(iPdaIO, 0) & GsNos2(iPdaDay, 0) & GsNos6(iPdaChtNo, 0) Then
                     ' Only these fields decide whether an update runs. A difference only in
-                    ' Irt1, Irt2, WrtDate or WrtTime leaves the device row unchanged.
+                    ' WrtDate or WrtTime leaves the device row unchanged.
                     If (sPcDate <> sPdaDate) Or (iPcGubun <> iPdaGubun) Or (iPcTax <> iPdaTax) Or (iPcCarBank <> iPdaCarBank) Or
                         (cPcPsnKey <> cPdaPsnKey) Or (cPcTrsKey <> cPdaTrsKey) Or (cPcBankKey <> cPdaBankKey) Or
                         (cPcHab <> cPdaHab) Or (cPcGum <> cPdaGum) Or (cPcBuga <> cPdaBuga) Or (cPcNtx <> cPdaNtx) Or (cPcZtax <> cPdaZtax) Or
                         (cPcDc <> cPdaDc) Or (cPcJikup <> cPdaJikup) Or (cPcMiji <> cPdaMiji) Or
-                        (cPcBanpum <> cPdaBanpum) Or (cPcPason <> cPdaPason) Or (cPcIik <> cPdaIik) Or
+                        (cPcBanpum <> cPdaBanpum) Or (cPcPason <> cPdaPason) Or (cPcIik <> cPdaIik) Or (cPcIrt1 <> cPdaIrt1) Or (cPcIrt2 <> cPdaIrt2) Or
                         (cPcChaek <> cPdaChaek) Or (cPcUnban <> cPdaUnban) Or (cPcSangha <> cPdaSangha) Or
                         (sPcBigo1 <> sPdaBigo1) Or (sPcBigo2 <> sPdaBigo2) Or
                         (lPcSss1 <> lPdaSss1) Or (lPcSss2 <> lPdaSss2) Or (lPcSss3 <> lPdaSss3) Or (lPcSss4 <> lPdaSss4) Or (lPcSss5 <> lPdaSss5) Or

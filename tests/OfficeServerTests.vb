@@ -289,6 +289,23 @@ Public Class OfficeServerTests
                      Local(" Select GmsDate, GmsMiSu From GdsMast ") & "|" & Local(" Select BmsDate, BmsMiSu From BnkMast "))
     End Sub
 
+    ' Without 전체수신 a received 매입전표 the office changed only in its 이익율 (MctIrt1) gets the
+    ' office's rate on the next 자료수신.
+    <Fact>
+    Public Sub RecvMergeTakesTheOfficeProfitRate()
+        Connect()
+        Office("Insert into MipChit (MctYear, MctMon, MctIO, MctDay, MctDate, MctChtNo, MctIrt1) Values (" & GiYear & ", " & GiMon & ", 1, 1, '" & GsDate8(GiYear, GiMon, 1) & "', 1, 10)")
+        Dim f As PdaRecvFrm = Connected(Of PdaRecvFrm)(Forms.mdiMain.MnuPdaRecv, Function() GxFrmPdaRecv)
+        For Each c As CheckBox In f.Controls.OfType(Of CheckBox)()
+            c.Checked = c Is f.ChkMipChit
+        Next
+        Recv(f, False)
+        Office("Update MipChit Set MctIrt1=25")
+        Recv(f, False)
+        f.Close()
+        Assert.Equal("1:25", Local(" Select MctChtNo, MctIrt1 From MipChit "))
+    End Sub
+
     ' An office with WelderixMultiTable 1 keeps each month in its own table (GdsMast2612 ...): the
     ' receive reads that one.
     <Fact>
